@@ -1,0 +1,67 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Public WithEvents cmbCriterionSelector As System.Windows.Forms.ComboBox
+	Public WithEvents txtCriterionDescription As System.Windows.Forms.TextBox
+	Public WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Private WithEvents _optDurType_0 As System.Windows.Forms.RadioButton
+    Private WithEvents _optDurType_1 As System.Windows.Forms.RadioButton
+    Private WithEvents _optDurType_2 As System.Windows.Forms.RadioButton
+    Private WithEvents _optDurType_3 As System.Windows.Forms.RadioButton
+	Public WithEvents Text2 As System.Windows.Forms.TextBox
+	Public WithEvents Text1 As System.Windows.Forms.TextBox
+    Private WithEvents _cbTimeSeriesSpec_5 As System.Windows.Forms.CheckBox
+    Private WithEvents _cbTimeSeriesSpec_4 As System.Windows.Forms.CheckBox
+    Public WithEvents txtLookupFlow As System.Windows.Forms.TextBox
+	Public WithEvents lblCountPeaksUnits As System.Windows.Forms.Label
+	Public WithEvents Label4 As System.Windows.Forms.Label
+	Public WithEvents lblLookupUnits As System.Windows.Forms.Label
+    Private WithEvents _fraQueries_2 As System.Windows.Forms.GroupBox
+    Private WithEvents _txtTag_7 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_6 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_5 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_4 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_3 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_2 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_1 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTag_0 As System.Windows.Forms.TextBox
+    Private WithEvents _txtTagLabel_7 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_7 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_6 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_6 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_5 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_5 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_4 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_4 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_3 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_3 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_2 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_2 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_1 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_1 As System.Windows.Forms.Button
+    Private WithEvents _txtTagLabel_0 As System.Windows.Forms.TextBox
+    Private WithEvents _cmdDots_0 As System.Windows.Forms.Button
+    Private WithEvents _fraQueries_1 As System.Windows.Forms.GroupBox
+    Private WithEvents _optTSanalysisType_1 As System.Windows.Forms.RadioButton
+    Private WithEvents _optTSanalysisType_0 As System.Windows.Forms.RadioButton
+Public WithEvents fraTSspecOptionLasso As System.Windows.Forms.Panel
+    Private WithEvents _optRateCalcType_0 As System.Windows.Forms.RadioButton
+    Private WithEvents _optRateCalcType_1 As System.Windows.Forms.RadioButton
+    Private WithEvents _optRateCalcType_2 As System.Windows.Forms.RadioButton
+	Public WithEvents Frame3 As System.Windows.Forms.Panel
+    Private WithEvents _txtDurationUserDef_1 As System.Windows.Forms.TextBox
+    Private WithEvents _txtDurationUserDef_0 As System.Windows.Forms.TextBox
+    Public WithEvents cmbDurationValues As System.Windows.Forms.ComboBox
+    Public WithEvents cmbDuration As System.Windows.Forms.ComboBox
+    Private WithEvents _lblDuration_1 As System.Windows.Forms.Label
+    Private WithEvents _lblDuration_0 As System.Windows.Forms.Label
+	Public WithEvents Frame2 As System.Windows.Forms.Panel
+    Public WithEvents txtTsWyIndividual As System.Windows.Forms.TextBox
+    Private WithEvents _cbTimeSeriesSpec_3 As System.Windows.Forms.CheckBox
+    Private WithEvents _cbTimeSeriesSpec_2 As System.Windows.Forms.CheckBox
+    Private WithEvents _txtTsWyRange_0 As System.Windows.Forms.TextBox
+    Private WithEvents _cbTimeSeriesSpec_1 As System.Windows.Forms.CheckBox
+    Public WithEvents cmbExceedancePct As System.Windows.Forms.ComboBox
+    Private WithEvents _optRateParam_0 As System.Windows.Forms.RadioButton
+#End Region
+End Class

@@ -1,0 +1,61 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Private WithEvents _optRateParam_1 As System.Windows.Forms.RadioButton
+	Public WithEvents cmbPriorCrit As System.Windows.Forms.ComboBox
+	Private WithEvents _txtTsWyRange_1 As System.Windows.Forms.TextBox
+	Public WithEvents cbSeasonWanted As System.Windows.Forms.CheckBox
+	Public WithEvents txtDuration As System.Windows.Forms.TextBox
+	Public WithEvents cmbRateOfChangeDays As System.Windows.Forms.ComboBox
+	Private WithEvents _cbStatisticalQueryWanted_1 As System.Windows.Forms.CheckBox
+	Private WithEvents _cbStatisticalQueryWanted_2 As System.Windows.Forms.CheckBox
+	Public WithEvents txtRateOfChangeValue As System.Windows.Forms.TextBox
+	Private WithEvents _txtSeasonLimit_1 As System.Windows.Forms.TextBox
+	Private WithEvents _txtSeasonLimit_2 As System.Windows.Forms.TextBox
+	Private WithEvents _cbTimeSeriesSpec_0 As System.Windows.Forms.CheckBox
+	Public WithEvents S As System.Windows.Forms.Label
+	Private WithEvents _Line3_0 As System.Windows.Forms.Label
+	Private WithEvents _Line2_0 As System.Windows.Forms.Label
+	Public WithEvents lblIndividualWaterYear As System.Windows.Forms.Label
+	Private WithEvents _Label21_1 As System.Windows.Forms.Label
+	Public WithEvents lblExYear As System.Windows.Forms.Label
+	Private WithEvents _lblWaterYearRange_0 As System.Windows.Forms.Label
+	Public WithEvents Label8 As System.Windows.Forms.Label
+	Public WithEvents lblratedays As System.Windows.Forms.Label
+	Private WithEvents _lblfrmto_0 As System.Windows.Forms.Label
+	Private WithEvents _lblfrmto_1 As System.Windows.Forms.Label
+	Public WithEvents lblRateParm As System.Windows.Forms.Label
+	Private WithEvents _lblSeasonLimit_0 As System.Windows.Forms.Label
+	Private WithEvents _lblSeasonLimit_1 As System.Windows.Forms.Label
+	Private WithEvents _fraQueries_0 As System.Windows.Forms.GroupBox
+	Public WithEvents fraBoundingBox As System.Windows.Forms.Panel
+	Private WithEvents _cbOptions_0 As System.Windows.Forms.CheckBox
+	Private WithEvents _optHypoTrackValue_0 As System.Windows.Forms.RadioButton
+	Private WithEvents _cbOptions_1 As System.Windows.Forms.CheckBox
+	Private WithEvents _cbOptions_2 As System.Windows.Forms.CheckBox
+	Private WithEvents _optHypoTrackValue_1 As System.Windows.Forms.RadioButton
+	Private WithEvents _optHypoTrackValue_2 As System.Windows.Forms.RadioButton
+	Public WithEvents cmdHypoCurveEdit As System.Windows.Forms.Button
+	Private WithEvents _cbIndex_0 As System.Windows.Forms.CheckBox
+	Private WithEvents _cbIndex_1 As System.Windows.Forms.CheckBox
+	Private WithEvents _cbIndex_2 As System.Windows.Forms.CheckBox
+	Private WithEvents _cbIndex_3 As System.Windows.Forms.CheckBox
+	Public WithEvents cmdConfDescriptions As System.Windows.Forms.Button
+	Private WithEvents _cbIndex_4 As System.Windows.Forms.CheckBox
+	Private WithEvents _lblWaterYearRange_2 As System.Windows.Forms.Label
+	Private WithEvents _lblStar_1 As System.Windows.Forms.Label
+	Private WithEvents _lblStar_2 As System.Windows.Forms.Label
+	Private WithEvents _lblStar_3 As System.Windows.Forms.Label
+	Private WithEvents _lblStar_4 As System.Windows.Forms.Label
+	Private WithEvents _lblStar_5 As System.Windows.Forms.Label
+	Public WithEvents fraOptions As System.Windows.Forms.GroupBox
+	Private WithEvents _SSTab1_TabPage1 As System.Windows.Forms.TabPage
+	Public WithEvents brwReports As System.Windows.Forms.WebBrowser
+	Private WithEvents _SSTab1_TabPage2 As System.Windows.Forms.TabPage
+	Private WithEvents _cboAction_10 As System.Windows.Forms.ComboBox
+	Private WithEvents _cboConnectedLayer_10 As System.Windows.Forms.ComboBox
+	Private WithEvents _cboAction_11 As System.Windows.Forms.ComboBox
+	Private WithEvents _cboConnectedLayer_11 As System.Windows.Forms.ComboBox
+	Private WithEvents _cboAction_12 As System.Windows.Forms.ComboBox
+#End Region
+End Class

@@ -1,0 +1,65 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Private WithEvents _mnuPPff_1 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPff_2 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPff_3 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPff_4 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPff_5 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuPPffx As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPfd_0 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPfd_1 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPfd_2 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuPPfdx_0 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuPP As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuArrays_0 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuArrays_1 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuArrays_2 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuArraysFormat As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuUnits_0 As System.Windows.Forms.ToolStripMenuItem
+	Private WithEvents _mnuUnits_1 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEditUnitSystem As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuDiv6b As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents mnuHandleMissingData As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEditMissingDataIdentifiers As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEditDiv7 As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents mnuEditRefresh As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuActivatePlotter As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuPlot As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuHelpQuickStart As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuHelpDiv1 As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents mnuHelpInstallDemo As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuHelpDiv2 As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents mnuViewTerms As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuHelpDiv3 As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents mnuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+	Public WithEvents tmrFlashCancel As System.Windows.Forms.Timer
+	Public WithEvents msg As System.Windows.Forms.ToolStripStatusLabel
+	Public WithEvents refresh_Renamed As System.Windows.Forms.ToolStripStatusLabel
+	Public WithEvents StatusBar1 As System.Windows.Forms.StatusStrip
+    Public WithEvents cmdOpenDSS As Button
+    Public WithEvents fgTSGrid As FlexCell.Grid
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+	Private WithEvents _txtInfo_3 As System.Windows.Forms.TextBox
+    Public WithEvents txtWorkingFolder As TextBox
+    Public WithEvents txtEFMPathname As TextBox
+    Public WithEvents cmdBrowseWorkingFolder As Button
+    Private WithEvents _txtInfo_2 As TextBox
+    Private WithEvents _txtInfo_0 As TextBox
+    Private WithEvents _txtInfo_1 As TextBox
+    Private WithEvents _lblInfo_3 As Label
+    Private WithEvents _lblFileLocation_0 As Label
+    Public WithEvents Label18 As Label
+    Private WithEvents _lblInfo_2 As Label
+    Private WithEvents _lblInfo_0 As Label
+    Private WithEvents _lblInfo_1 As Label
+    Public WithEvents fraModelInfo As GroupBox
+    Public WithEvents fraBoundingBox2 As Panel
+    Private WithEvents _SSTab1_TabPage0 As TabPage
+    Public WithEvents Label5 As Label
+    Public WithEvents lblDescription As Label
+#End Region
+End Class
