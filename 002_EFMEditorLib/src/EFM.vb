@@ -45,12 +45,12 @@ Partial Public Class EFM
         End Set
     End Property
 
-    Public ReadOnly Property GetProjectName() As String Implements EFMEditor.IEFM.ProjectName
+    Public ReadOnly Property GetProjectName() As String Implements EFMEditor.IEFM.GetProjectName
         Get
             Return mProjectName
         End Get
     End Property
-    Public Property LoadedModelData() As ModelData Implements EFMEditor.IEFM.ModelData
+    Public Property LoadedModelData() As ModelData Implements EFMEditor.IEFM.LoadedModelData
         Get
             Return mModelData
         End Get
@@ -195,6 +195,27 @@ Partial Public Class EFM
     End Sub
 
 
+    ''' <summary>
+    ''' Each row of ArrRegimeInfo is one flow regime, in the order of Compute_WATPlan's arguments:
+    ''' name, input file, output file, flow pathname, stage or rating pathname. The first row is
+    ''' the reference. When the compute is done the output reports show.
+    ''' </summary>
+    Public Sub displayOutput_WATPLAN(ByVal EFMProjectFolder As String, ByVal EFMProjectFile As String, ByVal StartDateTime As Date, ByVal EndDateTime As String, ByRef ArrRegimeInfo(,) As String, Optional ByRef blnHideCompute As Boolean = False) Implements EFMEditor.IEFM.displayOutput_WATPLAN
+        Dim i As Integer
+
+        openProject(EFMProjectFolder & System.IO.Path.DirectorySeparatorChar & EFMProjectFile)
+        RemoveAllQZDate()
+        For i = 0 To ArrRegimeInfo.GetUpperBound(0)
+            ' Naming a record one past the count adds it.
+            If i + 1 > mModelData.TimeSeriesRecordFileCount Then mModelData.TimeSeriesIdentifier(i + 1) = ArrRegimeInfo(i, 0)
+            Me.CreateQZFromInput(i + 1, StartDateTime, CDate(EndDateTime), ArrRegimeInfo(i, 0), ArrRegimeInfo(i, 1), ArrRegimeInfo(i, 2), ArrRegimeInfo(i, 3), ArrRegimeInfo(i, 4), (Not (ArrRegimeInfo(i, 1) = ArrRegimeInfo(i, 2) Or ArrRegimeInfo(i, 1) = "")), (i = 0), True)
+        Next
+        mOutputDssFile = ArrRegimeInfo(0, 2)
+
+        mBlnShowDisplay2 = True
+        Compute(blnHideCompute)
+    End Sub
+
     Private Sub CreateQZFromInput(ByRef lngIndex As Integer, ByVal StartDateTime As Date, ByVal EndDateTime As Date, ByRef strFlowRegimeName As String, ByRef InputDSS_Txt_File As String, ByRef OutputDSSFile As String, ByRef DssPathNameFlow As String, Optional ByRef DssPathNameStageRating As String = "", Optional ByRef blnStoreOutput As Boolean = False, Optional ByRef isRef As Boolean = False, Optional ByRef isActive As Boolean = True)
 
         Dim StartDT As Date
@@ -276,7 +297,7 @@ Partial Public Class EFM
 
         Me.TransFormSeries1Day(InputDSSFile, pn, strStartDT, strEndDT, sngValues, strUnits, strType)
 
-        ' The daily series is written back into the input file under the same pathname, replacing
+        ' The daily series is written back into the input file under its daily pathname, replacing
         ' the record there. Its data type is always stored as "PER-AVG".
         Me.RTSStore(InputDSSFile, pn, strStartDT, sngValues, strUnits, "PER-AVG")
 
@@ -287,6 +308,33 @@ Partial Public Class EFM
         End If
 
     End Function
+    ''' <summary>
+    ''' Reads the record at its own interval over the aligned dates and gives the mean of each
+    ''' day's values, leaving out missing ones (-901). The pathname becomes the daily one.
+    ''' </summary>
+    Private Sub TransFormSeries1Day(ByRef dssFileName As String, ByRef pn As clsDom2Dss.typPathname, ByRef startDate As Date, ByRef endDate As Date, ByRef values() As Single, ByRef units As String, ByRef dataType As String)
+        Dim intPerDay As Integer = 1440 \ Interval(pn.e)
+        Dim intDays As Integer = CInt(DateDiff("d", startDate, endDate))
+        Dim sngRaw(intDays * intPerDay - 1) As Single
+        Dim i, j, n As Integer
+        Dim sngSum As Single
+
+        Me.RTSRead(dssFileName, pn, startDate, sngRaw, units, dataType)
+        ReDim values(intDays - 1)
+        For i = 0 To intDays - 1
+            sngSum = 0
+            n = 0
+            For j = i * intPerDay To (i + 1) * intPerDay - 1
+                If sngRaw(j) <> -901.0F Then
+                    sngSum += sngRaw(j)
+                    n += 1
+                End If
+            Next
+            values(i) = IIf(n = 0, -901.0F, sngSum / n)
+        Next
+        pn.e = "1DAY"
+    End Sub
+
     Private Sub RemoveAllQZDate()
         With Me.mModelData
             Do While .TimeSeriesRecordFileCount > 1

@@ -1,0 +1,31 @@
+Imports System.Globalization
+Imports System.Xml
+
+''' <summary>Reading and writing the attributes of the .efm file.</summary>
+Friend Module ModelXml
+
+    ''' <summary>Booleans as "true"/"false", numbers with a "." decimal point (Val reads them back).</summary>
+    Friend Sub PutAtt(ByVal elt As XmlElement, ByVal name As String, ByVal value As Object)
+        If TypeOf value Is Boolean Then
+            elt.SetAttribute(name, CStr(value).ToLower)
+        Else
+            elt.SetAttribute(name, NumText(value))
+        End If
+    End Sub
+
+    Friend Function NumText(ByVal value As Object) As String
+        Return Convert.ToString(value, CultureInfo.InvariantCulture)
+    End Function
+
+    Friend Function GetBool(ByVal elt As XmlElement, ByVal name As String) As Boolean
+        Return elt.GetAttribute(name).ToLower = "true"
+    End Function
+
+    ''' <summary>The text of the named child element, "" when there is none.</summary>
+    Friend Function InnerTextOf(ByVal elt As XmlElement, ByVal childName As String) As String
+        Dim child As XmlNode = elt.SelectSingleNode(childName)
+        If child Is Nothing Then Return ""
+        Return child.InnerText
+    End Function
+
+End Module

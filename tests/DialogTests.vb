@@ -1,0 +1,164 @@
+Imports EFMEngine
+Imports EFMEditor
+
+''' <summary>
+''' The editor's prompts (terms of use, add / rename / delete / reorder, geoquery tag), each
+''' answered as a user would, through the menu that opens it.
+''' </summary>
+Public Class DialogTests
+
+    ''' <summary>Saves a project of the given flow regimes and relationships and opens it in the main window.</summary>
+    Private Function OpenProject(ByVal regimes() As String, ByVal relationships() As String) As String
+        Dim file As String = Path.Combine(NewFolder(), "river.efm")
+        Dim efm As New EFMEditorLib.EFM
+        efm.createProject(file)
+        Dim model As ModelData = efm.LoadedModelData
+        For Each name As String In regimes
+            Dim n As Integer = model.TimeSeriesRecordFileCount + 1
+            model.TimeSeriesIdentifier(n) = name
+            model.TimeSeriesRecordFile(n) = name & ".dss"
+            model.TimeSeriesID(n) = model.GetNextTSID()
+        Next
+        For Each name As String In relationships
+            Dim crit As Criterion = model.AddNewCriterion()
+            crit.Initialize()
+            crit.ID = model.GetNextCritID()
+            crit.CriterionName = name
+        Next
+        efm.SaveProject()
+        Dim opened As New ModelData
+        opened.ReadFrom(file)
+        frmMain.DefInstance.SetModelData(opened, file)
+        frmMain.DefInstance.Show()
+        Application.DoEvents()
+        Return file
+    End Function
+
+    ''' <summary>Saves the open project and reads the file back.</summary>
+    Private Function SaveAndReread(ByVal file As String) As ModelData
+        frmMain.DefInstance.mnuFileSave_Click(Nothing, EventArgs.Empty)
+        Dim saved As New ModelData
+        saved.ReadFrom(file)
+        Return saved
+    End Function
+
+    ''' <summary>Answers the message box that the next call opens.</summary>
+    Private Sub AnswerMessageBox(ByVal result As DialogResult)
+        Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
+    End Sub
+
+    <Fact>
+    Public Sub AcceptingTheTermsReturnsToTheStart()
+        OnUi(Sub()
+                 Dim dlg As New dlgLicenseAgreement
+                 Answer(Sub() dlg.cmdAccept.PerformClick())
+                 dlg.ShowFirstTime()
+                 Assert.False(dlg.Visible)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ViewTermsShowsTheTermsReadOnlyWithOneCloseButton()
+        OnUi(Sub()
+                 Dim shown As Boolean() = Nothing
+                 Dim terms As String = ""
+                 Answer(Sub()
+                            Dim dlg As dlgLicenseAgreement = Application.OpenForms.OfType(Of dlgLicenseAgreement)().Single()
+                            shown = {dlg.cmdAccept.Visible, dlg.cmdDecline.Visible, dlg.cmdClose.Visible, dlg.txtTerms.ReadOnly}
+                            terms = dlg.txtTerms.Text
+                            dlg.cmdClose.PerformClick()
+                        End Sub)
+                 frmMain.DefInstance.mnuViewTerms_Click(Nothing, EventArgs.Empty)
+                 Assert.Equal({False, False, True, True}, shown)
+                 Assert.Contains("without warranty", terms)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddingAFlowRegimeAddsItToTheProject()
+        OnUi(Sub()
+                 OpenProject({"Existing"}, {})
+                 Answer(Sub()
+                            frmAdd.DefInstance.txtName.Text = "Proposed"
+                            frmAdd.DefInstance.cmdOK.PerformClick()
+                        End Sub)
+                 frmMain.DefInstance.mnuEditFlowRegimeAdd_Click(Nothing, EventArgs.Empty)
+                 With frmMain.DefInstance.mobjEFM.LoadedModelData
+                     Assert.Equal(2, .TimeSeriesRecordFileCount)
+                     Assert.Equal("Proposed", .TimeSeriesIdentifier(2))
+                 End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RenamingAFlowRegimeRenamesItInTheSavedProject()
+        OnUi(Sub()
+                 Dim file As String = OpenProject({"Existing", "Proposed"}, {})
+                 Answer(Sub()
+                            With frmRename.DefInstance
+                                .cboExisting.SelectedIndex = 1
+                                .txtName.Text = "Future"
+                                .cmdOK.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.mnuEditFlowRegimeRename_Click(Nothing, EventArgs.Empty)
+                 Dim saved As ModelData = SaveAndReread(file)
+                 Assert.Equal("Existing", saved.TimeSeriesIdentifier(1))
+                 Assert.Equal("Future", saved.TimeSeriesIdentifier(2))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAFlowRegimeRemovesItFromTheProject()
+        OnUi(Sub()
+                 OpenProject({"Existing", "Proposed", "Future"}, {})
+                 Answer(Sub()
+                            With frmDelete.DefInstance
+                                .cboName.SelectedIndex = 1
+                                AnswerMessageBox(DialogResult.OK)
+                                .cmdOK.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.mnuEditFlowRegimeDelete_Click(Nothing, EventArgs.Empty)
+                 With frmMain.DefInstance.mobjEFM.LoadedModelData
+                     Assert.Equal(2, .TimeSeriesRecordFileCount)
+                     Assert.Equal("Future", .TimeSeriesIdentifier(2))
+                 End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReorderingRelationshipsChangesTheirOrderInTheSavedProject()
+        OnUi(Sub()
+                 Dim file As String = OpenProject({"Existing"}, {"Low flow", "High flow", "Spawning"})
+                 Answer(Sub()
+                            With frmReorder.DefInstance
+                                .lstItems.SelectedIndex = 2
+                                .cmdUp.PerformClick()
+                                .cmdUp.PerformClick()
+                                .cmdOK.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.mnuEditRelationshipReorder_Click(Nothing, EventArgs.Empty)
+                 Dim saved As ModelData = SaveAndReread(file)
+                 Assert.Equal({"Spawning", "Low flow", "High flow"}, {saved.CriterionByIndex(1).CriterionName, saved.CriterionByIndex(2).CriterionName, saved.CriterionByIndex(3).CriterionName})
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheCurrentRelationshipRemovesIt()
+        OnUi(Sub()
+                 OpenProject({"Existing"}, {"Low flow", "High flow"})
+                 Answer(Sub()
+                            AnswerMessageBox(DialogResult.OK)
+                            frmDeleteRelationship.DefInstance.cmdOK.PerformClick()
+                        End Sub)
+                 frmMain.DefInstance.mnuEditRelationshipDelete_Click(Nothing, EventArgs.Empty)
+                 With frmMain.DefInstance.mobjEFM.LoadedModelData
+                     Assert.Equal(1, .CriterionCount)
+                     Assert.Equal("High flow", .CriterionByIndex(1).CriterionName)
+                 End With
+             End Sub)
+    End Sub
+
+End Class
