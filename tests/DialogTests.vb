@@ -8,7 +8,7 @@ Imports EFMEditor
 Public Class DialogTests
 
     ''' <summary>Saves a project of the given flow regimes and relationships and opens it in the main window.</summary>
-    Private Function OpenProject(ByVal regimes() As String, ByVal relationships() As String) As String
+    Private Function OpenProject(ByVal regimes() As String, ByVal relationships() As String, Optional ByVal tagName As String = "") As String
         Dim file As String = Path.Combine(NewFolder(), "river.efm")
         Dim efm As New EFMEditorLib.EFM
         efm.createProject(file)
@@ -19,11 +19,17 @@ Public Class DialogTests
             model.TimeSeriesRecordFile(n) = name & ".dss"
             model.TimeSeriesID(n) = model.GetNextTSID()
         Next
+        If tagName.Length > 0 Then
+            Dim tags As New Specialized.OrderedDictionary
+            tags.Add("k", New ProjectTag With {.ID = 1, .Name = tagName})
+            model.ProjectTags = tags
+        End If
         For Each name As String In relationships
             Dim crit As Criterion = model.AddNewCriterion()
             crit.Initialize()
             crit.ID = model.GetNextCritID()
             crit.CriterionName = name
+            If tagName.Length > 0 Then crit.GeoQueryTags.Add(New GeoQueryTag With {.ID = 1, .Name = tagName, .TagDescription = "none yet"})
         Next
         efm.SaveProject()
         Dim opened As New ModelData
@@ -158,6 +164,25 @@ Public Class DialogTests
                      Assert.Equal(1, .CriterionCount)
                      Assert.Equal("High flow", .CriterionByIndex(1).CriterionName)
                  End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DescribingAGeoqueryTagSavesTheDescription()
+        OnUi(Sub()
+                 Dim file As String = OpenProject({"Existing"}, {"Low flow"}, "riparian")
+                 Helpers.Gui.SSTabHelper.SetSelectedIndex(frmMain.DefInstance.SSTab1, 1)
+                 Application.DoEvents()
+                 Dim offered As String = ""
+                 Answer(Sub()
+                            offered = frmGeoQueries.DefInstance.txtTagDescription.Text
+                            frmGeoQueries.DefInstance.txtTagDescription.Text = "river bank"
+                            frmGeoQueries.DefInstance.cmdOK.PerformClick()
+                        End Sub)
+                 frmMain.DefInstance.cmdDots(0).PerformClick()
+                 Assert.Equal("none yet", offered)
+                 Assert.Equal("river bank", frmMain.DefInstance.txtTagLabel(0).Text)
+                 Assert.Equal("river bank", SaveAndReread(file).Criterion("Low flow").GeoQueryTags.Item(1).TagDescription)
              End Sub)
     End Sub
 

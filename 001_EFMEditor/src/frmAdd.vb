@@ -39,6 +39,7 @@ Partial Public Class frmAdd
     Public Sub ReLoadForm(ByVal addEvents As Boolean)
         If addEvents Then
             AddHandler Load, AddressOf frmAdd_Load
+            AddHandler FormClosed, AddressOf frmAdd_FormClosed
         End If
     End Sub
 
@@ -51,6 +52,12 @@ Partial Public Class frmAdd
     Private Sub frmAdd_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' The default instance is shown again for every prompt, so the last answer is cleared.
         mstrNewName = ""
+    End Sub
+
+    Private Sub frmAdd_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        ' A caller may relabel the prompt ("Value:"); the next caller of the reused instance
+        ' expects the default label.
+        Label5.Text = "Name:"
     End Sub
 
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click

@@ -155,11 +155,11 @@ Partial Public Class frmMain
             strTmp = "" & .GetAttribute("starting")
 
             ' Dates that do not parse are shown as blank rather than raw text.
-            strDateStart = CStr(IIf(IsDate(strTmp), Format$(CDate(strTmp), cstrDateFormat), ""))
+            strDateStart = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
             fgTSGrid.Cell(i, 8).Text = strDateStart
 
             strTmp = "" & .GetAttribute("ending")
-            strDateEnd = CStr(IIf(IsDate(strTmp), Format$(CDate(strTmp), cstrDateFormat), ""))
+            strDateEnd = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
             fgTSGrid.Cell(i, 9).Text = strDateEnd
 
             fgTSGrid.Cell(i, cGridColPathCFlow).Text = "" & .GetAttribute("CpartFlow")
@@ -276,6 +276,9 @@ AllDone:
         SyncControls()
 
         SyncComboRelationships()
+
+        ' A project opened from the command line is in the window too
+        UpdateFileMenu(True)
 
     End Sub
 
@@ -401,7 +404,7 @@ HandleErr:
             'because we do not want to save currentcriterioncontrols if ValidateRelationshipControls fails
             'because the newcriterion could be the same as the oldcriterion
             ValidateRelationshipControls(Result)
-            If Not Result Then
+            If Result Then
                 mblnValidated = True
                 cmbCriterionSelector.Text = mobjEFM.CurrentCriterion.CriterionName
                 Exit Sub
@@ -413,7 +416,7 @@ HandleErr:
             If .SelectedIndex > -1 Then
                 Call LoadCriterion(mobjEFM.LoadedModelData.CriterionByIndex(.GetItemData(.SelectedIndex)))
             Else
-                mobjEFM.LoadedModelData = Nothing
+                mobjEFM.CurrentCriterion = Nothing
             End If
         End With
 

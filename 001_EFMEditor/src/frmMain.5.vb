@@ -68,6 +68,7 @@ Exit_Sub:
         For intCtr = mnuArrays.GetLowerBound(0) To mnuArrays.GetUpperBound(0)
             mnuArrays(intCtr).Checked = (Index = intCtr)
         Next intCtr
+        mobjEFM.LoadedModelData.ArraysFormat = New QZData.enuArraysFormat() {QZData.enuArraysFormat.App1, QZData.enuArraysFormat.AllSingle, QZData.enuArraysFormat.AllDouble}(Index)
         Exit Sub
     End Sub
     Public Sub mnuHandleMissingData_Click(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles mnuHandleMissingData.Click

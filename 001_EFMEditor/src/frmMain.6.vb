@@ -616,7 +616,7 @@ ErrHandler:
             .FileName = ""
 
             ' Load if filename selected
-            If .ShowDialog() = DialogResult.OK Then Call brwReports.Navigate(New Uri("file:" & .FileName))
+            If .ShowDialog() = DialogResult.OK Then Call brwReports.Navigate(New Uri(.FileName))
 
         End With
 
@@ -643,7 +643,7 @@ ErrHandler:
         Dim fileName As String = mstrSummaryDataXmlFilename
 
         ' Show the summary in the browser
-        Call brwReports.Navigate(New Uri("file:" & fileName))
+        Call brwReports.Navigate(New Uri(fileName))
 
         On Error GoTo 0
 
@@ -692,7 +692,7 @@ ErrorHandler:
         End If
 
         ' load document
-        Call brwReports.Navigate(New Uri("file:" & fileName))
+        Call brwReports.Navigate(New Uri(fileName))
 
         On Error GoTo 0
 
@@ -714,7 +714,7 @@ ErrHandler:
     End Sub
     Public Sub mnuFileResults_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileResults.Click
 
-        Call brwReports.Navigate(New Uri("file:" & mstrOutputXmlFilename))
+        Call brwReports.Navigate(New Uri(mstrOutputXmlFilename))
 
     End Sub
     Public Sub mnuFileSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileSave.Click

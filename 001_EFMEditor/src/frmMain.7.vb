@@ -69,6 +69,7 @@ Partial Public Class frmMain
                     isSSTab1SelectedIndexChanged = True
 
                 Helpers.Gui.SSTabHelper.SetSelectedIndex(SSTab1, SSTab1PreviousTab)
+                    isSSTab1SelectedIndexChanged = False
                     Exit Sub
                 End If
         End Select

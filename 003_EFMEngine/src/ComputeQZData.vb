@@ -17,6 +17,7 @@ Partial Public Class QZData
     Friend mFirstDay As Integer
     Friend mFlow() As Single
     Friend mStage() As Single
+    Friend mNoDataMessage As String = ""
     Friend mFlowUnits As String = ""
     Friend mStageUnits As String = ""
     ' The rating curve: flows ascending and their stages.
@@ -33,11 +34,10 @@ Partial Public Class QZData
     Private mDump As XmlElement
     Friend mDumpOpen As Boolean
 
-    Friend ReadOnly Property DataFile(ByVal workingFolder As String) As String
-        Get
-            Return Path.Combine(workingFolder, mTimeSeriesRecordFile)
-        End Get
-    End Property
+    ' The record file; a bare file name is in the working folder.
+    Private Function DataFile(ByVal workingFolder As String) As String
+        Return Path.Combine(workingFolder, mTimeSeriesRecordFile)
+    End Function
 
     ''' <summary>
     ''' Reads the regime's daily flow and stage series from its record file (a bare file name is
@@ -60,9 +60,9 @@ Partial Public Class QZData
         End If
         mFirstDay = GetDays(CDate(starting))
         mFlow = ReadSeries(fileName, "Flow", "FLOW", GetDays(CDate(ending)) - mFirstDay + 1, mFlowUnits)
-        If mFlow Is Nothing Then
-            Throw New InvalidDataException("Flow regime """ & mTSIdentifier & """ has no flow data in " & fileName & " (" & SeriesPathname("Flow", "FLOW") & ").")
-        End If
+        ' Without flow the regime has no result; Evaluate raises this message for each relationship.
+        mNoDataMessage = "Flow regime """ & mTSIdentifier & """ has no flow data in " & fileName & " (" & SeriesPathname("Flow", "FLOW") & ")."
+        If mFlow Is Nothing Then Exit Sub
         If mDSSInfo.GetAttribute("RatingCurve").ToLower <> "true" Then
             mStage = ReadSeries(fileName, "Stage", "STAGE", mFlow.Length, mStageUnits)
         End If
@@ -148,12 +148,12 @@ Partial Public Class QZData
             For j As Integer = 0 To nord - 1
                 AddPair(pairs, CSng(values(j) * qFactor), CSng(values(nord + j) * zFactor))
             Next
-        ElseIf mStage IsNot Nothing Then
+        ElseIf mStage IsNot Nothing And mFlow IsNot Nothing Then
             For i As Integer = 0 To mFlow.Length - 1
                 If mFlow(i) <> Missing And mStage(i) <> Missing Then AddPair(pairs, mFlow(i), mStage(i))
             Next
         End If
-        If pairs.Count = 0 Then Exit Sub
+        If pairs.Count = 0 Or mFlow Is Nothing Then Exit Sub
 
         ReDim mRatingQ(pairs.Count - 1)
         ReDim mRatingZ(pairs.Count - 1)

@@ -45,10 +45,10 @@ Public Class QZ
     Public ReadOnly Property AsXML() As XmlElement
         Get
             Dim elt As XmlElement = New XmlDocument().CreateElement("result")
-            elt.SetAttribute("Q", CStr(mQ))
-            elt.SetAttribute("Z", CStr(mZ))
-            elt.SetAttribute("Freq", CStr(mFreq))
-            elt.SetAttribute("WY", CStr(mWY))
+            elt.SetAttribute("Q", NumText(mQ))
+            elt.SetAttribute("Z", NumText(mZ))
+            elt.SetAttribute("Freq", NumText(mFreq))
+            elt.SetAttribute("WY", NumText(mWY))
             Return elt
         End Get
     End Property

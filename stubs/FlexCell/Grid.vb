@@ -25,13 +25,8 @@ Namespace FlexCell
         Private mFixedCols As Integer = 1
         Private mFrozenCols As Integer
         Private mAutoRedraw As Boolean = True
-        Private mDisplayFocusRect As Boolean = True
         Private mExtendLastCol As Boolean
         Private mBoldFixedCell As Boolean = True
-        Private mAllowUserResizing As ResizeEnum = ResizeEnum.Both
-        Private mEnterKeyMoveTo As MoveToEnum = MoveToEnum.NextCol
-        Private mCheckedImage As Image
-        Private mUncheckedImage As Image
         ''' <summary>Merged ranges: X/Width are columns, Y/Height rows.</summary>
         Friend mMerges As New List(Of Rectangle)
         ''' <summary>The block taken by Selection.CopyData.</summary>
@@ -163,15 +158,7 @@ Namespace FlexCell
             End Set
         End Property
 
-        Public Property DisplayFocusRect() As Boolean
-            Get
-                Return mDisplayFocusRect
-            End Get
-            Set(ByVal Value As Boolean)
-                mDisplayFocusRect = Value
-                Invalidate()
-            End Set
-        End Property
+        Public Property DisplayFocusRect As Boolean = True
 
         Public Shadows Property ScrollBars() As ScrollBarsEnum
             Get
@@ -182,26 +169,11 @@ Namespace FlexCell
             End Set
         End Property
 
-        Public Property AllowUserResizing() As ResizeEnum
-            Get
-                Return mAllowUserResizing
-            End Get
-            Set(ByVal Value As ResizeEnum)
-                mAllowUserResizing = Value
-                AllowUserToResizeColumns = True
-                AllowUserToResizeRows = True
-            End Set
-        End Property
+        ''' <summary>Both (the DataGridView's own setting): the user may resize columns and rows.</summary>
+        Public Property AllowUserResizing As ResizeEnum = ResizeEnum.Both
 
-        ''' <summary>Enter moves the active cell to the next column (the next row's first at the end).</summary>
-        Public Property EnterKeyMoveTo() As MoveToEnum
-            Get
-                Return mEnterKeyMoveTo
-            End Get
-            Set(ByVal Value As MoveToEnum)
-                mEnterKeyMoveTo = Value
-            End Set
-        End Property
+        ''' <summary>NextCol: Enter moves the active cell to the next column (the next row's first at the end).</summary>
+        Public Property EnterKeyMoveTo As MoveToEnum = MoveToEnum.NextCol
 
         ''' <summary>While False the grid is not painted; setting True repaints it.</summary>
         Public Property AutoRedraw() As Boolean
@@ -215,25 +187,8 @@ Namespace FlexCell
         End Property
 
         ''' <summary>Drawn for a ticked check-box cell (a plain check box when Nothing).</summary>
-        Public Property CheckedImage() As Image
-            Get
-                Return mCheckedImage
-            End Get
-            Set(ByVal Value As Image)
-                mCheckedImage = Value
-                Invalidate()
-            End Set
-        End Property
-
-        Public Property UncheckedImage() As Image
-            Get
-                Return mUncheckedImage
-            End Get
-            Set(ByVal Value As Image)
-                mUncheckedImage = Value
-                Invalidate()
-            End Set
-        End Property
+        Public Property CheckedImage As Image
+        Public Property UncheckedImage As Image
 
         Private Sub ApplyFixed()
             Dim bold As Font = Nothing
@@ -312,7 +267,9 @@ Namespace FlexCell
 
         Friend Function GetText(ByVal row As Integer, ByVal col As Integer) As String
             If row = 0 Then Return Columns(col).HeaderText
-            Return CStr(IIf(IsDBNull(GridCell(row, col).Value), "", GridCell(row, col).Value))
+            ' A cell still being edited reads as what has been typed into it so far.
+            If IsCurrentCellInEditMode And row = ActiveRow And col = ActiveCol Then Return EditingControl.Text
+            Return "" & GridCell(row, col).Value
         End Function
 
         Private Sub SetValue(ByVal row As Integer, ByVal col As Integer, ByVal text As String)
@@ -368,6 +325,7 @@ Namespace FlexCell
         ''' <summary>Inserts count empty rows before row; the active cell keeps its row number.</summary>
         Public Sub InsertRow(ByVal row As Integer, ByVal count As Integer)
             Dim r As Integer = ActiveRow, c As Integer = ActiveCol
+            EndEdit()
             mQuiet += 1
             MyBase.Rows.Insert(row - 1, count)
             RestoreActive(r, c)
@@ -377,6 +335,7 @@ Namespace FlexCell
         Friend Sub DeleteRows(ByVal firstRow As Integer, ByVal lastRow As Integer)
             Dim r As Integer = ActiveRow, c As Integer = ActiveCol
             Dim i As Integer
+            EndEdit()
             mQuiet += 1
             For i = lastRow To firstRow Step -1
                 MyBase.Rows.RemoveAt(i - 1)
@@ -500,7 +459,7 @@ Namespace FlexCell
         End Sub
 
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-            If keyData = Keys.Enter And mEnterKeyMoveTo = MoveToEnum.NextCol And CurrentCell IsNot Nothing Then
+            If keyData = Keys.Enter And EnterKeyMoveTo = MoveToEnum.NextCol And CurrentCell IsNot Nothing Then
                 EndEdit()
                 MoveToNextCol()
                 Return True
@@ -509,7 +468,7 @@ Namespace FlexCell
         End Function
 
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
-            If e.KeyData = Keys.Enter And mEnterKeyMoveTo = MoveToEnum.NextCol And CurrentCell IsNot Nothing Then
+            If e.KeyData = Keys.Enter And EnterKeyMoveTo = MoveToEnum.NextCol And CurrentCell IsNot Nothing Then
                 MoveToNextCol()
                 e.Handled = True
                 Exit Sub
@@ -597,7 +556,7 @@ Namespace FlexCell
 
             MyBase.OnCellPainting(e)
             If e.Handled Or c < 0 Then Exit Sub
-            If Not mDisplayFocusRect Then parts = parts And Not DataGridViewPaintParts.Focus
+            If Not DisplayFocusRect Then parts = parts And Not DataGridViewPaintParts.Focus
             merge = MergeAt(r, c)
             If Not merge.IsEmpty Then
                 ' Each cell of the range paints its own piece of the range's background and text.
@@ -626,7 +585,7 @@ Namespace FlexCell
                 TextRenderer.DrawText(e.Graphics, GetText(0, c), e.CellStyle.Font, area, e.CellStyle.ForeColor, AlignFlags(e.CellStyle.Alignment) Or TextFormatFlags.EndEllipsis)
             ElseIf CellTypeAt(r, c) = CellTypeEnum.CheckBox Then
                 e.Paint(e.ClipBounds, parts And Not DataGridViewPaintParts.ContentForeground)
-                image = CType(IIf(GetText(r, c) = "1", mCheckedImage, mUncheckedImage), Image)
+                image = CType(IIf(GetText(r, c) = "1", CheckedImage, UncheckedImage), Image)
                 If image Is Nothing Then
                     box = New Rectangle(e.CellBounds.X + (e.CellBounds.Width - 13) \ 2, e.CellBounds.Y + (e.CellBounds.Height - 13) \ 2, 13, 13)
                     ControlPaint.DrawCheckBox(e.Graphics, box, CType(IIf(GetText(r, c) = "1", ButtonState.Checked Or ButtonState.Flat, ButtonState.Flat), ButtonState))
@@ -661,21 +620,12 @@ Namespace FlexCell
 #Region "Event arguments"
         Public Class CellChangeEventArgs
             Inherits EventArgs
-            Private ReadOnly mRow As Integer, mCol As Integer
+            Public ReadOnly Property Row As Integer
+            Public ReadOnly Property Col As Integer
             Friend Sub New(ByVal row As Integer, ByVal col As Integer)
-                mRow = row
-                mCol = col
+                Me.Row = row
+                Me.Col = col
             End Sub
-            Public ReadOnly Property Row() As Integer
-                Get
-                    Return mRow
-                End Get
-            End Property
-            Public ReadOnly Property Col() As Integer
-                Get
-                    Return mCol
-                End Get
-            End Property
         End Class
 
         Public Class ColWidthChangeEventArgs
@@ -692,45 +642,27 @@ Namespace FlexCell
 
         Public Class EnterRowEventArgs
             Inherits EventArgs
-            Private ReadOnly mRow As Integer
+            Public ReadOnly Property Row As Integer
             Friend Sub New(ByVal row As Integer)
-                mRow = row
+                Me.Row = row
             End Sub
-            Public ReadOnly Property Row() As Integer
-                Get
-                    Return mRow
-                End Get
-            End Property
         End Class
 
         ''' <summary>NewCol is the column being entered; a handler may change it to redirect the move.</summary>
         Public Class LeaveCellEventArgs
             Inherits EventArgs
-            Private mNewCol As Integer
+            Public Property NewCol As Integer
             Friend Sub New(ByVal newCol As Integer)
-                mNewCol = newCol
+                Me.NewCol = newCol
             End Sub
-            Public Property NewCol() As Integer
-                Get
-                    Return mNewCol
-                End Get
-                Set(ByVal Value As Integer)
-                    mNewCol = Value
-                End Set
-            End Property
         End Class
 
         Public Class ButtonClickEventArgs
             Inherits EventArgs
-            Private ReadOnly mCol As Integer
+            Public ReadOnly Property Col As Integer
             Friend Sub New(ByVal col As Integer)
-                mCol = col
+                Me.Col = col
             End Sub
-            Public ReadOnly Property Col() As Integer
-                Get
-                    Return mCol
-                End Get
-            End Property
         End Class
 #End Region
 

@@ -105,7 +105,6 @@ Namespace FlexCell
 
     Public Class Column
         Private ReadOnly mGrid As Grid, mColumn As DataGridViewColumn
-        Private mLocked As Boolean
         Private mCellType As CellTypeEnum
 
         Friend Sub New(ByVal grid As Grid, ByVal column As DataGridViewColumn)
@@ -127,14 +126,7 @@ Namespace FlexCell
         End Property
 
         ''' <summary>The user may not change the column's cells.</summary>
-        Public Property Locked() As Boolean
-            Get
-                Return mLocked
-            End Get
-            Set(ByVal Value As Boolean)
-                mLocked = Value
-            End Set
-        End Property
+        Public Property Locked As Boolean
 
         ''' <summary>Kind of the column's cells below the fixed rows.</summary>
         Public Property CellType() As CellTypeEnum
@@ -250,58 +242,37 @@ Namespace FlexCell
     ''' <summary>The selected cells (the active cell when none is selected).</summary>
     Public Class Selection
         Private ReadOnly mGrid As Grid
-        Private ReadOnly mFirstRow As Integer, mFirstCol As Integer, mLastRow As Integer, mLastCol As Integer
+        Public ReadOnly Property FirstRow As Integer
+        Public ReadOnly Property LastRow As Integer
+        Public ReadOnly Property FirstCol As Integer
+        Public ReadOnly Property LastCol As Integer
 
         Friend Sub New(ByVal grid As Grid)
             mGrid = grid
-            mFirstRow = grid.ActiveRow
-            mLastRow = mFirstRow
-            mFirstCol = grid.ActiveCol
-            mLastCol = mFirstCol
+            FirstRow = grid.ActiveRow
+            LastRow = FirstRow
+            FirstCol = grid.ActiveCol
+            LastCol = FirstCol
             If grid.SelectedCells.Count = 0 Then Exit Sub
-            mFirstRow = Integer.MaxValue
-            mFirstCol = Integer.MaxValue
-            mLastRow = 0
-            mLastCol = 0
+            FirstRow = Integer.MaxValue
+            FirstCol = Integer.MaxValue
+            LastRow = 0
+            LastCol = 0
             For Each cell As DataGridViewCell In grid.SelectedCells
-                mFirstRow = Math.Min(mFirstRow, cell.RowIndex + 1)
-                mLastRow = Math.Max(mLastRow, cell.RowIndex + 1)
-                mFirstCol = Math.Min(mFirstCol, cell.ColumnIndex)
-                mLastCol = Math.Max(mLastCol, cell.ColumnIndex)
+                FirstRow = Math.Min(FirstRow, cell.RowIndex + 1)
+                LastRow = Math.Max(LastRow, cell.RowIndex + 1)
+                FirstCol = Math.Min(FirstCol, cell.ColumnIndex)
+                LastCol = Math.Max(LastCol, cell.ColumnIndex)
             Next
         End Sub
-
-        Public ReadOnly Property FirstRow() As Integer
-            Get
-                Return mFirstRow
-            End Get
-        End Property
-
-        Public ReadOnly Property LastRow() As Integer
-            Get
-                Return mLastRow
-            End Get
-        End Property
-
-        Public ReadOnly Property FirstCol() As Integer
-            Get
-                Return mFirstCol
-            End Get
-        End Property
-
-        Public ReadOnly Property LastCol() As Integer
-            Get
-                Return mLastCol
-            End Get
-        End Property
 
         ''' <summary>Keeps the texts of the selected block for PasteData.</summary>
         Public Sub CopyData()
             Dim r As Integer, c As Integer
-            Dim block(mLastRow - mFirstRow, mLastCol - mFirstCol) As String
-            For r = mFirstRow To mLastRow
-                For c = mFirstCol To mLastCol
-                    block(r - mFirstRow, c - mFirstCol) = mGrid.GetText(r, c)
+            Dim block(LastRow - FirstRow, LastCol - FirstCol) As String
+            For r = FirstRow To LastRow
+                For c = FirstCol To LastCol
+                    block(r - FirstRow, c - FirstCol) = mGrid.GetText(r, c)
                 Next
             Next
             mGrid.mCopied = block
@@ -311,16 +282,16 @@ Namespace FlexCell
         Public Sub PasteData()
             Dim r As Integer, c As Integer
             If mGrid.mCopied Is Nothing Then Exit Sub
-            For r = 0 To Math.Min(mGrid.mCopied.GetUpperBound(0), mGrid.Rows - 1 - mFirstRow)
-                For c = 0 To Math.Min(mGrid.mCopied.GetUpperBound(1), mGrid.Cols - 1 - mFirstCol)
-                    mGrid.SetText(mFirstRow + r, mFirstCol + c, mGrid.mCopied(r, c))
+            For r = 0 To Math.Min(mGrid.mCopied.GetUpperBound(0), mGrid.Rows - 1 - FirstRow)
+                For c = 0 To Math.Min(mGrid.mCopied.GetUpperBound(1), mGrid.Cols - 1 - FirstCol)
+                    mGrid.SetText(FirstRow + r, FirstCol + c, mGrid.mCopied(r, c))
                 Next
             Next
         End Sub
 
         ''' <summary>Deletes the selected rows.</summary>
         Public Sub DeleteByRow()
-            mGrid.DeleteRows(mFirstRow, mLastRow)
+            mGrid.DeleteRows(FirstRow, LastRow)
         End Sub
     End Class
 

@@ -12,8 +12,76 @@ Module RollingRiver
         Dim dssFile As String = Path.Combine(folder, "Rolling River.dss")
         File.Delete(dssFile)
         WriteSeries(dssFile)
+        WriteProject(Path.Combine(folder, "Rolling River.efm"), dssFile)
         MessageBox.Show("The Rolling River demonstration project was installed in" & vbCrLf & folder & vbCrLf & vbCrLf & _
                         "Open ""Rolling River.efm"" there with File - Open...", "Rolling River", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ' The project, made and saved through the engine's ModelData as the program does it.
+    Private Sub WriteProject(ByVal efmFile As String, ByVal dssFile As String)
+        Dim model As New ModelData
+        model.Info(0) = "Rolling River"
+        model.Info(1) = "Demonstration project"
+        model.Info(2) = "Spring spawning flows and summer bank stability at Millbrook, unregulated and below the reservoir, water years 2001-2004."
+        model.Info(3) = "Rolling River at Millbrook"
+        model.WorkingFolder = Path.GetDirectoryName(efmFile)
+        Dim regimes() As String = {"Unregulated", "With reservoir"}
+        For i As Integer = 1 To 2
+            model.TimeSeriesIdentifier(i) = regimes(i - 1)
+            model.TimeSeriesRecordFile(i) = dssFile
+            model.TimeSeriesID(i) = model.GetNextTSID()
+            Dim fPart As String = If(i = 1, "UNREGULATED", "REGULATED")
+            With model.QZData(i).DSSInfo
+                .SetAttribute("ApartFlow", A)
+                .SetAttribute("BpartFlow", B)
+                .SetAttribute("CpartFlow", "FLOW")
+                .SetAttribute("FpartFlow", fPart)
+                .SetAttribute("ApartStage", A)
+                .SetAttribute("BpartStage", B)
+                .SetAttribute("CpartStage", "STAGE")
+                .SetAttribute("FpartStage", fPart)
+                .SetAttribute("starting", Helpers.Utils.DateTimeHelper.ToString(#10/1/2000#))
+                .SetAttribute("ending", Helpers.Utils.DateTimeHelper.ToString(#9/30/2004#))
+                .SetAttribute("RatingCurve", "false")
+            End With
+        Next
+        model.ReferenceTimeSeriesRecord = 1
+
+        ' Median over the years of the highest 7-day average flow from April to June.
+        Dim crit As Criterion = model.AddNewCriterion()
+        crit.ID = model.GetNextCritID()
+        crit.CriterionName = "Spring spawning flows"
+        crit.Description = "Higher spring flows give more spawning habitat."
+        crit.SeasonalLimitWanted = True
+        crit.SeasonLimit(1) = "04/01"
+        crit.SeasonLimit(2) = "06/30"
+        crit.StatisticalQueryWanted(1) = True
+        crit.Duration = 7
+        crit.DurationType = 1
+        crit.DurationStatistic = 2
+        crit.DurationValueStatistic = 1
+        crit.Options(0) = True
+
+        ' Median over the years of the largest 2-day fall of stage from July to September.
+        crit = model.AddNewCriterion()
+        crit.ID = model.GetNextCritID()
+        crit.CriterionName = "Summer bank stability"
+        crit.Description = "Fast falls of stage in summer slump the banks."
+        crit.SeasonalLimitWanted = True
+        crit.SeasonLimit(1) = "07/01"
+        crit.SeasonLimit(2) = "09/30"
+        crit.StatisticalQueryWanted(1) = True
+        crit.StatisticalQueryWanted(2) = True
+        crit.RateParam = 0
+        crit.RateOfChangeValue = 0.5
+        crit.RateOfChangeDays = 2
+        crit.RateCalcType = 1
+        crit.DurationStatistic = 2
+        crit.DurationValueStatistic = 1
+        crit.HypoTrackValue = 1
+        crit.Options(0) = True
+
+        model.WriteTo(efmFile)
     End Sub
 
     ' Daily flows: a base flow, winter storms that recede, and a snowmelt peak in late spring that

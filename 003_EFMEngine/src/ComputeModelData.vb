@@ -1,0 +1,43 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports System.Xml
+
+''' <summary>The output documents of the compute (efmoutput.xml and efmdatasummary.xml).</summary>
+Partial Public Class ModelData
+
+    ''' <summary>
+    ''' An element named elementName as the root of a new output document that names EFMstats.xsl
+    ''' as its stylesheet, with the project's title, units and the time of the compute.
+    ''' </summary>
+    Public Function NewResultOutputElt(ByVal elementName As String, ByVal networkDrive As Boolean) As XmlElement
+        Dim root As XmlElement = NewOutputDocument(elementName, "EFMstats.xsl", networkDrive).DocumentElement
+        root.SetAttribute("title", Info(0))
+        root.SetAttribute("flowunits", If(UseSI, "cms", "cfs"))
+        root.SetAttribute("stageunits", If(UseSI, "m", "ft"))
+        root.SetAttribute("computed", Now.ToString("yyyy-MM-dd HH:mm"))
+        Return root
+    End Function
+
+    ''' <summary>A new document naming datasummary.xsl, with root elementName for the project file projectFileName.</summary>
+    Public Function NewSummaryDataOutputElt(ByVal elementName As String, ByVal projectFileName As String, ByVal networkDrive As Boolean) As XmlDocument
+        Dim doc As XmlDocument = NewOutputDocument(elementName, "datasummary.xsl", networkDrive)
+        doc.DocumentElement.SetAttribute("project", projectFileName)
+        doc.DocumentElement.SetAttribute("title", Info(0))
+        doc.DocumentElement.SetAttribute("computed", Now.ToString("yyyy-MM-dd HH:mm"))
+        Return doc
+    End Function
+
+    ' The program's own stylesheet unless the output is on a network drive or the program has none;
+    ' then the copy beside the output.
+    Private Function NewOutputDocument(ByVal elementName As String, ByVal styleSheet As String, ByVal networkDrive As Boolean) As XmlDocument
+        Dim doc As New XmlDocument
+        Dim href As String = styleSheet
+        Dim programStylesheet As String = Path.Combine(Application.StartupPath, styleSheet)
+        If Not networkDrive AndAlso File.Exists(programStylesheet) Then href = New Uri(programStylesheet).AbsoluteUri
+        doc.AppendChild(doc.CreateXmlDeclaration("1.0", "utf-8", Nothing))
+        doc.AppendChild(doc.CreateProcessingInstruction("xml-stylesheet", "type=""text/xsl"" href=""" & href & """"))
+        doc.AppendChild(doc.CreateElement(elementName))
+        Return doc
+    End Function
+
+End Class
