@@ -69,6 +69,7 @@ Public Class EngineModelTests
         reopened.openProject(file)
         Dim again As ModelData = reopened.LoadedModelData
         Assert.Equal(model.MakeCurrentModelDoc(), again.MakeCurrentModelDoc())
+        Assert.Equal(Path.GetDirectoryName(file), again.WorkingFolder)
         Assert.Equal("Reach 2", again.Info(3))
         Assert.Equal(QZData.enuPlotPosns.cunnane, again.PlottingPositionMethodFF)
         Assert.Equal(New Object() {-901.0, -99.5}, again.MissingDataIdentifiers.Keys.Cast(Of Object).ToArray)

@@ -305,8 +305,8 @@ Partial Public Class frmMain
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim crntIndex As Integer = Array.IndexOf(txtTsWyRange, eventSender)
 
-        ' A water year is a four-digit year
-        If txtTsWyRange(crntIndex).Text.Trim.Length <> 4 Then
+        ' A water year is a four-digit year; checked only while the range is wanted
+        If cbTimeSeriesSpec(1).CheckState = CheckState.Checked And txtTsWyRange(crntIndex).Text.Trim.Length <> 4 Then
             MessageBox.Show("Water year must be entered as a four-digit year.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Cancel = True
         End If
@@ -563,7 +563,7 @@ Partial Public Class frmMain
         Return 0
     End Function
 
-    Public Function IsTabPressed() As Boolean
+    Private Function IsTabPressed() As Boolean
 
         Dim abytKeyBoardState(255) As Byte
 

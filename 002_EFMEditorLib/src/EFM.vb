@@ -493,7 +493,7 @@ Partial Public Class EFM
                     Else
                         ' Reports show the XML output of the most recent compute; before any
                         ' compute the browser is blank.
-                        .brwReports.Navigate(New System.Uri("file:" & mobjfrmCanceller.LastOutputXMLFilename))
+                        .brwReports.Navigate(New System.Uri(mobjfrmCanceller.LastOutputXMLFilename))
                     End If
                 End If
                 ' Command 5 is SW_SHOW.

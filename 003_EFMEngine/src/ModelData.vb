@@ -322,11 +322,12 @@ Partial Public Class ModelData
         root = doc.DocumentElement
         If root.Name <> "EFMModel" Then Throw New InvalidDataException("The project file " & pathName & " is not a valid EFM project: its root element is " & root.Name & ", not EFMModel.")
 
+        ' The working folder is the project file's folder (as frmMain.SetModelData also sets it).
+        WorkingFolder = Path.GetDirectoryName(pathName)
         For i As Integer = 0 To 3
             mInfo(i) = InnerTextOf(root, "Info/" & InfoNames(i))
         Next
         settings = root.SelectSingleNode("Settings")
-        WorkingFolder = settings.GetAttribute("WorkingFolder")
         UseSI = GetBool(settings, "UseSI")
         CheckMissing = GetBool(settings, "CheckMissing")
         PlottingPositionMethodFF = CInt(Val(settings.GetAttribute("PlottingPositionMethodFF")))
@@ -400,7 +401,6 @@ Partial Public Class ModelData
             elt.AppendChild(doc.CreateElement(InfoNames(i))).InnerText = Info(i)
         Next
         elt = root.AppendChild(doc.CreateElement("Settings"))
-        PutAtt(elt, "WorkingFolder", WorkingFolder)
         PutAtt(elt, "UseSI", UseSI)
         PutAtt(elt, "CheckMissing", CheckMissing)
         PutAtt(elt, "PlottingPositionMethodFF", CInt(PlottingPositionMethodFF))

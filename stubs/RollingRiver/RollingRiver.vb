@@ -7,6 +7,18 @@ Module RollingRiver
     Private Const B As String = "MILLBROOK"
 
     Sub Main()
+        ' Help > Install Demo starts "<program folder>\Rolling River.exe"; Mono then takes the folder
+        ' above as the application's, so the libraries beside this exe are looked up here.
+        AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf FindLibrary
+        Install()
+    End Sub
+
+    Private Function FindLibrary(ByVal sender As Object, ByVal e As ResolveEventArgs) As Reflection.Assembly
+        Dim dll As String = Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location.Replace("\"c, "/"c)), New Reflection.AssemblyName(e.Name).Name & ".dll")
+        Return If(File.Exists(dll), Reflection.Assembly.LoadFrom(dll), Nothing)
+    End Function
+
+    Private Sub Install()
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Rolling River")
         Directory.CreateDirectory(folder)
         Dim dssFile As String = Path.Combine(folder, "Rolling River.dss")
@@ -25,6 +37,8 @@ Module RollingRiver
         model.Info(2) = "Spring spawning flows and summer bank stability at Millbrook, unregulated and below the reservoir, water years 2001-2004."
         model.Info(3) = "Rolling River at Millbrook"
         model.WorkingFolder = Path.GetDirectoryName(efmFile)
+        ' The computation arrays also go to Arrays\arrays.dss, which Plot > Activate Plotter shows.
+        model.ArraysFormat = QZData.enuArraysFormat.formatGARNEMEX2005TextAndRTS
         Dim regimes() As String = {"Unregulated", "With reservoir"}
         For i As Integer = 1 To 2
             model.TimeSeriesIdentifier(i) = regimes(i - 1)
