@@ -304,8 +304,9 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
         End If
         Exit Sub
 EH:
-        ' Error 53 is the runtime's "File not found", which is reported with the install message.
-        If Err.Number = 53 Then
+        ' Error 53 is the runtime's "File not found", and a plotter that cannot be started raises a
+        ' Win32Exception: both are reported with the install message.
+        If Err.Number = 53 Or TypeOf Err.GetException() Is System.ComponentModel.Win32Exception Then
             MessageBox.Show(strError, cMSGTITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else
             MessageBox.Show("Error starting EFM Plotter." & Environment.NewLine & Err.Description, cMSGTITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -7,7 +7,7 @@ Module Plotter
         Dim plotFile As String = If(args.Length > 0, args(0), "")
         Dim arraysDss As String = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(plotFile)), "Arrays", "arrays.dss")
         Dim frm As New Form With {.Text = Path.GetFileNameWithoutExtension(plotFile) & ".plt - HEC-EFM Plotter", .Width = 640, .Height = 480}
-        Dim lst As New ListBox With {.Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9)}
+        Dim lst As New ListBox With {.Dock = DockStyle.Fill, .HorizontalScrollbar = True, .Font = New Font(FontFamily.GenericMonospace, 9)}
         frm.Controls.Add(lst)
         lst.Items.Add(arraysDss)
         If Not File.Exists(arraysDss) Then

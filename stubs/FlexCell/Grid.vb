@@ -418,6 +418,9 @@ Namespace FlexCell
             mDown = e.Location
             mMouse = e.Location
             mMouseIsDown = True
+            ' Under Mono the grid can stay without the keyboard after a dialog closes, though it
+            ' is its form's active control; a click gives it the keyboard.
+            If Not Focused Then Focus()
             MyBase.OnMouseDown(e)
         End Sub
 
