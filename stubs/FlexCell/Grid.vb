@@ -282,6 +282,8 @@ Namespace FlexCell
 
         Friend Sub SetText(ByVal row As Integer, ByVal col As Integer, ByVal text As String)
             If text Is Nothing Then text = ""
+            ' An edit open in the cell ends first, so that it does not write its own text over this.
+            If IsCurrentCellInEditMode And row = ActiveRow And col = ActiveCol Then EndEdit()
             If GetText(row, col) = text Then Exit Sub
             SetValue(row, col, text)
             RaiseEvent CellChange(Me, New CellChangeEventArgs(row, col))
@@ -322,9 +324,11 @@ Namespace FlexCell
             mCol = ActiveCol
         End Sub
 
-        ''' <summary>Inserts count empty rows before row; the active cell keeps its row number.</summary>
+        ''' <summary>Inserts count empty rows before row; the active cell keeps its row number.
+        ''' A row past the last one is not a row to insert before: nothing is inserted.</summary>
         Public Sub InsertRow(ByVal row As Integer, ByVal count As Integer)
             Dim r As Integer = ActiveRow, c As Integer = ActiveCol
+            If row >= Rows Then Exit Sub
             EndEdit()
             mQuiet += 1
             MyBase.Rows.Insert(row - 1, count)
@@ -383,7 +387,7 @@ Namespace FlexCell
             Return Rectangle.Empty
         End Function
 
-        ''' <summary>Pixel size of grid column col or grid row row on screen.</summary>
+        ''' <summary>Width of grid column index, or height of grid row index, in pixels on screen.</summary>
         Private Function Extent(ByVal index As Integer, ByVal isRow As Boolean) As Integer
             If Not isRow Then Return CInt(IIf(Columns(index).Visible, Columns(index).Width, 0))
             If index = 0 Then Return ColumnHeadersHeight
