@@ -189,4 +189,23 @@ Public Class FrmMainTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PrintWithoutAPrintingBrowserSaysWhyAndGoesOn()
+        OnUi(Sub()
+                 OpenProject()
+                 With frmMain.DefInstance
+                     Dim asked As Integer = 0
+                     For Each print As Action In {Sub() .mnuFilePrint_Click(Nothing, EventArgs.Empty), Sub() .mnuFilePrintPreview_Click(Nothing, EventArgs.Empty)}
+                         Answer(Sub()
+                                    asked += 1
+                                    Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = DialogResult.OK
+                                End Sub)
+                         print()
+                     Next
+                     Assert.Equal(2, asked)
+                     Assert.True(.Visible)
+                 End With
+             End Sub)
+    End Sub
+
 End Class

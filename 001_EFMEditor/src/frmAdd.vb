@@ -38,7 +38,7 @@ Partial Public Class frmAdd
 
     Public Sub ReLoadForm(ByVal addEvents As Boolean)
         If addEvents Then
-            AddHandler Load, AddressOf frmAdd_Load
+            AddHandler VisibleChanged, AddressOf frmAdd_VisibleChanged
             AddHandler FormClosed, AddressOf frmAdd_FormClosed
         End If
     End Sub
@@ -49,9 +49,13 @@ Partial Public Class frmAdd
         End Get
     End Property
 
-    Private Sub frmAdd_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        ' The default instance is shown again for every prompt, so the last answer is cleared.
-        mstrNewName = ""
+    Private Sub frmAdd_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.VisibleChanged
+        ' The default instance is shown again for every prompt, so the last answer is cleared and
+        ' the name box takes the keys.
+        If Visible Then
+            mstrNewName = ""
+            ActiveControl = txtName
+        End If
     End Sub
 
     Private Sub frmAdd_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed

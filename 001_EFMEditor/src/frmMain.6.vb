@@ -623,15 +623,25 @@ ErrHandler:
     End Sub
     Public Sub mnuFilePrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFilePrint.Click
 
-        ' Print the browser
+        ' Print the browser; a browser that cannot print (no engine under Mono) says why
+        On Error GoTo ErrHandler
         brwReports.Print()
+        Exit Sub
+
+ErrHandler:
+        MessageBox.Show("Sorry; unable to print due to the following error:" & Environment.NewLine & Err.Description, Application.ProductName)
 
     End Sub
 
     Public Sub mnuFilePrintPreview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFilePrintPreview.Click
 
-        ' Preview the print data
+        ' Preview the print data; a browser that cannot print (no engine under Mono) says why
+        On Error GoTo ErrHandler
         brwReports.ShowPrintPreviewDialog()
+        Exit Sub
+
+ErrHandler:
+        MessageBox.Show("Sorry; unable to preview the print due to the following error:" & Environment.NewLine & Err.Description, Application.ProductName)
 
     End Sub
 

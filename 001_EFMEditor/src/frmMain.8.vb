@@ -137,8 +137,15 @@ Partial Public Class frmMain
                 .WaterYearFrom = CInt(Val(txtTsWyRange(0).Text))
                 .WaterYearTo = CInt(Val(txtTsWyRange(1).Text))
                 .WaterYear = CInt(Val(txtTsWyIndividual.Text))
-                .PriorCriterionNumber = 0
-                If cmbPriorCrit.SelectedIndex > -1 Then .PriorCriterionNumber = cmbPriorCrit.GetItemData(cmbPriorCrit.SelectedIndex)
+                ' By name: after Edit > Relationships > Reorder the list keeps the former places. A
+                ' list left unselected was refilled (Rename), as the user cannot unselect: shown again
+                If cmbPriorCrit.SelectedIndex > -1 Then
+                    .PriorCriterionNumber = mobjEFM.LoadedModelData.CriterionNames.Values.Cast(Of String).ToList.IndexOf(cmbPriorCrit.Text) + 1
+                Else
+                    For i = 0 To cmbPriorCrit.Items.Count - 1
+                        If cmbPriorCrit.GetItemData(i) = .PriorCriterionNumber Then cmbPriorCrit.SelectedIndex = i
+                    Next
+                End If
                 .LookupFlow = CSng(Val(txtLookupFlow.Text))
                 .PeaksFrom = CSng(Val(Text1.Text))
                 .PeaksTo = CSng(Val(Text2.Text))

@@ -158,6 +158,8 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
         ' A model is loaded and the splash is told to close only when a file was named on the
         ' command line.
         If strCommandLine.Length > 0 Then
+            ' A name relative to the current folder becomes a full path (WorkingFolder needs its folder)
+            strCommandLine = Path.GetFullPath(strCommandLine)
             Dim aIn As New ModelData
             aIn.ReadFrom(strCommandLine)
             frmMain.DefInstance.SetModelData(aIn, strCommandLine)

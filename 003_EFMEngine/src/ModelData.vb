@@ -25,6 +25,7 @@ Partial Public Class ModelData
     Private mNextProjectTagID As Integer = 1
     Private mQZs As New List(Of QZData)
     Private mCriteria As New List(Of Criterion)
+    Private mPriors As New Dictionary(Of Criterion, Criterion)
     Private mComboRels As New List(Of ProjComboRel)
     Private mNextCritID As Integer = 1
     Private mNextTSID As Integer = 1
@@ -207,11 +208,31 @@ Partial Public Class ModelData
     ''' <summary>Adds the relationship at the end and returns its index.</summary>
     Public Function AddCriterion(ByVal crit As Criterion) As Integer
         mCriteria.Add(crit)
+        RenumberPriors()
         Return mCriteria.Count
     End Function
 
     Public Sub RemoveCriterion(ByVal crit As Criterion)
+        ' PriorCriterionNumber is a position: each relationship's prior is kept by reference while
+        ' Edit > Relationships > Reorder (remove all, add in the new order) or Delete moves the rest
+        For Each c As Criterion In mCriteria
+            With c.TimeSeriesSpec
+                If .PriorCriterionNumber > 0 AndAlso .PriorCriterionNumber <= mCriteria.Count Then
+                    mPriors(c) = mCriteria(.PriorCriterionNumber - 1)
+                ElseIf mPriors.ContainsKey(c) AndAlso mCriteria.Contains(mPriors(c)) Then
+                    mPriors.Remove(c)
+                End If
+            End With
+        Next
         mCriteria.Remove(crit)
+        RenumberPriors()
+    End Sub
+
+    ''' <summary>Points each remembered prior number at its relationship's place now, 0 while it is absent.</summary>
+    Private Sub RenumberPriors()
+        For Each c As Criterion In mCriteria
+            If mPriors.ContainsKey(c) Then c.TimeSeriesSpec.PriorCriterionNumber = mCriteria.IndexOf(mPriors(c)) + 1
+        Next
     End Sub
 
     ''' <summary>Hands out the next ID of a relationship or combo relationship.</summary>

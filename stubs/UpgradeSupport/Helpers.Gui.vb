@@ -117,6 +117,15 @@ Namespace Helpers.Gui
 
         Public Sub SetSelectionMode(ByVal listBox As ListBox, ByVal mode As SelectionMode)
             listBox.SelectionMode = mode
+            ' The upgraded multi-select lists are owner drawn: the helper paints their items
+            AddHandler listBox.DrawItem, AddressOf DrawItem
+        End Sub
+
+        Private Shared Sub DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+            Dim listBox As ListBox = CType(sender, ListBox)
+            e.DrawBackground()
+            If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, listBox.GetItemText(listBox.Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+            e.DrawFocusRectangle()
         End Sub
 
         Public Shared Sub SetSelectedIndex(ByVal listBox As ListBox, ByVal index As Integer)
