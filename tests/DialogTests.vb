@@ -49,10 +49,6 @@ Public Class DialogTests
     End Function
 
     ''' <summary>Answers the message box that the next call opens.</summary>
-    Private Sub AnswerMessageBox(ByVal result As DialogResult)
-        Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
-    End Sub
-
     <Fact>
     Public Sub AcceptingTheTermsReturnsToTheStart()
         OnUi(Sub()

@@ -53,10 +53,6 @@ Public Class FrmMainTests
         Return file
     End Function
 
-    Private Sub AnswerMessageBox(ByVal result As DialogResult)
-        Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
-    End Sub
-
     <Fact>
     Public Sub OpeningAProjectShowsItOnTheTabs()
         OnUi(Sub()

@@ -59,6 +59,11 @@ Public Module TestSupport
         t.Start()
     End Sub
 
+    ''' <summary>Answers the message box that the next call opens with the given result.</summary>
+    Public Sub AnswerMessageBox(ByVal result As DialogResult)
+        Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
+    End Sub
+
     ''' <summary>Pumps the message loop until the condition holds, for at most the given seconds.</summary>
     Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 60) As Boolean
         Dim until As Date = Now.AddSeconds(seconds)

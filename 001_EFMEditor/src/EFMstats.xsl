@@ -30,7 +30,6 @@
     <xsl:for-each select="TSrelationship | FQrelationship | FDrelationship">
       <h2><xsl:value-of select="@name"/></h2>
       <p><xsl:value-of select="description"/></p>
-      <p><xsl:value-of select="query"/></p>
       <table border="1">
         <tr><th>Flow regime</th><th>OK</th><th>Q</th><th>Z</th><th>% exceedance</th><th>Water year</th><th>Hypothesis</th><th>Delta factor</th><th>Delta %</th></tr>
         <xsl:for-each select="dataset">

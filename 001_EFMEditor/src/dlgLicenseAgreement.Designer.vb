@@ -70,7 +70,6 @@ Partial Class dlgLicenseAgreement
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "dlgLicenseAgreement"
-        Me.ShowInTaskbar = True
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.ResumeLayout(False)
         Me.PerformLayout()

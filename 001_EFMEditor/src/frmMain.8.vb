@@ -269,9 +269,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cbOptions_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs) Handles _cbOptions_0.KeyPress, _cbOptions_1.KeyPress, _cbOptions_2.KeyPress
-        Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         ' Enter ticks or unticks the box, like the space bar
-        If KeyAscii = 13 Then
+        If eventArgs.KeyChar = ChrW(13) Then
             CType(eventSender, CheckBox).Checked = Not CType(eventSender, CheckBox).Checked
             eventArgs.Handled = True
         End If
@@ -298,26 +297,16 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub txtTsWyRange_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs) Handles _txtTsWyRange_0.KeyPress, _txtTsWyRange_1.KeyPress
-        Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
-        If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> 8 Then
-            KeyAscii = 0
-        End If
-        If KeyAscii = 0 Then
-            eventArgs.Handled = True
-        End If
-        eventArgs.KeyChar = Convert.ToChar(KeyAscii)
+        ' Digits and Backspace only
+        eventArgs.Handled = (eventArgs.KeyChar < "0"c Or eventArgs.KeyChar > "9"c) And eventArgs.KeyChar <> ChrW(8)
     End Sub
 
     Private Sub txtTsWyRange_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles _txtTsWyRange_0.Validating, _txtTsWyRange_1.Validating
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim crntIndex As Integer = Array.IndexOf(txtTsWyRange, eventSender)
-
         ' A water year is a four-digit year; checked only while the range is wanted
-        If cbTimeSeriesSpec(1).CheckState = CheckState.Checked And txtTsWyRange(crntIndex).Text.Trim.Length <> 4 Then
+        If cbTimeSeriesSpec(1).Checked And CType(eventSender, TextBox).Text.Trim.Length <> 4 Then
             MessageBox.Show("Water year must be entered as a four-digit year.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Cancel = True
+            eventArgs.Cancel = True
         End If
-        eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cmdConfDescriptions_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdConfDescriptions.Click
@@ -758,7 +747,7 @@ Partial Public Class frmMain
 
     Private Sub DeleteTempFiles()
         For Each entry As DictionaryEntry In mcolFilesToDelete
-            If File.Exists(CStr(entry.Value)) Then File.Delete(CStr(entry.Value))
+            File.Delete(CStr(entry.Value))
         Next
         mcolFilesToDelete = Nothing
     End Sub
@@ -773,7 +762,7 @@ Partial Public Class frmMain
         mMRUFiles = New Collections.Specialized.OrderedDictionary
         For i As Integer = 1 To cMRUCount
             strFile = GetSetting(My.Application.Info.Title, cMRUSection, "File" & i, "")
-            If strFile.Length > 0 AndAlso Not mMRUFiles.Contains(strFile) Then mMRUFiles.Add(strFile, strFile)
+            If strFile.Length > 0 Then mMRUFiles.Add(strFile, strFile)
         Next i
     End Sub
 

@@ -366,7 +366,6 @@ Partial Class frmMain
 		'MainMenu1
 		'
 		Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuPlot, Me.mnuHelp})
-		Me.MainMenu1.Location = New System.Drawing.Point(0, 0)
 		Me.MainMenu1.Name = "MainMenu1"
 		Me.MainMenu1.Size = New System.Drawing.Size(729, 24)
 		Me.MainMenu1.TabIndex = 0

@@ -41,8 +41,8 @@ Partial Public Class Criterion
 
     ''' <summary>
     ''' The relationship's element of the output (TSrelationship, FQrelationship or
-    ''' FDrelationship): name, id, description, query and Options (TrackConfidence,
-    ''' TrackHypotheses, IndexesSelected, Confidence as a weight 0 to 1, Hypothesis).
+    ''' FDrelationship): name, id, description and Options (TrackConfidence, TrackHypotheses,
+    ''' IndexesSelected, Confidence as a weight 0 to 1).
     ''' </summary>
     Public ReadOnly Property OutputShellXML() As XmlElement
         Get
@@ -53,46 +53,15 @@ Partial Public Class Criterion
             elt.SetAttribute("id", CStr(ID))
             ' Empty texts are left out: saved with indentation they would read back as white space.
             If Description <> "" Then elt.AppendChild(doc.CreateElement("description")).InnerText = Description
-            elt.AppendChild(doc.CreateElement("query")).InnerText = QueryText()
             eltOptions = elt.AppendChild(doc.CreateElement("Options"))
             PutAtt(eltOptions, "TrackConfidence", Options(2))
             PutAtt(eltOptions, "TrackHypotheses", Options(1))
-            PutAtt(eltOptions, "WriteArrays", Options(0))
             eltOptions.AppendChild(doc.CreateElement("IndexesSelected"))
             If IndexesSelected <> "" Then eltOptions.LastChild.InnerText = IndexesSelected
             eltOptions.AppendChild(doc.CreateElement("Confidence")).InnerText = NumText(Confidence / 5)
-            eltOptions.AppendChild(doc.CreateElement("Hypothesis")).InnerText = New String() {"improve", "degrade", "not change"}(HypoTrackValue)
             Return elt
         End Get
     End Property
-
-    ''' <summary>The settings of the query in words, e.g. "Season 08/15 to 10/15; 7-day means, select the minimum".</summary>
-    Private Function QueryText() As String
-        Dim parts As New List(Of String)
-        With TimeSeriesSpec
-            If SeasonalLimitWanted Then parts.Add("Season " & SeasonLimit(1) & " to " & SeasonLimit(2))
-            If DurationApplies() Then parts.Add(Duration & "-day " & StatName(DurationStatistic, DurationUserPct(0)) & " values, select the " & StatName(DurationValueStatistic, DurationUserPct(1)))
-            If StatisticalQueryWanted(2) Then parts.Add(New String() {"Rising", "Falling", "Absolute"}(RateCalcType) & " rate of change of " & If(RateParam = 0, "stage", "flow") & " over " & RateOfChangeDays & " days (limit " & NumText(RateOfChangeValue) & ")")
-            If .mblnLookup Then
-                parts.Add("% exceedance of " & NumText(.LookupFlow) & " by " & If(.AnalysisType = 1, "flow duration", "flow frequency"))
-            ElseIf .mblnExceedance Then
-                parts.Add(If(.ExceedancePct = -50, "mean", NumText(.ExceedancePct) & "% exceedance") & " by " & If(.AnalysisType = 1, "flow duration", "flow frequency"))
-            End If
-            Select Case .SpecType
-                Case TimeSeriesSpec.enuTsSpecType.WaterYearRange : parts.Add("water years " & .WaterYearFrom & " to " & .WaterYearTo)
-                Case TimeSeriesSpec.enuTsSpecType.IndividualWaterYear : parts.Add("water year " & .WaterYear)
-                Case TimeSeriesSpec.enuTsSpecType.UseQofAnotherCriterion : parts.Add("water year of relationship #" & .PriorCriterionNumber)
-                Case Else : parts.Add("all water years")
-            End Select
-        End With
-        Return String.Join("; ", parts)
-    End Function
-
-    Private Shared Function StatName(ByVal kind As Integer, ByVal userPct As Single) As String
-        If kind = 3 Then Return NumText(userPct) & "% exceeded"
-        If kind < 0 Or kind > 4 Then kind = 4
-        Return New String() {"minimum", "median", "maximum", "", "mean"}(kind)
-    End Function
 
     ''' <summary>
     ''' The duration statistics apply where the Relationships tab enables them: not with an
@@ -234,12 +203,13 @@ Partial Public Class Criterion
 
             MakeSummary(source, byYear)
             If source.mDumpOpen Then
-                source.DumpSeries("flow", source.mFirstDay, source.mFlow, source.mFlowUnits)
-                If source.mStage IsNot Nothing Then source.DumpSeries("stage", source.mFirstDay, source.mStage, source.mStageUnits)
-                If StatisticalQueryWanted(2) Then source.DumpSeries("rate", source.mFirstDay, analysed, If(RateParam = 0, source.mStageUnits, source.mFlowUnits))
-                If DurationApplies() Then source.DumpSeries("duration", source.mFirstDay, durations, "")
-                source.DumpSeries("season", source.mFirstDay, inSeason, "")
-                source.XMLDump.AppendChild(source.XMLDump.OwnerDocument.ImportNode(Evaluate.AsXML, True))
+                Dim dump As XmlElement = source.XMLDump
+                QZData.AppendSeries(dump, "flow", source.mFirstDay, source.mFlow, source.mFlowUnits)
+                If source.mStage IsNot Nothing Then QZData.AppendSeries(dump, "stage", source.mFirstDay, source.mStage, source.mStageUnits)
+                If StatisticalQueryWanted(2) Then QZData.AppendSeries(dump, "rate", source.mFirstDay, analysed, If(RateParam = 0, source.mStageUnits, source.mFlowUnits))
+                If DurationApplies() Then QZData.AppendSeries(dump, "duration", source.mFirstDay, durations, "")
+                QZData.AppendSeries(dump, "season", source.mFirstDay, inSeason, "")
+                dump.AppendChild(dump.OwnerDocument.ImportNode(Evaluate.AsXML, True))
             End If
         Finally
             ' A prior relationship's water year serves one evaluation only.
@@ -389,8 +359,8 @@ Partial Public Class Criterion
 
     ''' <summary>The ranked values with their plotting positions, into the open arrays.</summary>
     Private Sub DumpSample(ByVal source As QZData, ByVal descending As List(Of DayValue), ByVal a As Double, ByVal fd As Boolean)
-        Dim elt As XmlElement = source.DumpElement("sample")
-        If elt Is Nothing Then Exit Sub
+        If Not source.mDumpOpen Then Exit Sub
+        Dim elt As XmlElement = source.XMLDump.AppendChild(source.XMLDump.OwnerDocument.CreateElement("sample"))
         elt.SetAttribute("type", If(fd, "flow duration", "flow frequency"))
         elt.SetAttribute("method", source.PPMethodName(fd))
         elt.SetAttribute("constant", NumText(a))
@@ -433,7 +403,7 @@ Partial Public Class Criterion
     Public Function EcoHealthResult(ByVal targetValue As Single, ByVal referenceValue As Single, ByVal target As QZData, ByRef pctResult As Single, ByVal isLookup As Boolean) As enuEcoHealthDelta
         Dim factor As Integer = EcoFactor(targetValue, referenceValue)
         pctResult = PercentChange(targetValue, referenceValue, isLookup)
-        target.mEcoValue = factor * pctResult
+        target.EcoValue = factor * pctResult
         Return CType(factor, enuEcoHealthDelta)
     End Function
 
@@ -453,17 +423,14 @@ Partial Public Class Criterion
 
     ''' <summary>
     ''' The eco value of each day along the arrays: the signed percent change of the regime's
-    ''' in-season value against the reference's on the same day, as series "ecovalue" of the arrays
-    ''' and in WorkingFolder\Arrays\arrays.dss.
+    ''' in-season value against the reference's on the same day, stored as series "ecovalue" in
+    ''' WorkingFolder\Arrays\arrays.dss. A regime without arrays (no result) has none.
     ''' </summary>
     Public Sub ComputeTSEcoValue(ByVal eltArrayDump As XmlElement, ByVal eltRefOutput As XmlElement, ByVal qzData As QZData, ByVal model As ModelData)
         If eltArrayDump Is Nothing Or eltRefOutput Is Nothing Then Exit Sub
-        Dim eltSeries As XmlElement = eltArrayDump.SelectSingleNode("series[@name='season']")
-        Dim eltRefSeries As XmlElement = eltRefOutput.SelectSingleNode("series[@name='season']")
-        If eltSeries Is Nothing Or eltRefSeries Is Nothing Then Exit Sub
         Dim first, refFirst As Integer
-        Dim values() As Single = QZData.SeriesOf(eltSeries, first)
-        Dim refValues() As Single = QZData.SeriesOf(eltRefSeries, refFirst)
+        Dim values() As Single = QZData.SeriesOf(eltArrayDump.SelectSingleNode("series[@name='season']"), first)
+        Dim refValues() As Single = QZData.SeriesOf(eltRefOutput.SelectSingleNode("series[@name='season']"), refFirst)
         Dim eco() As Single = NewSeries(values.Length)
         For i As Integer = 0 To values.Length - 1
             Dim j As Integer = first + i - refFirst
@@ -471,13 +438,9 @@ Partial Public Class Criterion
                 eco(i) = EcoFactor(values(i), refValues(j)) * PercentChange(values(i), refValues(j), False)
             End If
         Next
-        Dim eltEco As XmlElement = eltArrayDump.SelectSingleNode("series[@name='ecovalue']")
-        If eltEco Is Nothing Then eltEco = eltArrayDump.AppendChild(eltArrayDump.OwnerDocument.CreateElement("series"))
-        QZData.WriteSeries(eltEco, "ecovalue", first, eco, "%")
         Dim dump As XmlElement = eltArrayDump.CloneNode(False)
         dump.SetAttribute("analysis", AnalysisCode)
-        dump.AppendChild(eltEco.CloneNode(True))
-        Directory.CreateDirectory(Path.Combine(model.WorkingFolder, "Arrays"))
+        QZData.AppendSeries(dump, "ecovalue", first, eco, "%")
         QZData.StoreArraysRTS(Path.Combine(model.WorkingFolder, "Arrays", "arrays.dss"), dump)
     End Sub
 

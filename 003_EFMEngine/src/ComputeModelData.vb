@@ -27,15 +27,16 @@ Partial Public Class ModelData
         Return doc
     End Function
 
-    ' The program's own stylesheet unless the output is on a network drive or the program has none;
-    ' then the copy beside the output.
+    ' A new document with root elementName that names styleSheet ("" none): the program's own copy
+    ' unless the output is on a network drive or the program has none, then the copy beside the output.
     Private Function NewOutputDocument(ByVal elementName As String, ByVal styleSheet As String, ByVal networkDrive As Boolean) As XmlDocument
         Dim doc As New XmlDocument
-        Dim href As String = styleSheet
         Dim programStylesheet As String = Path.Combine(Application.StartupPath, styleSheet)
-        If Not networkDrive AndAlso File.Exists(programStylesheet) Then href = New Uri(programStylesheet).AbsoluteUri
         doc.AppendChild(doc.CreateXmlDeclaration("1.0", "utf-8", Nothing))
-        doc.AppendChild(doc.CreateProcessingInstruction("xml-stylesheet", "type=""text/xsl"" href=""" & href & """"))
+        If styleSheet <> "" Then
+            If Not networkDrive AndAlso File.Exists(programStylesheet) Then styleSheet = New Uri(programStylesheet).AbsoluteUri
+            doc.AppendChild(doc.CreateProcessingInstruction("xml-stylesheet", "type=""text/xsl"" href=""" & styleSheet & """"))
+        End If
         doc.AppendChild(doc.CreateElement(elementName))
         Return doc
     End Function

@@ -29,7 +29,8 @@ Partial Public Class QZData
     Friend mPPConstFF As Double
     Friend mPPConstFD As Double
 
-    Friend mEcoValue As Single = Missing
+    ''' <summary>The eco value (signed percent change) of the last eco-health comparison of this regime.</summary>
+    Public EcoValue As Single = Missing
     ' The arrays of the relationship being evaluated (StartArrayDump to CloseArrayDump).
     Private mDump As XmlElement
     Friend mDumpOpen As Boolean
@@ -53,15 +54,15 @@ Partial Public Class QZData
         mFlow = Nothing
         mStage = Nothing
         If Not IsDate(starting) OrElse Not IsDate(ending) OrElse CDate(ending) < CDate(starting) Then
-            Throw New InvalidDataException("Flow regime """ & mTSIdentifier & """ has no period of record (starting and ending dates).")
+            Throw New InvalidDataException("Flow regime """ & TSIdentifier & """ has no period of record (starting and ending dates).")
         End If
         If Not File.Exists(fileName) Then
-            Throw New FileNotFoundException("The record file " & fileName & " of flow regime """ & mTSIdentifier & """ does not exist.", fileName)
+            Throw New FileNotFoundException("The record file " & fileName & " of flow regime """ & TSIdentifier & """ does not exist.", fileName)
         End If
         mFirstDay = GetDays(CDate(starting))
         mFlow = ReadSeries(fileName, "Flow", "FLOW", GetDays(CDate(ending)) - mFirstDay + 1, mFlowUnits)
         ' Without flow the regime has no result; Evaluate raises this message for each relationship.
-        mNoDataMessage = "Flow regime """ & mTSIdentifier & """ has no flow data in " & fileName & " (" & SeriesPathname("Flow", "FLOW") & ")."
+        mNoDataMessage = "Flow regime """ & TSIdentifier & """ has no flow data in " & fileName & " (" & SeriesPathname("Flow", "FLOW") & ")."
         If mFlow Is Nothing Then Exit Sub
         If mDSSInfo.GetAttribute("RatingCurve").ToLower <> "true" Then
             mStage = ReadSeries(fileName, "Stage", "STAGE", mFlow.Length, mStageUnits)
@@ -92,7 +93,7 @@ Partial Public Class QZData
 
         factor = UnitFactor(units, kind = "Flow")
         For i As Integer = 0 To count - 1
-            If values(i) <> Missing AndAlso CheckMissing AndAlso MissingDataIdentifiers IsNot Nothing Then
+            If values(i) <> Missing AndAlso CheckMissing Then
                 For Each identifier As Object In MissingDataIdentifiers.Values
                     If CDbl(identifier) = values(i) Then values(i) = Missing
                 Next
@@ -141,7 +142,7 @@ Partial Public Class QZData
                 dss.ZRPD(pathname, nord, ncurve, ihoriz, c1unit, c1type, c2unit, c2type, values, labels, 0, status)
                 dss.ZCLOSE()
             End Using
-            If status <> 0 OrElse nord = 0 Then Throw New InvalidDataException("Flow regime """ & mTSIdentifier & """ has no rating curve " & pathname & " in " & fileName & ".")
+            If status <> 0 OrElse nord = 0 Then Throw New InvalidDataException("Flow regime """ & TSIdentifier & """ has no rating curve " & pathname & " in " & fileName & ".")
             Dim qFactor As Double = UnitFactor(c1unit, True)
             Dim zFactor As Double = UnitFactor(c2unit, False)
             mStageUnits = c2unit
@@ -190,7 +191,7 @@ Partial Public Class QZData
     Public Function NewOutputTSElt(ByVal isReference As Boolean) As XmlElement
         Dim elt As XmlElement = New XmlDocument().CreateElement("dataset")
         elt.SetAttribute("id", CStr(mID))
-        elt.SetAttribute("name", mTSIdentifier)
+        elt.SetAttribute("name", TSIdentifier)
         elt.SetAttribute("reference", If(isReference, "-1", "0"))
         elt.SetAttribute("file", mTimeSeriesRecordFile)
         elt.SetAttribute("starting", mDSSInfo.GetAttribute("starting"))
@@ -230,13 +231,6 @@ Partial Public Class QZData
         Return If(flowDuration, mPPMethodFD, mPPMethodFF).ToString
     End Function
 
-    ''' <summary>The eco value (signed percent change) of the last eco-health comparison of this regime.</summary>
-    Public ReadOnly Property EcoValue() As Single
-        Get
-            Return mEcoValue
-        End Get
-    End Property
-
     ''' <summary>
     ''' Starts the computation arrays of a relationship for this regime: Evaluate fills them, and
     ''' XMLDump gives them (element arrays with series, sample and result children).
@@ -247,8 +241,8 @@ Partial Public Class QZData
         mDump = doc.AppendChild(doc.CreateElement("arrays"))
         mDump.SetAttribute("project", ProjectName)
         mDump.SetAttribute("relationship", criterionName)
-        mDump.SetAttribute("dataset", mTSIdentifier)
-        mDump.SetAttribute("reference", If(mIsReference, "-1", "0"))
+        mDump.SetAttribute("dataset", TSIdentifier)
+        mDump.SetAttribute("reference", If(IsReference, "-1", "0"))
         mDump.SetAttribute("background", If(networkDrive, Path.GetFileName("" & backgroundImageFile), "" & backgroundImageFile))
         mDumpOpen = True
     End Sub
@@ -259,31 +253,19 @@ Partial Public Class QZData
         End Get
     End Property
 
-    ''' <summary>Adds a daily series (values from day number firstDay) to the open arrays.</summary>
-    Friend Sub DumpSeries(ByVal name As String, ByVal firstDay As Integer, ByVal values() As Single, ByVal units As String)
-        If Not mDumpOpen Then Exit Sub
-        Dim elt As XmlElement = mDump.SelectSingleNode("series[@name='" & name & "']")
-        If elt Is Nothing Then elt = mDump.AppendChild(mDump.OwnerDocument.CreateElement("series"))
-        WriteSeries(elt, name, firstDay, values, units)
-    End Sub
-
-    Friend Shared Sub WriteSeries(ByVal elt As XmlElement, ByVal name As String, ByVal firstDay As Integer, ByVal values() As Single, ByVal units As String)
+    ''' <summary>Appends a daily series (values from day number firstDay) to an arrays element.</summary>
+    Friend Shared Sub AppendSeries(ByVal arrays As XmlElement, ByVal name As String, ByVal firstDay As Integer, ByVal values() As Single, ByVal units As String)
+        Dim elt As XmlElement = arrays.AppendChild(arrays.OwnerDocument.CreateElement("series"))
         elt.SetAttribute("name", name)
         elt.SetAttribute("start", GetDate(firstDay).ToString("yyyy-MM-dd", CultureInfo.InvariantCulture))
         elt.SetAttribute("units", units)
         elt.InnerText = String.Join(" ", values.Select(Function(v) v.ToString("R", CultureInfo.InvariantCulture)))
     End Sub
 
-    ''' <summary>A series written by WriteSeries: its first day number and values.</summary>
+    ''' <summary>A series written by AppendSeries: its first day number and values.</summary>
     Friend Shared Function SeriesOf(ByVal elt As XmlElement, ByRef firstDay As Integer) As Single()
         firstDay = GetDays(Date.ParseExact(elt.GetAttribute("start"), "yyyy-MM-dd", CultureInfo.InvariantCulture))
         Return elt.InnerText.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) Single.Parse(s, CultureInfo.InvariantCulture)).ToArray
-    End Function
-
-    ''' <summary>Adds a child element to the open arrays (Nothing when no arrays are open).</summary>
-    Friend Function DumpElement(ByVal name As String) As XmlElement
-        If Not mDumpOpen Then Return Nothing
-        Return mDump.AppendChild(mDump.OwnerDocument.CreateElement(name))
     End Function
 
     ''' <summary>
@@ -294,7 +276,6 @@ Partial Public Class QZData
     Public Sub CloseArrayDump(ByVal workingFolder As String, ByVal analysisCode As String, ByVal format As enuArraysFormat, ByVal outputDssFile As String)
         Dim folder As String = Path.Combine(workingFolder, "Arrays")
         mDumpOpen = False
-        If mDump Is Nothing Then Exit Sub
         mDump.SetAttribute("analysis", analysisCode)
         Directory.CreateDirectory(folder)
         If format <> enuArraysFormat.formatRTS Then WriteArrayFiles(workingFolder, mDump.GetAttribute("relationship"))
@@ -306,14 +287,12 @@ Partial Public Class QZData
 
     ''' <summary>Rewrites the XML and text arrays once the eco value is known.</summary>
     Public Sub PostArrayDump(ByVal workingFolder As String, ByVal criterionName As String)
-        If mDump Is Nothing Then Exit Sub
-        Dim eltResult As XmlElement = mDump.SelectSingleNode("result")
-        If eltResult IsNot Nothing Then eltResult.SetAttribute("ecovalue", CStr(mEcoValue))
+        mDump("result").SetAttribute("ecovalue", CStr(EcoValue))
         WriteArrayFiles(workingFolder, criterionName)
     End Sub
 
     Private Sub WriteArrayFiles(ByVal workingFolder As String, ByVal criterionName As String)
-        Dim baseName As String = Path.Combine(workingFolder, "Arrays", SafeName(criterionName & "_" & mTSIdentifier))
+        Dim baseName As String = Path.Combine(workingFolder, "Arrays", SafeName(criterionName & "_" & TSIdentifier))
         Dim text As New Text.StringBuilder
         Dim series As New List(Of Single())
         Dim firsts As New List(Of Integer)
@@ -324,8 +303,8 @@ Partial Public Class QZData
 
         text.AppendLine("Project" & vbTab & ProjectName)
         text.AppendLine("Relationship" & vbTab & criterionName)
-        text.AppendLine("Flow regime" & vbTab & mTSIdentifier)
-        For Each att As XmlAttribute In mDump.SelectSingleNode("result").Attributes
+        text.AppendLine("Flow regime" & vbTab & TSIdentifier)
+        For Each att As XmlAttribute In mDump("result").Attributes
             text.AppendLine(att.Name & vbTab & att.Value)
         Next
         text.Append("Date")

@@ -157,48 +157,37 @@ Partial Public Class Criterion
 
     Friend Sub ReadXML(ByVal elt As XmlElement)
         Dim child As XmlElement
-        Initialize()
         ID = CInt(Val(elt.GetAttribute("ID")))
         CriterionName = elt.GetAttribute("name")
-        Description = InnerTextOf(elt, "Description")
-        child = elt.SelectSingleNode("Season")
-        If child IsNot Nothing Then
-            SeasonalLimitWanted = GetBool(child, "wanted")
-            SeasonLimit(1) = child.GetAttribute("from")
-            SeasonLimit(2) = child.GetAttribute("to")
-        End If
-        child = elt.SelectSingleNode("Duration")
-        If child IsNot Nothing Then
-            StatisticalQueryWanted(1) = GetBool(child, "wanted")
-            Duration = CInt(Val(child.GetAttribute("days")))
-            DurationStatistic = CInt(Val(child.GetAttribute("statistic")))
-            DurationValueStatistic = CInt(Val(child.GetAttribute("valuestatistic")))
-            DurationUserPct(0) = CSng(Val(child.GetAttribute("userpct")))
-            DurationUserPct(1) = CSng(Val(child.GetAttribute("valueuserpct")))
-            DurationType = CInt(Val(child.GetAttribute("type")))
-        End If
-        child = elt.SelectSingleNode("RateOfChange")
-        If child IsNot Nothing Then
-            StatisticalQueryWanted(2) = GetBool(child, "wanted")
-            RateParam = CInt(Val(child.GetAttribute("param")))
-            RateOfChangeValue = CSng(Val(child.GetAttribute("value")))
-            RateOfChangeDays = CInt(Val(child.GetAttribute("days")))
-            RateCalcType = CInt(Val(child.GetAttribute("calctype")))
-        End If
-        child = elt.SelectSingleNode("TimeSeriesSpec")
-        If child IsNot Nothing Then mTimeSeriesSpec.ReadXML(child)
-        child = elt.SelectSingleNode("Options")
-        If child IsNot Nothing Then
-            Options(0) = GetBool(child, "WriteArrays")
-            Options(1) = GetBool(child, "TrackHypotheses")
-            Options(2) = GetBool(child, "TrackConfidence")
-            HypoTrackValue = CInt(Val(child.GetAttribute("HypoTrackValue")))
-            IndexesSelected = InnerTextOf(child, "IndexesSelected")
-            Confidence = CInt(Val(InnerTextOf(child, "Confidence")))
-            If child.SelectSingleNode("HypoCurve") IsNot Nothing Then HypoCurve = HypoCurve.OwnerDocument.ImportNode(child.SelectSingleNode("HypoCurve"), True)
-        End If
-        child = elt.SelectSingleNode("GeoQueryTags")
-        If child IsNot Nothing Then mGeoQueryTags.ReadXML(child)
+        Description = elt("Description").InnerText
+        child = elt("Season")
+        SeasonalLimitWanted = GetBool(child, "wanted")
+        SeasonLimit(1) = child.GetAttribute("from")
+        SeasonLimit(2) = child.GetAttribute("to")
+        child = elt("Duration")
+        StatisticalQueryWanted(1) = GetBool(child, "wanted")
+        Duration = CInt(Val(child.GetAttribute("days")))
+        DurationStatistic = CInt(Val(child.GetAttribute("statistic")))
+        DurationValueStatistic = CInt(Val(child.GetAttribute("valuestatistic")))
+        DurationUserPct(0) = CSng(Val(child.GetAttribute("userpct")))
+        DurationUserPct(1) = CSng(Val(child.GetAttribute("valueuserpct")))
+        DurationType = CInt(Val(child.GetAttribute("type")))
+        child = elt("RateOfChange")
+        StatisticalQueryWanted(2) = GetBool(child, "wanted")
+        RateParam = CInt(Val(child.GetAttribute("param")))
+        RateOfChangeValue = CSng(Val(child.GetAttribute("value")))
+        RateOfChangeDays = CInt(Val(child.GetAttribute("days")))
+        RateCalcType = CInt(Val(child.GetAttribute("calctype")))
+        mTimeSeriesSpec.ReadXML(elt("TimeSeriesSpec"))
+        child = elt("Options")
+        Options(0) = GetBool(child, "WriteArrays")
+        Options(1) = GetBool(child, "TrackHypotheses")
+        Options(2) = GetBool(child, "TrackConfidence")
+        HypoTrackValue = CInt(Val(child.GetAttribute("HypoTrackValue")))
+        IndexesSelected = child("IndexesSelected").InnerText
+        Confidence = CInt(Val(child("Confidence").InnerText))
+        HypoCurve = HypoCurve.OwnerDocument.ImportNode(child("HypoCurve"), True)
+        mGeoQueryTags.ReadXML(elt("GeoQueryTags"))
     End Sub
 
 End Class

@@ -92,7 +92,6 @@ Public Class GeoQueryTags
     End Function
 
     Friend Sub ReadXML(ByVal elt As XmlElement)
-        mTags.Clear()
         For Each eltTag As XmlElement In elt.SelectNodes("GeoQueryTag")
             Dim tag As New GeoQueryTag
             tag.ID = CInt(Val(eltTag.GetAttribute("ID")))

@@ -112,11 +112,11 @@ Partial Public Class ModelData
     ''' <summary>The regime's name; setting it for index Count + 1 adds a new regime.</summary>
     Public Property TimeSeriesIdentifier(ByVal index As Integer) As String
         Get
-            Return mQZs(index - 1).mTSIdentifier
+            Return mQZs(index - 1).TSIdentifier
         End Get
         Set(ByVal value As String)
             If index = mQZs.Count + 1 Then mQZs.Add(New QZData)
-            mQZs(index - 1).mTSIdentifier = value
+            mQZs(index - 1).TSIdentifier = value
         End Set
     End Property
 
@@ -131,10 +131,10 @@ Partial Public Class ModelData
 
     Public Property TimeSeriesRecordActive(ByVal index As Integer) As Boolean
         Get
-            Return mQZs(index - 1).mActive
+            Return mQZs(index - 1).Active
         End Get
         Set(ByVal value As Boolean)
-            mQZs(index - 1).mActive = value
+            mQZs(index - 1).Active = value
         End Set
     End Property
 
@@ -150,11 +150,11 @@ Partial Public Class ModelData
     ''' <summary>The reference regime's index, 0 for none.</summary>
     Public Property ReferenceTimeSeriesRecord() As Integer
         Get
-            Return mQZs.FindIndex(Function(qz) qz.mIsReference) + 1
+            Return mQZs.FindIndex(Function(qz) qz.IsReference) + 1
         End Get
         Set(ByVal value As Integer)
             For i As Integer = 1 To mQZs.Count
-                mQZs(i - 1).mIsReference = (i = value)
+                mQZs(i - 1).IsReference = (i = value)
             Next
         End Set
     End Property
@@ -183,11 +183,7 @@ Partial Public Class ModelData
     ''' <summary>The relationship names in order: position i - 1 (and Value) holds relationship i's name.</summary>
     Public ReadOnly Property CriterionNames() As OrderedDictionary
         Get
-            Dim names As New OrderedDictionary
-            For i As Integer = 1 To mCriteria.Count
-                names.Add(i, mCriteria(i - 1).CriterionName)
-            Next
-            Return names
+            Return Numbered(mCriteria.ConvertAll(Function(c) c.CriterionName))
         End Get
     End Property
 
@@ -247,15 +243,7 @@ Partial Public Class ModelData
     ''' ItemData is the index that CriterionByIndex takes.
     ''' </summary>
     Public Sub PopulateCombobox(ByVal cbo As ComboBox, Optional ByVal excludeCriterion As Criterion = Nothing)
-        Dim itemData As New List(Of Integer)
-        cbo.Items.Clear()
-        For i As Integer = 1 To mCriteria.Count
-            If mCriteria(i - 1) IsNot excludeCriterion Then
-                cbo.Items.Add(mCriteria(i - 1).CriterionName)
-                itemData.Add(i)
-            End If
-        Next
-        Helpers.Gui.ListControlHelper.SetItemData(cbo, itemData.ToArray)
+        Fill(cbo, CriterionNames, mCriteria.IndexOf(excludeCriterion) + 1)
     End Sub
 
 #End Region
@@ -270,11 +258,7 @@ Partial Public Class ModelData
 
     Public ReadOnly Property ComboRelNames() As OrderedDictionary
         Get
-            Dim names As New OrderedDictionary
-            For i As Integer = 1 To mComboRels.Count
-                names.Add(i, mComboRels(i - 1).Name)
-            Next
-            Return names
+            Return Numbered(mComboRels.ConvertAll(Function(c) c.Name))
         End Get
     End Property
 
@@ -315,11 +299,26 @@ Partial Public Class ModelData
 
     ''' <summary>Fills cbo with the combo relationship names; ItemData is the index that ComboRelByIndex takes.</summary>
     Public Sub PopulateProjComboRelbox(ByVal cbo As ComboBox, Optional ByVal x As Object = Nothing)
+        Fill(cbo, ComboRelNames, 0)
+    End Sub
+
+    ' The names numbered 1, 2, ... in order.
+    Private Shared Function Numbered(ByVal names As List(Of String)) As OrderedDictionary
+        Numbered = New OrderedDictionary
+        For i As Integer = 1 To names.Count
+            Numbered.Add(i, names(i - 1))
+        Next
+    End Function
+
+    ' Fills cbo with the numbered names but the one numbered skip; each entry's ItemData is its number.
+    Private Shared Sub Fill(ByVal cbo As ComboBox, ByVal names As OrderedDictionary, ByVal skip As Integer)
         Dim itemData As New List(Of Integer)
         cbo.Items.Clear()
-        For i As Integer = 1 To mComboRels.Count
-            cbo.Items.Add(mComboRels(i - 1).Name)
-            itemData.Add(i)
+        For Each entry As DictionaryEntry In names
+            If entry.Key <> skip Then
+                cbo.Items.Add(entry.Value)
+                itemData.Add(entry.Key)
+            End If
         Next
         Helpers.Gui.ListControlHelper.SetItemData(cbo, itemData.ToArray)
     End Sub
@@ -346,9 +345,9 @@ Partial Public Class ModelData
         ' The working folder is the project file's folder (as frmMain.SetModelData also sets it).
         WorkingFolder = Path.GetDirectoryName(pathName)
         For i As Integer = 0 To 3
-            mInfo(i) = InnerTextOf(root, "Info/" & InfoNames(i))
+            mInfo(i) = root("Info")(InfoNames(i)).InnerText
         Next
-        settings = root.SelectSingleNode("Settings")
+        settings = root("Settings")
         UseSI = GetBool(settings, "UseSI")
         CheckMissing = GetBool(settings, "CheckMissing")
         PlottingPositionMethodFF = CInt(Val(settings.GetAttribute("PlottingPositionMethodFF")))
@@ -357,37 +356,32 @@ Partial Public Class ModelData
         mNextCritID = CInt(Val(settings.GetAttribute("NextCritID")))
         mNextTSID = CInt(Val(settings.GetAttribute("NextTSID")))
         mNextProjectTagID = CInt(Val(settings.GetAttribute("NextProjectTagID")))
-        MissingDataIdentifiers.Clear()
         For Each elt As XmlElement In root.SelectNodes("MissingDataIdentifiers/value")
             MissingDataIdentifiers.Add(Val(elt.InnerText), Val(elt.InnerText))
         Next
-        If root.SelectSingleNode("ConfTrackDesc") IsNot Nothing Then mConfTrackDesc = mConfTrackDesc.OwnerDocument.ImportNode(root.SelectSingleNode("ConfTrackDesc"), True)
-        mProjectTags.Clear()
+        mConfTrackDesc = mConfTrackDesc.OwnerDocument.ImportNode(root("ConfTrackDesc"), True)
         For Each elt As XmlElement In root.SelectNodes("ProjectTags/ProjectTag")
             Dim tag As New ProjectTag
             tag.ID = CInt(Val(elt.GetAttribute("ID")))
             tag.Name = elt.GetAttribute("name")
             mProjectTags.Add(Guid.NewGuid.ToString, tag)
         Next
-        mQZs.Clear()
         For Each elt As XmlElement In root.SelectNodes("FileLocations")
             Dim qz As New QZData
             qz.ReadSpecsFrom(elt)
             mQZs.Add(qz)
         Next
-        mCriteria.Clear()
         For Each elt As XmlElement In root.SelectNodes("Criteria/Criterion")
             Dim crit As New Criterion
             crit.ReadXML(elt)
             mCriteria.Add(crit)
         Next
-        mComboRels.Clear()
         For Each elt As XmlElement In root.SelectNodes("ComboRelationships/ComboRelationship")
             Dim rel As New ProjComboRel
             rel.ReadXML(elt)
             mComboRels.Add(rel)
         Next
-        If root.SelectSingleNode("GeoEFM") IsNot Nothing Then mGeoEFM.GeoEFMNode = New XmlDocument().ImportNode(root.SelectSingleNode("GeoEFM"), True)
+        mGeoEFM.GeoEFMNode = New XmlDocument().ImportNode(root("GeoEFM"), True)
     End Sub
 
     Public Sub WriteTo(ByVal pathName As String)
@@ -400,23 +394,13 @@ Partial Public Class ModelData
     End Function
 
     ''' <summary>
-    ''' The project as the root element (EFMModel) of a new document. With includeStylesheet the
-    ''' document names report.xsl as its stylesheet: the program's own unless the report is on a
-    ''' network drive or the program has none, then the copy beside the report.
+    ''' The project as the root element (EFMModel) of a new document, which names report.xsl as
+    ''' its stylesheet with includeStylesheet.
     ''' </summary>
     Public Function AsXML(ByVal includeStylesheet As Boolean, ByVal networkDrive As Boolean) As XmlElement
-        Dim doc As New XmlDocument
-        Dim root As XmlElement
+        Dim root As XmlElement = NewOutputDocument("EFMModel", If(includeStylesheet, "report.xsl", ""), networkDrive).DocumentElement
+        Dim doc As XmlDocument = root.OwnerDocument
         Dim elt As XmlElement
-        Dim href As String = "report.xsl"
-        Dim programStylesheet As String = Path.Combine(Application.StartupPath, "report.xsl")
-
-        doc.AppendChild(doc.CreateXmlDeclaration("1.0", "utf-8", Nothing))
-        If includeStylesheet Then
-            If Not networkDrive AndAlso File.Exists(programStylesheet) Then href = New Uri(programStylesheet).AbsoluteUri
-            doc.AppendChild(doc.CreateProcessingInstruction("xml-stylesheet", "type=""text/xsl"" href=""" & href & """"))
-        End If
-        root = doc.AppendChild(doc.CreateElement("EFMModel"))
         elt = root.AppendChild(doc.CreateElement("Info"))
         For i As Integer = 0 To 3
             elt.AppendChild(doc.CreateElement(InfoNames(i))).InnerText = Info(i)

@@ -21,11 +21,4 @@ Friend Module ModelXml
         Return elt.GetAttribute(name).ToLower = "true"
     End Function
 
-    ''' <summary>The text of the named child element, "" when there is none.</summary>
-    Friend Function InnerTextOf(ByVal elt As XmlElement, ByVal childName As String) As String
-        Dim child As XmlNode = elt.SelectSingleNode(childName)
-        If child Is Nothing Then Return ""
-        Return child.InnerText
-    End Function
-
 End Module

@@ -58,7 +58,6 @@ Public Class ProjComboRel
         ID = CInt(Val(elt.GetAttribute("ID")))
         Name = elt.GetAttribute("name")
         PrimaryLayer = elt.GetAttribute("PrimaryLayer")
-        ConnectedLayerCount = 0
         For Each row As XmlElement In elt.SelectNodes("Layer")
             Action(ConnectedLayerCount) = row.GetAttribute("Action")
             ConnectedLayer(ConnectedLayerCount) = row.GetAttribute("ConnectedLayer")

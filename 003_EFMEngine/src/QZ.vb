@@ -5,50 +5,26 @@ Imports System.Xml
 ''' % exceedance (Freq) and its water year (WY). -901 marks a value that has no result.
 ''' </summary>
 Public Class QZ
-    Private mQ As Single = -901
-    Private mZ As Single = -901
-    Private mFreq As Single = -901
-    Private mWY As Integer = -901
+    Public ReadOnly Q As Single
+    Public ReadOnly Z As Single
+    Public ReadOnly Freq As Single
+    Public ReadOnly WY As Integer
 
     Friend Sub New(ByVal q As Single, ByVal z As Single, ByVal freq As Single, ByVal wy As Integer)
-        mQ = q
-        mZ = z
-        mFreq = freq
-        mWY = wy
+        Me.Q = q
+        Me.Z = z
+        Me.Freq = freq
+        Me.WY = wy
     End Sub
-
-    Public ReadOnly Property Q() As Single
-        Get
-            Return mQ
-        End Get
-    End Property
-
-    Public ReadOnly Property Z() As Single
-        Get
-            Return mZ
-        End Get
-    End Property
-
-    Public ReadOnly Property Freq() As Single
-        Get
-            Return mFreq
-        End Get
-    End Property
-
-    Public ReadOnly Property WY() As Integer
-        Get
-            Return mWY
-        End Get
-    End Property
 
     ''' <summary>A result element of its own document: result with the attributes Q, Z, Freq and WY.</summary>
     Public ReadOnly Property AsXML() As XmlElement
         Get
             Dim elt As XmlElement = New XmlDocument().CreateElement("result")
-            elt.SetAttribute("Q", NumText(mQ))
-            elt.SetAttribute("Z", NumText(mZ))
-            elt.SetAttribute("Freq", NumText(mFreq))
-            elt.SetAttribute("WY", NumText(mWY))
+            elt.SetAttribute("Q", NumText(Q))
+            elt.SetAttribute("Z", NumText(Z))
+            elt.SetAttribute("Freq", NumText(Freq))
+            elt.SetAttribute("WY", NumText(WY))
             Return elt
         End Get
     End Property

@@ -34,10 +34,11 @@ Partial Public Class QZData
     ' Day numbers count from 31 December 1899 (day 0), so 1 January 1900 is day 1.
     Private Shared ReadOnly DayZero As Date = #12/31/1899#
 
-    Friend mTSIdentifier As String = ""
+    ' The specification: name (Identifier), active, reference, record file and ID.
+    Public TSIdentifier As String = ""
+    Public Active As Boolean = True
+    Public IsReference As Boolean
     Friend mTimeSeriesRecordFile As String = ""
-    Friend mActive As Boolean = True
-    Friend mIsReference As Boolean
     Friend mID As Integer
     Private mDSSInfo As XmlElement = New XmlDocument().CreateElement("DSSinfo")
 
@@ -66,28 +67,10 @@ Partial Public Class QZData
         End Get
     End Property
 
-    Public ReadOnly Property TSIdentifier() As String
-        Get
-            Return mTSIdentifier
-        End Get
-    End Property
-
-    Public ReadOnly Property Active() As Boolean
-        Get
-            Return mActive
-        End Get
-    End Property
-
     ''' <summary>The regime names a record file to read.</summary>
     Public ReadOnly Property Valid() As Boolean
         Get
             Return mTimeSeriesRecordFile.Length > 0
-        End Get
-    End Property
-
-    Public ReadOnly Property IsReference() As Boolean
-        Get
-            Return mIsReference
         End Get
     End Property
 
@@ -96,27 +79,21 @@ Partial Public Class QZData
     ''' children Identifier, TimeSeriesRecordFile, DSSinfo).
     ''' </summary>
     Public Sub ReadSpecsFrom(ByVal elemFileLocation As XmlElement)
-        Dim eltDSSinfo As XmlElement = elemFileLocation.SelectSingleNode("DSSinfo")
-        mActive = GetBool(elemFileLocation, "active")
-        mIsReference = GetBool(elemFileLocation, "reference")
+        Active = GetBool(elemFileLocation, "active")
+        IsReference = GetBool(elemFileLocation, "reference")
         mID = CInt(Val(elemFileLocation.GetAttribute("ID")))
-        mTSIdentifier = InnerTextOf(elemFileLocation, "Identifier")
-        mTimeSeriesRecordFile = InnerTextOf(elemFileLocation, "TimeSeriesRecordFile")
-        mDSSInfo.RemoveAllAttributes()
-        If eltDSSinfo IsNot Nothing Then
-            For Each att As XmlAttribute In eltDSSinfo.Attributes
-                mDSSInfo.SetAttribute(att.Name, att.Value)
-            Next
-        End If
+        TSIdentifier = elemFileLocation("Identifier").InnerText
+        mTimeSeriesRecordFile = elemFileLocation("TimeSeriesRecordFile").InnerText
+        mDSSInfo = mDSSInfo.OwnerDocument.ImportNode(elemFileLocation("DSSinfo"), True)
     End Sub
 
     ''' <summary>The specification as a FileLocations element of doc.</summary>
     Friend Function ToXML(ByVal doc As XmlDocument) As XmlElement
         Dim elt As XmlElement = doc.CreateElement("FileLocations")
-        PutAtt(elt, "active", mActive)
-        PutAtt(elt, "reference", mIsReference)
+        PutAtt(elt, "active", Active)
+        PutAtt(elt, "reference", IsReference)
         PutAtt(elt, "ID", mID)
-        elt.AppendChild(doc.CreateElement("Identifier")).InnerText = mTSIdentifier
+        elt.AppendChild(doc.CreateElement("Identifier")).InnerText = TSIdentifier
         elt.AppendChild(doc.CreateElement("TimeSeriesRecordFile")).InnerText = mTimeSeriesRecordFile
         elt.AppendChild(doc.ImportNode(mDSSInfo, True))
         Return elt

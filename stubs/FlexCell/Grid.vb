@@ -106,10 +106,7 @@ Namespace FlexCell
             End Set
         End Property
 
-        Public Property FixedRows() As Integer
-            Get
-                Return mFixedRows
-            End Get
+        Public WriteOnly Property FixedRows() As Integer
             Set(ByVal Value As Integer)
                 mFixedRows = Value
                 ApplyFixed()
@@ -127,10 +124,7 @@ Namespace FlexCell
         End Property
 
         ''' <summary>Columns 0 To FrozenCols - 1 stay in view when the grid scrolls sideways.</summary>
-        Public Property FrozenCols() As Integer
-            Get
-                Return mFrozenCols
-            End Get
+        Public WriteOnly Property FrozenCols() As Integer
             Set(ByVal Value As Integer)
                 mFrozenCols = Value
                 ApplyFixed()
@@ -138,20 +132,14 @@ Namespace FlexCell
         End Property
 
         ''' <summary>The last column takes up the width left over by the others.</summary>
-        Public Property ExtendLastCol() As Boolean
-            Get
-                Return mExtendLastCol
-            End Get
+        Public WriteOnly Property ExtendLastCol() As Boolean
             Set(ByVal Value As Boolean)
                 mExtendLastCol = Value
                 ApplyFixed()
             End Set
         End Property
 
-        Public Property BoldFixedCell() As Boolean
-            Get
-                Return mBoldFixedCell
-            End Get
+        Public WriteOnly Property BoldFixedCell() As Boolean
             Set(ByVal Value As Boolean)
                 mBoldFixedCell = Value
                 ApplyFixed()

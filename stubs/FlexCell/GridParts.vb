@@ -49,19 +49,13 @@ Namespace FlexCell
         End Property
 
         ''' <summary>A locked cell keeps its text from the user.</summary>
-        Public Property Locked() As Boolean
-            Get
-                Return CBool(mGrid.GridCell(mRow, mCol).Tag)
-            End Get
+        Public WriteOnly Property Locked() As Boolean
             Set(ByVal Value As Boolean)
                 mGrid.GridCell(mRow, mCol).Tag = Value
             End Set
         End Property
 
-        Public Property Alignment() As AlignmentEnum
-            Get
-                Return CType(mGrid.GridCell(mRow, mCol).InheritedStyle.Alignment, AlignmentEnum)
-            End Get
+        Public WriteOnly Property Alignment() As AlignmentEnum
             Set(ByVal Value As AlignmentEnum)
                 mGrid.GridCell(mRow, mCol).Style.Alignment = CType(Value, DataGridViewContentAlignment)
             End Set
@@ -140,10 +134,7 @@ Namespace FlexCell
         End Property
 
         ''' <summary>Alignment of every cell of the column, the header row's included.</summary>
-        Public Property Alignment() As AlignmentEnum
-            Get
-                Return CType(mColumn.DefaultCellStyle.Alignment, AlignmentEnum)
-            End Get
+        Public WriteOnly Property Alignment() As AlignmentEnum
             Set(ByVal Value As AlignmentEnum)
                 mColumn.DefaultCellStyle.Alignment = CType(Value, DataGridViewContentAlignment)
                 mColumn.HeaderCell.Style.Alignment = CType(Value, DataGridViewContentAlignment)
@@ -180,28 +171,17 @@ Namespace FlexCell
             mLastCol = Math.Max(col1, col2)
         End Sub
 
-        Private ReadOnly Property Area() As Rectangle
-            Get
-                Return Rectangle.FromLTRB(mFirstCol, mFirstRow, mLastCol + 1, mLastRow + 1)
-            End Get
-        End Property
-
         ''' <summary>The range shows as one cell holding the text of its first cell.</summary>
-        Public Property MergeCells() As Boolean
-            Get
-                Return mGrid.mMerges.Contains(Area)
-            End Get
+        Public WriteOnly Property MergeCells() As Boolean
             Set(ByVal Value As Boolean)
-                mGrid.mMerges.Remove(Area)
-                If Value Then mGrid.mMerges.Add(Area)
+                Dim area As Rectangle = Rectangle.FromLTRB(mFirstCol, mFirstRow, mLastCol + 1, mLastRow + 1)
+                mGrid.mMerges.Remove(area)
+                If Value Then mGrid.mMerges.Add(area)
                 mGrid.Invalidate()
             End Set
         End Property
 
-        Public Property WrapText() As Boolean
-            Get
-                Return mGrid.GridCell(mFirstRow, mFirstCol).InheritedStyle.WrapMode = DataGridViewTriState.True
-            End Get
+        Public WriteOnly Property WrapText() As Boolean
             Set(ByVal Value As Boolean)
                 Dim r As Integer, c As Integer
                 For r = mFirstRow To mLastRow

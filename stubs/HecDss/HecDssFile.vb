@@ -110,7 +110,6 @@ Public Class HecDssFile
         units = ""
         dataType = ""
         Try
-            CheckOpen()
             Dim minutes As Integer = Interval(Parts(pathname)(5))
             Dim rec As DssRecord = Find(pathname, False)
             Dim first As Integer = 0
@@ -138,7 +137,6 @@ Public Class HecDssFile
     Public Function ZSRTS(ByVal pathname As String, ByVal startTime As Date, ByVal values() As Single, ByVal units As String, ByVal dataType As String, ByVal flags As Integer, ByRef status As Integer) As Integer
         Dim message As String = ""
         Try
-            CheckOpen()
             Dim minutes As Integer = Interval(Parts(pathname)(5))
             Dim start As Date = PeriodStart(startTime, minutes)
             Dim rec As DssRecord = Find(pathname, False)
@@ -173,8 +171,6 @@ Public Class HecDssFile
     Public Function ZRPD(ByVal pathname As String, ByRef nord As Integer, ByRef ncurve As Integer, ByRef ihoriz As Integer, ByRef c1unit As String, ByRef c1type As String, ByRef c2unit As String, ByRef c2type As String, ByRef values() As Single, ByRef labels() As String, ByVal flags As Integer, ByRef status As Integer) As Integer
         Dim message As String = "No paired data record " & pathname
         Try
-            CheckOpen()
-            Parts(pathname)
             Dim rec As DssRecord = Find(pathname, True)
             status = 4
             If rec IsNot Nothing Then
@@ -208,8 +204,6 @@ Public Class HecDssFile
     Public Function ZSPD(ByVal pathname As String, ByVal nord As Integer, ByVal ncurve As Integer, ByVal ihoriz As Integer, ByVal c1unit As String, ByVal c1type As String, ByVal c2unit As String, ByVal c2type As String, ByVal values() As Single, ByVal labels() As String, ByVal flags As Integer, ByRef status As Integer) As Integer
         Dim message As String = ""
         Try
-            CheckOpen()
-            Parts(pathname)
             Dim rec As DssRecord = Find(pathname, True)
             If rec Is Nothing Then
                 rec = New DssRecord With {.IsPaired = True}
@@ -248,10 +242,6 @@ Public Class HecDssFile
         End If
         Return status
     End Function
-
-    Private Sub CheckOpen()
-        If mRecords Is Nothing Then Throw New InvalidOperationException("No DSS file is open.")
-    End Sub
 
     ' Splits "/A/B/C/D/E/F/" into 8 pieces; the parts A to F are at 1 to 6.
     Private Shared Function Parts(ByVal pathname As String) As String()
@@ -319,8 +309,6 @@ Public Class HecDssFile
             Select Case words(0).ToUpperInvariant
                 Case "SERIES", "PAIRED"
                     rec = New DssRecord With {.Pathname = rest, .IsPaired = (words(0).ToUpperInvariant = "PAIRED")}
-                    Dim p() As String = Parts(rest)
-                    If Not rec.IsPaired Then Interval(p(5))
                     recs.Add(rec)
                 Case "START" : rec.Start = PeriodStart(Date.Parse(rest, Inv), Interval(Parts(rec.Pathname)(5)))
                 Case "UNITS" : rec.Units = rest
@@ -335,13 +323,7 @@ Public Class HecDssFile
                     For i As Integer = 0 To words.Length - 1
                         row(i) = Single.Parse(words(i), Inv)
                     Next
-                    If Not rec.IsPaired Then
-                        rec.Values.AddRange(row)
-                    ElseIf row.Length < 2 OrElse (rec.Rows.Count > 0 AndAlso row.Length <> rec.Rows(0).Length) Then
-                        Throw New FormatException("Paired data rows need X and the same number of Y values: " & line)
-                    Else
-                        rec.Rows.Add(row)
-                    End If
+                    If rec.IsPaired Then rec.Rows.Add(row) Else rec.Values.AddRange(row)
             End Select
         Next
         Return recs

@@ -30,9 +30,6 @@ Namespace Helpers.Gui
 
         Private Shared ReadOnly ItemDataTable As New ConditionalWeakTable(Of ListControl, List(Of Integer))
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
         End Sub
@@ -138,10 +135,9 @@ Namespace Helpers.Gui
     End Class
 
     ''' <summary>
-    ''' The VB6 Shape control: Shape 0 rectangle, 1 square, 2 oval, 3 circle, 4 rounded rectangle,
-    ''' 5 rounded square (corner radius RoundPercent % of the shorter side); FillStyle 0 solid,
-    ''' 1 transparent, 2-7 hatches; BorderStyle 0 none, 1 solid, 2 dash, 3 dot, 4 dash-dot,
-    ''' 5 dash-dot-dot, 6 inside solid; BackStyle 1 fills the shape with BackColor.
+    ''' The VB6 Shape control as the forms set it: Shape 4 is a rounded rectangle (corner radius
+    ''' RoundPercent % of the shorter side), any other a rectangle; FillStyle 0 fills it with
+    ''' FillColor, BackStyle 1 with BackColor; BorderStyle 0 draws no border, any other a solid one.
     ''' </summary>
     Public Class ShapeHelper
         Inherits Control
@@ -163,26 +159,19 @@ Namespace Helpers.Gui
             MyBase.OnPaint(e)
             Dim half As Integer = Math.Max(BorderWidth, 1) \ 2
             Dim r As New Rectangle(half, half, Width - 1 - 2 * half, Height - 1 - 2 * half)
-            If Shape = 1 OrElse Shape = 3 OrElse Shape = 5 Then
-                Dim side As Integer = Math.Min(r.Width, r.Height)
-                r = New Rectangle(r.X + (r.Width - side) \ 2, r.Y + (r.Height - side) \ 2, side, side)
-            End If
             If r.Width <= 0 OrElse r.Height <= 0 Then Exit Sub
             e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
             Using path As New GraphicsPath
-                Select Case Shape
-                    Case 2, 3
-                        path.AddEllipse(r)
-                    Case 4, 5
-                        Dim d As Integer = Math.Max(2, Math.Min(r.Width, r.Height) * RoundPercent \ 50)
-                        path.AddArc(r.X, r.Y, d, d, 180, 90)
-                        path.AddArc(r.Right - d, r.Y, d, d, 270, 90)
-                        path.AddArc(r.Right - d, r.Bottom - d, d, d, 0, 90)
-                        path.AddArc(r.X, r.Bottom - d, d, d, 90, 90)
-                        path.CloseFigure()
-                    Case Else
-                        path.AddRectangle(r)
-                End Select
+                If Shape = 4 Then
+                    Dim d As Integer = Math.Max(2, Math.Min(r.Width, r.Height) * RoundPercent \ 50)
+                    path.AddArc(r.X, r.Y, d, d, 180, 90)
+                    path.AddArc(r.Right - d, r.Y, d, d, 270, 90)
+                    path.AddArc(r.Right - d, r.Bottom - d, d, d, 0, 90)
+                    path.AddArc(r.X, r.Bottom - d, d, d, 90, 90)
+                    path.CloseFigure()
+                Else
+                    path.AddRectangle(r)
+                End If
                 If BackStyle = 1 Then
                     Using b As New SolidBrush(BackColor)
                         e.Graphics.FillPath(b, path)
@@ -192,16 +181,9 @@ Namespace Helpers.Gui
                     Using b As New SolidBrush(FillColor)
                         e.Graphics.FillPath(b, path)
                     End Using
-                ElseIf FillStyle >= 2 AndAlso FillStyle <= 7 Then
-                    Dim hatches() As HatchStyle = {HatchStyle.Horizontal, HatchStyle.Vertical, HatchStyle.BackwardDiagonal, HatchStyle.ForwardDiagonal, HatchStyle.Cross, HatchStyle.DiagonalCross}
-                    Using b As New HatchBrush(hatches(FillStyle - 2), FillColor, Color.Transparent)
-                        e.Graphics.FillPath(b, path)
-                    End Using
                 End If
                 If BorderStyle <> 0 Then
                     Using p As New Pen(BorderColor, Math.Max(BorderWidth, 1))
-                        Dim dashes() As DashStyle = {DashStyle.Solid, DashStyle.Solid, DashStyle.Dash, DashStyle.Dot, DashStyle.DashDot, DashStyle.DashDotDot, DashStyle.Solid}
-                        If BorderStyle > 0 AndAlso BorderStyle < dashes.Length Then p.DashStyle = dashes(BorderStyle)
                         e.Graphics.DrawPath(p, path)
                     End Using
                 End If

@@ -9,7 +9,7 @@ Namespace Helpers.Utils
 
         ''' <summary>
         ''' VB6 Format(value, pattern). A date (or a string that reads as a date and not as a number)
-        ''' is formatted with the VB6 date tokens d, m, y, h, n, s in either case, other characters
+        ''' is formatted with the VB6 date tokens d, m, y in either case, other characters
         ''' such as the 0s of "MM/DD/YYYY 00:00:00" staying literal; a number takes the digit
         ''' placeholders # 0 . , as VB6 does.
         ''' </summary>
@@ -29,41 +29,19 @@ Namespace Helpers.Utils
             Return result
         End Function
 
-        ' Translates a VB6 date pattern into a .NET custom date pattern. m after h is the minute.
+        ' Translates a VB6 date pattern into a .NET custom date pattern: d, m and y in either case are
+        ' day, month and year, / and : the separators; any other character stays literal.
         Private Shared Function ToDateFormat(ByVal pattern As String) As String
             Dim sb As New StringBuilder
-            Dim i As Integer = 0
-            Dim afterHour As Boolean = False
-            While i < pattern.Length
-                Dim c As Char = Char.ToLowerInvariant(pattern(i))
-                Dim n As Integer = 1
-                While i + n < pattern.Length AndAlso Char.ToLowerInvariant(pattern(i + n)) = c
-                    n += 1
-                End While
-                Select Case c
-                    Case "d"c
-                        sb.Append(New String("d"c, Math.Min(n, 4)))
-                    Case "y"c
-                        sb.Append(If(n >= 3, "yyyy", "yy"))
-                    Case "m"c
-                        sb.Append(New String(If(afterHour, "m"c, "M"c), Math.Min(n, If(afterHour, 2, 4))))
-                    Case "n"c
-                        sb.Append(New String("m"c, Math.Min(n, 2)))
-                    Case "h"c
-                        sb.Append(New String("H"c, Math.Min(n, 2)))
-                    Case "s"c
-                        sb.Append(New String("s"c, Math.Min(n, 2)))
-                    Case "/"c, ":"c
-                        sb.Append(pattern, i, n)
-                    Case Else
-                        For k As Integer = 0 To n - 1
-                            sb.Append("\"c).Append(pattern(i + k))
-                        Next
+            For Each c As Char In pattern
+                Select Case Char.ToLowerInvariant(c)
+                    Case "d"c : sb.Append("d"c)
+                    Case "m"c : sb.Append("M"c)
+                    Case "y"c : sb.Append("y"c)
+                    Case "/"c, ":"c : sb.Append(c)
+                    Case Else : sb.Append("\"c).Append(c)
                 End Select
-                If Char.IsLetter(c) Then afterHour = (c = "h"c)
-                i += n
-            End While
-            If sb.Length = 1 Then sb.Insert(0, "%"c)
+            Next
             Return sb.ToString()
         End Function
     End Class

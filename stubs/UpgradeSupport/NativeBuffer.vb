@@ -39,8 +39,8 @@ Namespace UpgradeSupport.SafeNative
 
         ''' <summary>Reads length bytes from the caller's byte buffer that starts at src.</summary>
         Public Function FromBytes(ByRef src As Byte, ByVal length As Integer) As Byte()
-            Dim data(Math.Max(length, 0) - 1) As Byte
-            If length > 0 Then CopyBlock(data(0), src, length)
+            Dim data(length - 1) As Byte
+            CopyBlock(data(0), src, length)
             Return data
         End Function
 

@@ -7,7 +7,6 @@ Imports System.Reflection
 Namespace Microsoft.VisualBasic.Compatibility.VB6
 
     Public Enum FormShowConstants
-        Modeless = 0
         Modal = 1
     End Enum
 
@@ -26,7 +25,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 Return mValue
             End Get
             Set(ByVal value As String)
-                If value Is Nothing Then value = ""
                 mValue = If(value.Length >= mMaxChars, value.Substring(0, mMaxChars), value.PadRight(mMaxChars))
             End Set
         End Property
@@ -57,13 +55,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Function
 
         ''' <summary>VB6 Form.Show style, owner: style 1 shows form modally over ownerForm.</summary>
-        Public Sub ShowForm(ByVal form As Form, Optional ByVal modal As Integer = 0, Optional ByVal ownerForm As Form = Nothing)
-            If modal = FormShowConstants.Modal Then
-                form.ShowDialog(ownerForm)
-            Else
-                If ownerForm IsNot Nothing Then form.Owner = ownerForm
-                form.Show()
-            End If
+        Public Sub ShowForm(ByVal form As Form, ByVal modal As Integer, ByVal ownerForm As Form)
+            If modal = FormShowConstants.Modal Then form.ShowDialog(ownerForm) Else form.Show(ownerForm)
         End Sub
 
         Public Function FontChangeBold(ByVal currentFont As Font, ByVal bold As Boolean) As Font
@@ -76,11 +69,22 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Function
 
         ''' <summary>
-        ''' Runs Validating/Validated of the active control of form; when a handler cancels, throws,
-        ''' so that the caller's error handler runs (VB6 ValidateControls).
+        ''' VB6 ValidateControls: raises Validating, then Validated, of the active control of form and
+        ''' of the controls that hold it (Mono's ContainerControl.Validate validates nothing); when a
+        ''' handler cancels, throws, so that the caller's error handler runs.
         ''' </summary>
         Public Sub ValidateControls(ByVal form As ContainerControl)
-            If Not form.Validate() Then Throw New InvalidOperationException("A control failed validation.")
+            Dim ctl As Control = form.ActiveControl
+            Do While TypeOf ctl Is ContainerControl AndAlso CType(ctl, ContainerControl).ActiveControl IsNot Nothing
+                ctl = CType(ctl, ContainerControl).ActiveControl
+            Loop
+            Do While ctl IsNot Nothing AndAlso ctl IsNot form
+                Dim e As New ComponentModel.CancelEventArgs
+                GetType(Control).GetMethod("OnValidating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, New Object() {e})
+                If e.Cancel Then Throw New InvalidOperationException("A control failed validation.")
+                GetType(Control).GetMethod("OnValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, New Object() {EventArgs.Empty})
+                ctl = ctl.Parent
+            Loop
         End Sub
 
     End Module

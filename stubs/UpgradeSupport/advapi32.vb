@@ -25,9 +25,7 @@ Namespace UpgradeSupport.SafeNative
                 Case &H80000003 : Return Registry.Users
             End Select
             Dim key As RegistryKey = Nothing
-            SyncLock OpenKeys
-                OpenKeys.TryGetValue(hKey, key)
-            End SyncLock
+            OpenKeys.TryGetValue(hKey, key)
             Return key
         End Function
 
@@ -43,11 +41,9 @@ Namespace UpgradeSupport.SafeNative
                 Return ERROR_ACCESS_DENIED
             End Try
             If key Is Nothing Then Return ERROR_FILE_NOT_FOUND
-            SyncLock OpenKeys
-                phkResult = NextHandle
-                NextHandle += 1
-                OpenKeys(phkResult) = key
-            End SyncLock
+            phkResult = NextHandle
+            NextHandle += 1
+            OpenKeys(phkResult) = key
             Return ERROR_SUCCESS
         End Function
 
@@ -98,15 +94,11 @@ Namespace UpgradeSupport.SafeNative
         End Function
 
         Public Shared Function RegCloseKey(ByVal hKey As Integer) As Integer
-            SyncLock OpenKeys
-                Dim key As RegistryKey = Nothing
-                If OpenKeys.TryGetValue(hKey, key) Then
-                    OpenKeys.Remove(hKey)
-                    key.Close()
-                    Return ERROR_SUCCESS
-                End If
-            End SyncLock
-            Return If(KeyOf(hKey) IsNot Nothing, ERROR_SUCCESS, ERROR_INVALID_HANDLE)
+            Dim key As RegistryKey = Nothing
+            If Not OpenKeys.TryGetValue(hKey, key) Then Return ERROR_INVALID_HANDLE
+            OpenKeys.Remove(hKey)
+            key.Close()
+            Return ERROR_SUCCESS
         End Function
 
     End Class

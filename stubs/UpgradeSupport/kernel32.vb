@@ -29,16 +29,10 @@ Namespace UpgradeSupport.SafeNative
         ''' <summary>
         ''' Full path of lpFileName (read up to a Chr(0)) into lpBuffer and its file name into
         ''' lpFilePart; returns the path length, or the buffer size needed when nBufferLength is too
-        ''' small, or 0 for a path that is not valid.
+        ''' small.
         ''' </summary>
         Public Shared Function GetFullPathName(ByVal lpFileName As String, ByVal nBufferLength As Integer, ByRef lpBuffer As String, ByRef lpFilePart As String) As Integer
-            Dim name As String = lpFileName.Split(ChrW(0))(0)
-            Dim full As String
-            Try
-                full = Path.GetFullPath(name)
-            Catch ex As Exception
-                Return 0
-            End Try
+            Dim full As String = Path.GetFullPath(lpFileName.Split(ChrW(0))(0))
             If full.Length + 1 > nBufferLength Then Return full.Length + 1
             NativeBuffer.Fill(lpBuffer, full)
             NativeBuffer.Fill(lpFilePart, Path.GetFileName(full))
@@ -64,10 +58,10 @@ Namespace UpgradeSupport.SafeNative
             Return 0
         End Function
 
-        ''' <summary>Copies length (at most 4) bytes starting at src into dest.</summary>
+        ''' <summary>Copies length (up to 4) bytes starting at src into dest.</summary>
         Public Shared Sub CopyMemory(ByRef dest As Integer, ByRef src As Byte, ByVal length As Integer)
             Dim data(3) As Byte
-            Array.Copy(NativeBuffer.FromBytes(src, Math.Min(length, 4)), data, Math.Min(length, 4))
+            Array.Copy(NativeBuffer.FromBytes(src, length), data, length)
             dest = BitConverter.ToInt32(data, 0)
         End Sub
 

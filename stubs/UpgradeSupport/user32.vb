@@ -19,9 +19,9 @@ Namespace UpgradeSupport.SafeNative
         Private Const GW_HWNDFIRST As Integer = 0, GW_HWNDNEXT As Integer = 2, GW_CHILD As Integer = 5
         Private Const WM_CLOSE As Integer = &H10
         Private Const GWL_STYLE As Integer = -16
-        Private Const WS_VISIBLE As Integer = &H10000000, WS_SYSMENU As Integer = &H80000, WS_MINIMIZEBOX As Integer = &H20000, WS_MAXIMIZEBOX As Integer = &H10000
-        Private Const SWP_NOSIZE As Integer = 1, SWP_NOMOVE As Integer = 2, SWP_NOZORDER As Integer = 4
-        Private Const HWND_TOP As Integer = 0, HWND_BOTTOM As Integer = 1, HWND_TOPMOST As Integer = -1, HWND_NOTOPMOST As Integer = -2
+        Private Const WS_SYSMENU As Integer = &H80000
+        Private Const SWP_NOSIZE As Integer = 1, SWP_NOMOVE As Integer = 2
+        Private Const HWND_TOPMOST As Integer = -1, HWND_NOTOPMOST As Integer = -2
 
         ' Top-level windows of other programs seen by the last enumeration.
         Private Shared ReadOnly OtherWindows As New HashSet(Of Integer)
@@ -45,22 +45,14 @@ Namespace UpgradeSupport.SafeNative
                     own.Add(X11.TopLevelOf(f.Handle.ToInt32))
                 End If
             Next
-            SyncLock OtherWindows
-                OtherWindows.Clear()
-                For Each h As Integer In X11.TopLevelWindows()
-                    If Not own.Contains(h) Then
-                        list.Add(h)
-                        OtherWindows.Add(h)
-                    End If
-                Next
-            End SyncLock
+            OtherWindows.Clear()
+            For Each h As Integer In X11.TopLevelWindows()
+                If Not own.Contains(h) Then
+                    list.Add(h)
+                    OtherWindows.Add(h)
+                End If
+            Next
             Return list
-        End Function
-
-        Private Shared Function IsOtherWindow(ByVal hWnd As Integer) As Boolean
-            SyncLock OtherWindows
-                Return OtherWindows.Contains(hWnd)
-            End SyncLock
         End Function
 
         Private Shared Function Activate(ByVal hWnd As Integer) As Integer
@@ -73,7 +65,7 @@ Namespace UpgradeSupport.SafeNative
                           End Sub)
                 Return 1
             End If
-            If Not IsOtherWindow(hWnd) Then Return 0
+            If Not OtherWindows.Contains(hWnd) Then Return 0
             Return X11.Raise(hWnd)
         End Function
 
@@ -92,8 +84,6 @@ Namespace UpgradeSupport.SafeNative
                           Dim f As Form = TryCast(ctl, Form)
                           If f IsNot Nothing AndAlso hWndInsertAfter = HWND_TOPMOST Then f.TopMost = True
                           If f IsNot Nothing AndAlso hWndInsertAfter = HWND_NOTOPMOST Then f.TopMost = False
-                          If (wFlags And SWP_NOZORDER) = 0 AndAlso hWndInsertAfter = HWND_TOP Then ctl.BringToFront()
-                          If (wFlags And SWP_NOZORDER) = 0 AndAlso hWndInsertAfter = HWND_BOTTOM Then ctl.SendToBack()
                           If (wFlags And SWP_NOMOVE) = 0 Then ctl.Location = New Point(x, y)
                           If (wFlags And SWP_NOSIZE) = 0 Then ctl.Size = New Size(cx, cy)
                       End Sub)
@@ -111,7 +101,7 @@ Namespace UpgradeSupport.SafeNative
                 Return 1
             End If
             ' The state of another program's window is not read here: it counts as normal.
-            If Not IsOtherWindow(hWnd) Then Return 0
+            If Not OtherWindows.Contains(hWnd) Then Return 0
             lpwndpl.showCmd = 1
             Return 1
         End Function
@@ -122,24 +112,13 @@ Namespace UpgradeSupport.SafeNative
             Return 1
         End Function
 
-        ''' <summary>SW_HIDE 0, SW_SHOWNORMAL 1, SW_SHOWMINIMIZED 2, SW_SHOWMAXIMIZED 3, others show.</summary>
+        ''' <summary>Shows the window; SW_SHOWNORMAL 1 also restores a form to its normal size.</summary>
         Public Shared Function ShowWindow(ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
             Dim ctl As Control = ControlOf(hWnd)
             If ctl Is Nothing Then Return 0
             Dim wasVisible As Boolean = ctl.Visible
             OnUi(ctl, Sub()
-                          Dim f As Form = TryCast(ctl, Form)
-                          If nCmdShow = 0 Then
-                              ctl.Hide()
-                              Exit Sub
-                          End If
-                          If f IsNot Nothing Then
-                              Select Case nCmdShow
-                                  Case 1 : f.WindowState = FormWindowState.Normal
-                                  Case 2 : f.WindowState = FormWindowState.Minimized
-                                  Case 3 : f.WindowState = FormWindowState.Maximized
-                              End Select
-                          End If
+                          If nCmdShow = 1 AndAlso TypeOf ctl Is Form Then CType(ctl, Form).WindowState = FormWindowState.Normal
                           ctl.Show()
                       End Sub)
             Return If(wasVisible, 1, 0)
@@ -155,7 +134,7 @@ Namespace UpgradeSupport.SafeNative
         Private Shared Function WindowText(ByVal hWnd As Integer) As String
             Dim ctl As Control = ControlOf(hWnd)
             If ctl IsNot Nothing Then Return ctl.Text
-            Return If(IsOtherWindow(hWnd), X11.WindowName(hWnd), "")
+            Return If(OtherWindows.Contains(hWnd), X11.WindowName(hWnd), "")
         End Function
 
         Public Shared Function GetWindowTextLength(ByVal hWnd As Integer) As Integer
@@ -170,15 +149,11 @@ Namespace UpgradeSupport.SafeNative
             Return text.Length
         End Function
 
+        ''' <summary>This process for its own windows; another program's window does not tell its process here (0).</summary>
         Public Shared Function GetWindowThreadProcessId(ByVal hWnd As Integer, ByRef lpdwProcessId As Integer) As Integer
             Dim ctl As Control = ControlOf(hWnd)
-            If ctl IsNot Nothing Then
-                lpdwProcessId = Process.GetCurrentProcess().Id
-                Return If(ctl.InvokeRequired, 0, Threading.Thread.CurrentThread.ManagedThreadId)
-            End If
-            ' Another program's window does not tell its process here.
-            lpdwProcessId = 0
-            Return 0
+            lpdwProcessId = If(ctl Is Nothing, 0, Process.GetCurrentProcess().Id)
+            Return If(ctl Is Nothing OrElse ctl.InvokeRequired, 0, Threading.Thread.CurrentThread.ManagedThreadId)
         End Function
 
         Public Shared Function GetDesktopWindow() As Integer
@@ -186,38 +161,20 @@ Namespace UpgradeSupport.SafeNative
         End Function
 
         ''' <summary>
-        ''' GW_HWNDFIRST/GW_HWNDNEXT walk hWnd's siblings (the top-level windows for a form), GW_CHILD
-        ''' gives the first child (the first top-level window for the desktop). 0 when hWnd is no live
-        ''' window or there is no such window.
+        ''' GW_HWNDFIRST/GW_HWNDNEXT walk the top-level windows from hWnd, GW_CHILD of the desktop gives
+        ''' the first of them. 0 when hWnd is no live window or there is no such window.
         ''' </summary>
         Public Shared Function GetWindow(ByVal hWnd As Integer, ByVal wCmd As Integer) As Integer
-            Dim ctl As Control = ControlOf(hWnd)
-            Dim siblings As List(Of Integer)
+            Dim windows As List(Of Integer) = TopLevelWindows()
+            Dim i As Integer = -1
             If hWnd = DesktopHandle Then
-                If wCmd <> GW_CHILD Then Return 0
-                siblings = TopLevelWindows()
-                Return If(siblings.Count > 0, siblings(0), 0)
+                If wCmd = GW_CHILD Then i = 0
+            ElseIf wCmd = GW_HWNDNEXT Then
+                If windows.Contains(hWnd) Then i = windows.IndexOf(hWnd) + 1
+            ElseIf wCmd = GW_HWNDFIRST AndAlso (ControlOf(hWnd) IsNot Nothing OrElse windows.Contains(hWnd)) Then
+                i = 0
             End If
-            If ctl Is Nothing AndAlso Not (IsOtherWindow(hWnd) AndAlso TopLevelWindows().Contains(hWnd)) Then Return 0
-            If wCmd = GW_CHILD Then
-                If ctl Is Nothing OrElse ctl.Controls.Count = 0 Then Return 0
-                Return ctl.Controls(0).Handle.ToInt32
-            End If
-            If ctl IsNot Nothing AndAlso ctl.Parent IsNot Nothing Then
-                siblings = New List(Of Integer)
-                For Each c As Control In ctl.Parent.Controls
-                    siblings.Add(c.Handle.ToInt32)
-                Next
-            Else
-                siblings = TopLevelWindows()
-            End If
-            Dim i As Integer = siblings.IndexOf(hWnd)
-            Select Case wCmd
-                Case GW_HWNDFIRST : i = 0
-                Case GW_HWNDNEXT : i = If(i < 0, siblings.Count, i + 1)
-                Case Else : i = -1
-            End Select
-            Return If(i >= 0 AndAlso i < siblings.Count, siblings(i), 0)
+            Return If(i >= 0 AndAlso i < windows.Count, windows(i), 0)
         End Function
 
         Public Shared Function GetKeyboardState(ByRef pbKeyState As Byte) As Integer
@@ -231,30 +188,17 @@ Namespace UpgradeSupport.SafeNative
             Return 0
         End Function
 
-        ''' <summary>GWL_STYLE of a form: WS_VISIBLE, WS_SYSMENU (ControlBox), WS_MINIMIZEBOX, WS_MAXIMIZEBOX.</summary>
+        ''' <summary>GWL_STYLE of a form: WS_SYSMENU while it shows its ControlBox.</summary>
         Public Shared Function GetWindowLong(ByVal hWnd As Integer, ByVal nIndex As Integer) As Integer
-            Dim ctl As Control = ControlOf(hWnd)
-            If ctl Is Nothing OrElse nIndex <> GWL_STYLE Then Return 0
-            Dim style As Integer = If(ctl.Visible, WS_VISIBLE, 0)
-            Dim f As Form = TryCast(ctl, Form)
-            If f IsNot Nothing Then
-                If f.ControlBox Then style = style Or WS_SYSMENU
-                If f.MinimizeBox Then style = style Or WS_MINIMIZEBOX
-                If f.MaximizeBox Then style = style Or WS_MAXIMIZEBOX
-            End If
-            Return style
+            Dim f As Form = TryCast(ControlOf(hWnd), Form)
+            If f Is Nothing OrElse nIndex <> GWL_STYLE OrElse Not f.ControlBox Then Return 0
+            Return WS_SYSMENU
         End Function
 
         Public Shared Function SetWindowLong(ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
             Dim previous As Integer = GetWindowLong(hWnd, nIndex)
             Dim f As Form = TryCast(ControlOf(hWnd), Form)
-            If f IsNot Nothing AndAlso nIndex = GWL_STYLE Then
-                OnUi(f, Sub()
-                            f.ControlBox = (dwNewLong And WS_SYSMENU) <> 0
-                            f.MinimizeBox = (dwNewLong And WS_MINIMIZEBOX) <> 0
-                            f.MaximizeBox = (dwNewLong And WS_MAXIMIZEBOX) <> 0
-                        End Sub)
-            End If
+            If f IsNot Nothing AndAlso nIndex = GWL_STYLE Then OnUi(f, Sub() f.ControlBox = (dwNewLong And WS_SYSMENU) <> 0)
             Return previous
         End Function
 
