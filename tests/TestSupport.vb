@@ -1,6 +1,3 @@
-Imports System.Threading
-Imports System.Collections.Concurrent
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>

@@ -1,10 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.Compatibility
-Imports System.IO
 Imports VB = Microsoft.VisualBasic
-Imports System.Xml
 Imports EFMEngine
 
 Partial Public Class frmMain

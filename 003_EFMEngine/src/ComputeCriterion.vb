@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Xml
-
 ''' <summary>
 ''' The compute part of a relationship: Evaluate finds its flow (Q), stage (Z), % exceedance (Freq)
 ''' and water year (WY) in a flow regime's data; EcoHealthResult and ComputeTSEcoValue judge a

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Windows.Forms
-Imports System.Xml
-
 ''' <summary>The output documents of the compute (efmoutput.xml and efmdatasummary.xml).</summary>
 Partial Public Class ModelData
 

@@ -1,7 +1,3 @@
-Imports System.Globalization
-Imports System.IO
-Imports System.Xml
-
 ''' <summary>
 ''' The compute part of a flow regime: its daily flow and stage read from the record file, its
 ''' rating curve, its plotting-position constants and the computation arrays of the relationship

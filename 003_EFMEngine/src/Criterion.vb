@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' One relationship of the project: its name, ID, description and every setting of the
 ''' Relationships tab. Each setting says which control of frmMain it mirrors; the time series

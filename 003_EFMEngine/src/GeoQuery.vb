@@ -1,6 +1,3 @@
-Imports System.Collections.Specialized
-Imports System.Xml
-
 ''' <summary>A tag of the project (Edit > Geoquery tags).</summary>
 Public Class ProjectTag
     Public ID As Integer

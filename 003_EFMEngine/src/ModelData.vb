@@ -1,8 +1,3 @@
-Imports System.Collections.Specialized
-Imports System.IO
-Imports System.Windows.Forms
-Imports System.Xml
-
 ''' <summary>
 ''' An EFM project: its properties, flow regimes (QZData, 1-based), relationships (Criterion,
 ''' 1-based), combo relationships, tags and geographic data, and its .efm file (XML, root

@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Xml
-
 ''' <summary>Reading and writing the attributes of the .efm file.</summary>
 Friend Module ModelXml
 

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' A combo relationship (Combo tab): a primary layer (cboPrimaryLayer(0)) and up to 15 rows
 ''' (cboAction(i), cboConnectedLayer(i), i = 0..14), of which the first ConnectedLayerCount are

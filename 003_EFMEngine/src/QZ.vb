@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' The result of one relationship for one flow regime: the flow found (Q), its stage (Z), its
 ''' % exceedance (Freq) and its water year (WY). -901 marks a value that has no result.

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' A flow regime: a paired time series of flow (Q) and stage (Z) in a record file. This part
 ''' holds its specification as the .efm file keeps it (a FileLocations element); the data and

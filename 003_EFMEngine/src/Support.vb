@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' A Hashtable that enumerates its entries, keys and values in key order: numbers by value,
 ''' anything else by its text (keys that are objects keep an unspecified order).

@@ -1,10 +1,6 @@
 ' Stands in for the upgrade run-time's Helpers.Gui: the classes that carry the Visual Basic 6
 ' control features Windows Forms lacks (SSTab tab index, ListBox/ComboBox ItemData and List,
 ' AddItem/RemoveItem, the Shape control, control arrays, Cls, the Controls collection of a form).
-Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
-Imports System.Reflection
-Imports System.Runtime.CompilerServices
 
 Namespace Helpers.Gui
 

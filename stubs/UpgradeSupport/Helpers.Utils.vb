@@ -1,7 +1,5 @@
 ' Stands in for the upgrade run-time's Helpers.Utils: the VB6 Format function with VB6 format
 ' patterns, VB6 string-to-number conversion and VB6 text of a date.
-Imports System.Globalization
-Imports System.Text
 
 Namespace Helpers.Utils
 

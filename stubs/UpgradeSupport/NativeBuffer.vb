@@ -2,7 +2,6 @@
 ' back through the caller's buffers as the Win32 calls do — a String buffer gets the text and a
 ' closing Chr(0), a Byte buffer passed as its first element (ByRef arr(0)) gets the bytes from
 ' that element on.
-Imports System.Reflection.Emit
 
 Namespace UpgradeSupport.SafeNative
 

@@ -1,6 +1,5 @@
 ' Stands in for the upgrade run-time's UpgradeSupport.UpgradeStubs: the VB6 global App object and
 ' the MSXML 3 parseError of a document, which the upgraded code reaches through these classes.
-Imports System.Xml
 
 Namespace UpgradeSupport.UpgradeStubs
 

@@ -2,7 +2,6 @@
 ' Microsoft.VisualBasic.Compatibility.VB6), which Mono does not have: twips/pixels conversion at
 ' 15 twips per pixel (96 dpi), the VB6 font changes, fixed-length strings, Show with a modal style
 ' and owner, and validation of the active control.
-Imports System.Reflection
 
 Namespace Microsoft.VisualBasic.Compatibility.VB6
 

@@ -4,8 +4,6 @@
 ' handles HKEY_CLASSES_ROOT..HKEY_USERS (&H80000000-&H80000003) name the base keys. Results are
 ' the Win32 codes: 0 success, 2 not found, 5 access denied, 6 bad handle, 234 more data, 259 no
 ' more items.
-Imports System.Text
-Imports Microsoft.Win32
 
 Namespace UpgradeSupport.SafeNative
 

@@ -5,8 +5,6 @@
 ' lstrlenA/lstrcpyA (no block is allocated: a zero handle, an empty string) and the loading of a
 ' native library to run its self-registration (LoadLibraryRegister gives 0, "could not be loaded",
 ' and the thread calls that follow it give 0 / WAIT_FAILED and do nothing).
-Imports System.IO
-Imports System.Text
 
 Namespace UpgradeSupport.SafeNative
 

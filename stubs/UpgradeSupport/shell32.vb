@@ -5,7 +5,6 @@
 ' Plain stand-ins with no meaning here: the shell folder dialog SHBrowseForFolder (0, nothing
 ' chosen) with SHGetPathFromIDList and CoTaskMemFree, and the HTML Help viewer HtmlHelp (0, no help
 ' window); the caller goes on as after a cancel.
-Imports System.IO
 
 Namespace UpgradeSupport.SafeNative
 

@@ -7,7 +7,6 @@
 ' Plain stand-ins with no meaning here: GetKeyboardState (leaves the buffer, no key is down),
 ' SetWindowsHookEx/UnhookWindowsHookEx (no hook; the callback is never called), LoadStandardIcon
 ' and DrawIcon (zero handle, nothing drawn); they return 0 so the caller goes on.
-Imports System.Media
 Imports UpgradeSupport.UnsafeNative
 Imports UpgradeSupport.UnsafeNative.Structures
 

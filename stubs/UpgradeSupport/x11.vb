@@ -1,7 +1,6 @@
 ' Part of the user32 stand-in (see user32.vb): the top-level windows of other programs. The
 ' program runs under Mono on an X display, so those are the named top-level X windows (an X window
 ' id is their handle), read through libX11. Without libX11 or a display there are none.
-Imports System.Runtime.InteropServices
 
 Namespace UpgradeSupport.SafeNative
 
