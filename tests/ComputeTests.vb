@@ -214,9 +214,16 @@ Public Class ComputeTests
         Dim model As ModelData = NewModel(efm, "Existing")
         Dim crit As Criterion = AddRelationship(model, "Hypothesis")
         Dim pct As Single
-        Dim expected() As Criterion.enuEcoHealthDelta = {Criterion.enuEcoHealthDelta.hdrPositive, Criterion.enuEcoHealthDelta.hdrNegative, Criterion.enuEcoHealthDelta.hdrNoChange}
+        Dim expected() As Criterion.enuEcoHealthDelta = {Criterion.enuEcoHealthDelta.hdrPositive, Criterion.enuEcoHealthDelta.hdrNegative, Criterion.enuEcoHealthDelta.hdrNegative}
+        ' A curve that rates 100 cfs best: 120 cfs rates 8 against 10.
+        For Each point As Integer() In {New Integer() {0, 0}, New Integer() {100, 10}, New Integer() {200, 0}}
+            With CType(crit.HypoCurve.AppendChild(crit.HypoCurve.OwnerDocument.CreateElement("item")), XmlElement)
+                .SetAttribute("flowfreq", CStr(point(0)))
+                .SetAttribute("value", CStr(point(1)))
+            End With
+        Next
 
-        ' 120 against a reference of 100 under "increased flow will improve / degrade / not change".
+        ' 120 against a reference of 100 under "increased flow will help / hurt / as the curve rates it".
         For hypothesis As Integer = 0 To 2
             crit.HypoTrackValue = hypothesis
             Assert.Equal(expected(hypothesis), crit.EcoHealthResult(120, 100, model.QZData(1), pct, False))

@@ -392,8 +392,8 @@ Partial Public Class Criterion
 
     ''' <summary>
     ''' Judges target against reference under the hypothesis (increased flow, or %X for a lookup,
-    ''' will improve / degrade / not change eco-health): +1 when the change helps, -1 when it harms,
-    ''' 0 for no change or the no-change hypothesis. pctResult gets the size of the change: percent
+    ''' will help / hurt eco-health, or as the hypothesis curve rates it): +1 when the change helps,
+    ''' -1 when it harms, 0 for no change. pctResult gets the size of the change: percent
     ''' of the reference, or percentage points of exceedance for a lookup. The target's EcoValue gets
     ''' the signed percent.
     ''' </summary>
@@ -408,8 +408,26 @@ Partial Public Class Criterion
         Select Case HypoTrackValue
             Case 0 : Return Math.Sign(targetValue - referenceValue)
             Case 1 : Return -Math.Sign(targetValue - referenceValue)
-            Case Else : Return 0
+            Case Else : Return Math.Sign(CurveValue(targetValue) - CurveValue(referenceValue))
         End Select
+    End Function
+
+    ''' <summary>
+    ''' The eco-health value that the hypothesis curve (cmdHypoCurveEdit: flow, or %X for a lookup,
+    ''' against value) gives for x, interpolated between its points and held at its ends; 0 without
+    ''' points.
+    ''' </summary>
+    Private Function CurveValue(ByVal x As Single) As Double
+        Dim points As New SortedList(Of Double, Double)
+        For Each item As XmlElement In HypoCurve.SelectNodes("item")
+            points(Val(item.GetAttribute("flowfreq"))) = Val(item.GetAttribute("value"))
+        Next
+        If points.Count = 0 Then Return 0
+        If x <= points.Keys(0) Then Return points.Values(0)
+        For i As Integer = 1 To points.Count - 1
+            If x <= points.Keys(i) Then Return points.Values(i - 1) + (x - points.Keys(i - 1)) * (points.Values(i) - points.Values(i - 1)) / (points.Keys(i) - points.Keys(i - 1))
+        Next
+        Return points.Values(points.Count - 1)
     End Function
 
     Private Shared Function PercentChange(ByVal targetValue As Single, ByVal referenceValue As Single, ByVal isLookup As Boolean) As Single

@@ -39,7 +39,7 @@ Partial Public Class Criterion
 
     ' Options frame
     Public Options(2) As Boolean                     ' cbOptions(0) "Write computation arrays", (1) "Hypothesis tracking - increased flow will", (2) confidence tracking (the stars)
-    Public HypoTrackValue As Integer                 ' optHypoTrackValue: 0 improve, 1 degrade, 2 not change
+    Public HypoTrackValue As Integer                 ' optHypoTrackValue: 0 improve, 1 degrade, 2 as HypoCurve rates it
     Public HypoCurve As XmlElement                   ' cmdHypoCurveEdit "Curve": <HypoCurve><item flowfreq= value=/></HypoCurve>, edited in place by frmNewGridEditor
     Public Confidence As Integer                     ' lblStar(1..5): the number of active stars, 0 to 5
     Public IndexesSelected As String = ""            ' cbIndex(0..4) "A".."E": the ticked letters, space-separated, e.g. "A C"
