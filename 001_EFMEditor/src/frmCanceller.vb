@@ -355,11 +355,8 @@ Partial Public Class frmCanceller
                     End If
                     eltRefOutput = Nothing
                     eltArrayDump = Nothing
-
-                    ' Results become visible to later criteria through CalcCrit only when this
-                    ' block runs.
-                    mdictPriorResults.Add(crit, dictResultsByTarget)
                 End If
+                mdictPriorResults.Add(crit, dictResultsByTarget)
             End If
             i = i + 1
             RaiseEvent ComputeStatus((ProgressBar1.Value + sngPercent) Mod ProgressBar1.Maximum)
@@ -737,7 +734,7 @@ ErrHandler:
             For Each strThisIndex In strIndexs
 
                 'find out which crit track confidence AND selected index
-                For Each elemTS In elemsummary.SelectNodes("TSrelationship")
+                For Each elemTS In elemsummary.SelectNodes("TSrelationship|FQrelationship|FDrelationship")
                     'get total # of entries to be concentrated
                     eltOptions = elemTS.SelectSingleNode("Options")
                     If IndexSelected(eltOptions.SelectSingleNode("IndexesSelected").InnerText, strThisIndex) And _

@@ -159,13 +159,13 @@ Friend Class frmManageGeoQueries
             End If
             If .SelectedTags IsNot Nothing Then
                 If .SelectedTags.Count > 0 Then
-                    ' Adds the chosen tags the relationship lacks, taking each ID from the loaded
-                    ' model's project tags.
+                    ' Adds the chosen tags the relationship lacks, taking each ID from this
+                    ' dialog's project tags.
                     For X = 1 To .SelectedTags.Count
                         mGeoQueryTag = mRelationship.GeoQueryTags.GetByName(CStr(.SelectedTags.Item(X - 1)))
                         If mGeoQueryTag Is Nothing Then
                             mGeoQueryTag = New EFMEngine.GeoQueryTag
-                            mGeoQueryTag.ID = frmMain.DefInstance.mobjEFM.LoadedModelData.FindProjectTagID(CStr(.SelectedTags.Item(X - 1)))
+                            mGeoQueryTag.ID = mProjectTags.Item(FindTag(CStr(.SelectedTags.Item(X - 1)), mProjectTags) - 1).ID
                             mGeoQueryTag.Name = CStr(.SelectedTags.Item(X - 1))
                             mGeoQueryTag.TagDescription = ""
                             mGeoQueryTag.QueryESRI = ""

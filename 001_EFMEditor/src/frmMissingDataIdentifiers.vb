@@ -291,9 +291,9 @@ Friend Class frmMissingDataIdentifiers
 
     Private Function FindValue(ByVal Value As String, ByVal dictValues As IDictionary) As String
 
-        If dictValues.Contains(Value) Then
+        If dictValues.Contains(Val(Value)) Then
 
-            Return CStr(dictValues(Value))
+            Return CStr(dictValues(Val(Value)))
         Else
             'value not found
             Return ""

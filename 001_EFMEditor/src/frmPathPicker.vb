@@ -401,6 +401,7 @@ Friend Class frmPathPicker
                             lblPathnameStage.Text = "/" & String.Join("/", strPathparts) & "/"
                             optFlow.Checked = True
                             optStage.Text = "&Stage"
+                            datFirst = Nothing : datLast = Nothing
                             Call SetMinMaxDatesFromDataTable(cllPathname, datFirst, datLast)
                             datFirstStage = datFirst
                             datLastStage = datLast

@@ -80,14 +80,6 @@ Partial Public Class ModelData
         mNextProjectTagID = nextID
     End Sub
 
-    ''' <summary>The ID of the project tag of that name (case ignored), 0 when there is none.</summary>
-    Public Function FindProjectTagID(ByVal tagName As String) As Integer
-        For Each tag As ProjectTag In mProjectTags.Values
-            If String.Compare(tag.Name, tagName, True) = 0 Then Return tag.ID
-        Next
-        Return 0
-    End Function
-
 #End Region
 
 #Region "Flow regimes"
