@@ -231,4 +231,40 @@ Public Class ComputeTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub DurationRelationshipCountsToItsIndexAndLendsItsWaterYear()
+        Dim efm As New EFMEditorLib.EFM
+        Dim model As ModelData = NewModel(efm, "Existing", "Proposed")
+        Dim median As Criterion = AddRelationship(model, "July median")
+        median.SeasonalLimitWanted = True
+        median.SeasonLimit(1) = "07/01"
+        median.SeasonLimit(2) = "07/10"
+        median.TimeSeriesSpec.mblnExceedance = True
+        median.TimeSeriesSpec.AnalysisType = 1
+        median.TimeSeriesSpec.ExceedancePct = 50
+        median.Options(1) = True
+        median.Options(2) = True
+        median.Confidence = 5
+        median.IndexesSelected = "A"
+        Dim sameYear As Criterion = AddRelationship(model, "Same year")
+        sameYear.SeasonalLimitWanted = True
+        sameYear.SeasonLimit(1) = "07/01"
+        sameYear.SeasonLimit(2) = "07/10"
+        sameYear.TimeSeriesSpec.SpecType = TimeSeriesSpec.enuTsSpecType.UseQofAnotherCriterion
+        sameYear.TimeSeriesSpec.PriorCriterionNumber = 1
+        Dim done As Boolean
+        OnUi(Sub()
+                 AddHandler efm.ComputeComplete, Sub() done = True
+                 efm.Compute(True)
+                 Assert.True(PumpUntil(Function() done))
+             End Sub)
+
+        Dim results As New XmlDocument
+        results.Load(Path.Combine(model.WorkingFolder, "efmoutput.xml"))
+        ' Proposed doubles every flow: deltapercent 100 * confidence 5/5 * deltafactor 1.
+        Assert.Equal(100.0, Val(results.SelectSingleNode("output/finalresults/datasetinfo/dataset[@name='Proposed']/item[@index='A']/@value").Value), 3)
+        ' Mean of 10..100 cfs in the water year of the median's result.
+        Assert.Equal(55.0, Val(results.SelectSingleNode("output/finalresults/TSrelationship[@name='Same year']/dataset[@name='Existing']/result/@Q").Value), 3)
+    End Sub
+
 End Class

@@ -182,4 +182,102 @@ Public Class DialogTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TagMadeInTheSameSessionIsGivenWithItsID()
+        OnUi(Sub()
+                 Dim file As String = OpenProject({"Existing"}, {"Low flow"})
+                 Answer(Sub()
+                            With frmManageGeoQueries.DefInstance
+                                Answer(Sub()
+                                           frmAdd.DefInstance.txtName.Text = "riparian"
+                                           frmAdd.DefInstance.cmdOK.PerformClick()
+                                       End Sub)
+                                .cmdAdd.PerformClick()
+                                .fgTags.Cell(1, 1).SetFocus()
+                                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(.fgTags, {EventArgs.Empty})
+                                Answer(Sub()
+                                           frmTagSelector.DefInstance.cmdAddAll.PerformClick()
+                                           frmTagSelector.DefInstance.cmdOK.PerformClick()
+                                       End Sub)
+                                .cmdSelectTags.PerformClick()
+                                .cmdOK.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.mnuEditGeoqueryTags_Click(Nothing, EventArgs.Empty)
+                 Dim saved As ModelData = SaveAndReread(file)
+                 Dim tag As GeoQueryTag = saved.Criterion("Low flow").GeoQueryTags.Item(1)
+                 Assert.Equal("riparian", tag.Name)
+                 Assert.Equal(CType(saved.ProjectTagsClone(0), ProjectTag).ID, tag.ID)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddingOrChangingToAListedMissingDataValueIsRefused()
+        OnUi(Sub()
+                 OpenProject({"Existing"}, {})
+                 For Each value As Double In {-999, -901}
+                     frmMain.DefInstance.mobjEFM.LoadedModelData.MissingDataIdentifiers.Add(value, value)
+                 Next
+                 Dim refused As Integer = 0
+                 Dim refuse As Action = Sub() Answer(Sub()
+                                                         refused += 1
+                                                         Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = DialogResult.OK
+                                                     End Sub)
+                 Answer(Sub()
+                            With frmMissingDataIdentifiers.DefInstance
+                                Answer(Sub()
+                                           frmAdd.DefInstance.txtName.Text = "-901"
+                                           refuse()
+                                           frmAdd.DefInstance.cmdOK.PerformClick()
+                                       End Sub)
+                                .cmdAdd.PerformClick()
+                                Answer(Sub()
+                                           frmRename.DefInstance.cboExisting.SelectedIndex = frmRename.DefInstance.cboExisting.FindStringExact("-999")
+                                           frmRename.DefInstance.txtName.Text = "-901"
+                                           refuse()
+                                           frmRename.DefInstance.cmdOK.PerformClick()
+                                       End Sub)
+                                .cmdRename.PerformClick()
+                                .cmdCancel.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.mnuEditMissingDataIdentifiers_Click(Nothing, EventArgs.Empty)
+                 Assert.Equal(2, refused)
+                 Assert.Equal({-999.0, -901.0}, frmMain.DefInstance.mobjEFM.LoadedModelData.MissingDataIdentifiers.Values.Cast(Of Double)())
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CorrespondingStageGivesTheRegimeTheStagesDates()
+        OnUi(Sub()
+                 Dim file As String = OpenProject({"Existing"}, {})
+                 Dim series As String = ""
+                 For Each record As String() In {New String() {"FLOW", "2000-10-01", "1095"}, New String() {"STAGE", "2000-10-04", "1082"}}
+                     series &= "SERIES /RIVER/MILL/" & record(0) & "//1DAY/OBS/" & vbLf & "START " & record(1) & vbLf & String.Join(" ", Enumerable.Repeat("1", CInt(record(2)))) & vbLf
+                 Next
+                 System.IO.File.WriteAllText(Path.Combine(Path.GetDirectoryName(file), "Existing.dss"), series)
+                 With frmMain.DefInstance
+                     ' The user clicks the regime's row: focus enters the grid's frame
+                     Helpers.Gui.SSTabHelper.SetSelectedIndex(.SSTab1, 0)
+                     .ActiveControl = .txtInfo(0)
+                     .ActiveControl = .fgTSGrid
+                     Assert.True(.cmdOpenDSS.Enabled)
+                 End With
+                 Answer(Sub()
+                            With frmPathPicker.DefInstance
+                                Assert.True(PumpUntil(Function() .cmdOK.Enabled, 10))
+                                .tvCatalog.SelectedNode = .tvCatalog.Nodes.Find("FLOW", True).Single().FirstNode
+                                AnswerMessageBox(DialogResult.Yes)
+                                .cmdSelect.PerformClick()
+                                .cmdOK.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.cmdOpenDSS.PerformClick()
+                 With frmMain.DefInstance.mobjEFM.LoadedModelData.QZData(1).DSSInfo
+                     Assert.Equal({"FLOW", "STAGE"}, {.GetAttribute("CpartFlow"), .GetAttribute("CpartStage")})
+                     Assert.Equal({#10/4/2000#, #9/20/2003#}, {CDate(.GetAttribute("starting")), CDate(.GetAttribute("ending"))})
+                 End With
+             End Sub)
+    End Sub
+
 End Class
