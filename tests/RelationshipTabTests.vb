@@ -67,4 +67,81 @@ Public Class RelationshipTabTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ConfidenceIndexesAndHypothesisCurveAreSaved()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 With frmMain.DefInstance
+                     .cbOptions(1).CheckState = CheckState.Checked
+                     .cbOptions(2).CheckState = CheckState.Checked
+                     ' A click on the fourth star (its MouseDown) sets confidence 4
+                     GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                         .Invoke(.lblStar(4), {New MouseEventArgs(MouseButtons.Left, 1, 3, 3, 0)})
+                     .cbIndex(3).CheckState = CheckState.Checked
+                     Answer(Sub()
+                                Dim editor As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                                Dim grid As FlexCell.Grid = CType(editor.Controls.Find("FlexGrid1", True)(0), FlexCell.Grid)
+                                grid.Cell(1, 1).Text = "120"
+                                grid.Cell(1, 2).Text = "0.25"
+                                grid.Cell(2, 1).Text = "450"
+                                grid.Cell(2, 2).Text = "0.9"
+                                CType(editor.Controls.Find("OKButton", True)(0), Button).PerformClick()
+                            End Sub)
+                     .cmdHypoCurveEdit.PerformClick()
+                     .mnuFileSave_Click(Nothing, EventArgs.Empty)
+                 End With
+                 Dim saved As New ModelData
+                 saved.ReadFrom(file)
+                 With saved.Criterion("Low flow")
+                     Assert.Equal(4, .Confidence)
+                     Assert.Equal("D", .IndexesSelected)
+                     Dim points = .HypoCurve.GetElementsByTagName("item").Cast(Of XmlElement).Select(Function(e) e.GetAttribute("flowfreq") & "=" & e.GetAttribute("value"))
+                     Assert.Equal({"120=0.25", "450=0.9"}, points.ToArray())
+                 End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ComboRelationshipsRefuseADuplicateNameAndSaveTheirLayers()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 With frmMain.DefInstance
+                     Helpers.Gui.SSTabHelper.SetSelectedIndex(.SSTab1, 3)
+                     Application.DoEvents()
+                     Answer(Sub()
+                                frmAdd.DefInstance.txtName.Text = "Both"
+                                frmAdd.DefInstance.cmdOK.PerformClick()
+                            End Sub)
+                     .mnuEditComboAdd_Click(Nothing, EventArgs.Empty)
+                     ' The same name (any case) is refused; Yes asks again for another
+                     Answer(Sub()
+                                Answer(Sub()
+                                           Answer(Sub()
+                                                      frmAdd.DefInstance.txtName.Text = "Either"
+                                                      frmAdd.DefInstance.cmdOK.PerformClick()
+                                                  End Sub)
+                                           Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = DialogResult.Yes
+                                       End Sub)
+                                frmAdd.DefInstance.txtName.Text = "BOTH"
+                                frmAdd.DefInstance.cmdOK.PerformClick()
+                            End Sub)
+                     .mnuEditComboAdd_Click(Nothing, EventArgs.Empty)
+                     Assert.Equal("Either", .cboCombo.Text)
+
+                     .mnuEditComboConnectedLayerAdd_Click(Nothing, EventArgs.Empty)
+                     .cboPrimaryLayer(0).SelectedIndex = .cboPrimaryLayer(0).FindStringExact("Low flow")
+                     .cboAction(0).SelectedIndex = .cboAction(0).FindStringExact("OR")
+                     .cboConnectedLayer(0).SelectedIndex = .cboConnectedLayer(0).FindStringExact("Peaks")
+                     .mnuFileSave_Click(Nothing, EventArgs.Empty)
+                 End With
+                 Dim saved As New ModelData
+                 saved.ReadFrom(file)
+                 Assert.Equal({"Both", "Either"}, saved.ComboRelNames.Values.Cast(Of String).ToArray())
+                 With saved.ComboRel("Either")
+                     Assert.Equal({"1", "Low flow", "OR", "Peaks"}, {CStr(.ConnectedLayerCount), .PrimaryLayer, .Action(0), .ConnectedLayer(0)})
+                 End With
+                 Assert.Equal(0, saved.ComboRel("Both").ConnectedLayerCount)
+             End Sub)
+    End Sub
+
 End Class
