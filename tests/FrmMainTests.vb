@@ -53,6 +53,39 @@ Public Class FrmMainTests
         Return file
     End Function
 
+    ''' <summary>The tests' build folder, which holds the program's files as built.</summary>
+    Private Shared ReadOnly TestsBuild As String = Path.GetDirectoryName(New Uri(GetType(FrmMainTests).Assembly.CodeBase).LocalPath)
+
+    ''' <summary>The build folder (ending in "/") of a stand-in in stubs/.</summary>
+    Private Shared Function StubBuild(ByVal stub As String) As String
+        Return TestsBuild.Replace("/tests/bin/", "/stubs/" & stub & "/bin/") & "/"
+    End Function
+
+    ''' <summary>
+    ''' Copies the files beside EFMEditor.exe where the test runner loaded it (the program's folder,
+    ''' My.Application.Info.DirectoryPath) and returns that folder.
+    ''' </summary>
+    Private Shared Function BesideProgram(ByVal ParamArray files() As String) As String
+        Dim program As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        For Each f As String In files
+            File.Copy(f, Path.Combine(program, Path.GetFileName(f)), True)
+        Next
+        Return program
+    End Function
+
+    ''' <summary>The running processes whose command line holds all the given texts.</summary>
+    Private Shared Function ProcessesWith(ByVal ParamArray texts() As String) As List(Of Process)
+        Dim found As New List(Of Process)
+        For Each p As Process In Process.GetProcesses()
+            Try
+                Dim cmd As String = File.ReadAllText("/proc/" & p.Id & "/cmdline")
+                If texts.All(Function(t) cmd.Contains(t)) Then found.Add(p)
+            Catch ex As IOException
+            End Try
+        Next
+        Return found
+    End Function
+
     <Fact>
     Public Sub OpeningAProjectShowsItOnTheTabs()
         OnUi(Sub()
@@ -201,6 +234,125 @@ Public Class FrmMainTests
                      Assert.Equal(2, asked)
                      Assert.True(.Visible)
                  End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportWritesTheProjectBesideItForItsStylesheet()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 ' The program copies its stylesheet from its folder beside the report.
+                 BesideProgram(Path.Combine(TestsBuild, "report.xsl"))
+                 frmMain.DefInstance.mnuFileReport_Click(Nothing, EventArgs.Empty)
+                 Dim report As New XmlDocument
+                 report.Load(Path.Combine(Path.GetDirectoryName(file), "efmreport.xml"))
+                 Assert.EndsWith("href=""report.xsl""", report.SelectSingleNode("processing-instruction('xml-stylesheet')").Value)
+                 Assert.True(System.IO.File.Exists(Path.Combine(Path.GetDirectoryName(file), "report.xsl")))
+                 Assert.Equal("Rolling River", report.SelectSingleNode("EFMModel/Info/Title").InnerText)
+                 Assert.Equal({"Low flow", "High flow"}, report.SelectNodes("EFMModel/Criteria/Criterion/@name").Cast(Of XmlNode).Select(Function(n) n.Value))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActivatePlotterWarnsWithoutArraysAndStartsThePlotterWithTheComputedProject()
+        Const plotterKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\EFMEditorTests HEC-EFM Plotter"
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 Dim folder As String = Path.GetDirectoryName(file)
+                 With frmMain.DefInstance
+                     Dim caption As String = ""
+                     Answer(Sub()
+                                caption = Application.OpenForms(Application.OpenForms.Count - 1).Text
+                                Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = DialogResult.OK
+                            End Sub)
+                     .mnuActivatePlotter_Click(Nothing, EventArgs.Empty)
+                     Assert.Equal("Message", caption)
+
+                     ' Daily flows of both regimes; "Low flow" writes its arrays (to arrays.dss in the third format)
+                     For Each name As String In {"Existing", "Proposed"}
+                         System.IO.File.WriteAllText(Path.Combine(folder, name & ".dss"), "SERIES /ROLLING//FLOW//1DAY//" & vbLf & "START 1931-10-01" & vbLf & "10 20 30 40 50 60 70 80 90 100" & vbLf)
+                     Next
+                     For n As Integer = 1 To 2
+                         .fgTSGrid.Cell(n, 9).Text = "10/10/1931"
+                     Next
+                     .cbSeasonWanted.Checked = False
+                     .cbStatisticalQueryWanted(1).CheckState = CheckState.Checked
+                     .txtDuration.Text = "3"
+                     .cbOptions(0).CheckState = CheckState.Checked
+                     .mnuArrays_Click(.mnuArrays(2), EventArgs.Empty)
+                     .mnuEditRefresh_Click(Nothing, EventArgs.Empty)
+                     Assert.True(PumpUntil(Function() .mnuFileResults.Enabled))
+
+                     Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(plotterKey)
+                     key.SetValue("DisplayName", "HEC-EFM Plotter")
+                     key.SetValue("InstallLocation", StubBuild("EFMPlotter"))
+                     key.Close()
+                     Try
+                         .mnuActivatePlotter_Click(Nothing, EventArgs.Empty)
+                     Finally
+                         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(plotterKey)
+                     End Try
+                 End With
+                 Dim plotters As List(Of Process) = Nothing
+                 Assert.True(PumpUntil(Function()
+                                           plotters = ProcessesWith("HEC-EFMPlotter.exe", file)
+                                           Return plotters.Count > 0
+                                       End Function, 10))
+                 plotters.ForEach(Sub(p) p.Kill())
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InstallDemoWritesAProjectThatOpensWithItsRegimesAndRelationships()
+        OnUi(Sub()
+                 ' The program runs "Rolling River.exe" from its own folder; the demo writes to the Documents folder (HOME).
+                 Dim program As String = BesideProgram(Directory.GetFiles(StubBuild("RollingRiver")))
+                 Dim home As String = Environment.GetEnvironmentVariable("HOME")
+                 Dim documents As String = NewFolder()
+                 Environment.SetEnvironmentVariable("HOME", documents)
+                 Try
+                     AnswerMessageBox(DialogResult.OK)
+                     frmMain.DefInstance.mnuHelpInstallDemo_Click(Nothing, EventArgs.Empty)
+                 Finally
+                     Environment.SetEnvironmentVariable("HOME", home)
+                 End Try
+                 Dim file As String = Path.Combine(documents, "Rolling River", "Rolling River.efm")
+                 Dim demo As ModelData = Nothing
+                 Dim opened As Boolean = PumpUntil(Function()
+                                                       Try
+                                                           demo = New ModelData
+                                                           demo.ReadFrom(file)
+                                                           Return True
+                                                       Catch ex As Exception
+                                                           Return False
+                                                       End Try
+                                                   End Function, 30)
+                 ' The installer waits on its closing message.
+                 ProcessesWith(program, "Rolling River.exe").ForEach(Sub(p) p.Kill())
+                 Assert.True(opened)
+                 With frmMain.DefInstance
+                     .SetModelData(demo, file)
+                     Assert.Equal({"Unregulated", "With reservoir"}, {.fgTSGrid.Cell(1, 3).Text, .fgTSGrid.Cell(2, 3).Text})
+                     Assert.Equal({"Spring spawning flows", "Summer bank stability"}, .cmbCriterionSelector.Items.Cast(Of Object).Select(Function(item) item.ToString))
+                 End With
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitWithChangesAsksToSaveCancelStaysAndNoClosesWithoutWriting()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 Dim saved As String = System.IO.File.ReadAllText(file)
+                 Dim main As frmMain = frmMain.DefInstance
+                 main.txtInfo(1).Text = "A. Author"
+                 AnswerMessageBox(DialogResult.Cancel)
+                 main.mnuExit_Click(Nothing, EventArgs.Empty)
+                 Assert.True(main.Visible)
+                 Assert.Equal("A. Author", main.mobjEFM.LoadedModelData.Info(1))
+                 AnswerMessageBox(DialogResult.No)
+                 main.mnuExit_Click(Nothing, EventArgs.Empty)
+                 Assert.True(main.IsDisposed)
+                 Assert.Equal(saved, System.IO.File.ReadAllText(file))
              End Sub)
     End Sub
 
