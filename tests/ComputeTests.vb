@@ -63,8 +63,9 @@ Public Class ComputeTests
         Return crit.Evaluate(qz, "")
     End Function
 
+    ''' <summary>An outside program's compute through IEFM: it opens the saved project and computes it hidden.</summary>
     <Fact>
-    Public Sub RefreshWritesEachRegimesResult()
+    Public Sub ComputeOfAnOpenedProjectWritesEachRegimesResult()
         Dim efm As New EFMEditorLib.EFM
         Dim model As ModelData = NewModel(efm, "Existing", "Proposed")
         ' frmCanceller evaluates only relationships with a season, a duration or a rate of change.
@@ -85,10 +86,11 @@ Public Class ComputeTests
         low.DurationValueStatistic = 0
         low.Options(1) = True
         low.HypoTrackValue = 1
+        efm.SaveProject()
         Dim done As Boolean
         OnUi(Sub()
                  AddHandler efm.ComputeComplete, Sub() done = True
-                 efm.Compute(True)
+                 efm.Compute_WATPlan_Historical(model.WorkingFolder, "river.efm", False, True)
                  Assert.True(PumpUntil(Function() done))
              End Sub)
 
