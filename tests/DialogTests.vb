@@ -48,7 +48,6 @@ Public Class DialogTests
         Return saved
     End Function
 
-    ''' <summary>Answers the message box that the next call opens.</summary>
     <Fact>
     Public Sub AcceptingTheTermsReturnsToTheStart()
         OnUi(Sub()
@@ -194,7 +193,7 @@ Public Class DialogTests
                                        End Sub)
                                 .cmdAdd.PerformClick()
                                 .fgTags.Cell(1, 1).SetFocus()
-                                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(.fgTags, {EventArgs.Empty})
+                                Raise(.fgTags, "OnClick", EventArgs.Empty)
                                 Answer(Sub()
                                            frmTagSelector.DefInstance.cmdAddAll.PerformClick()
                                            frmTagSelector.DefInstance.cmdOK.PerformClick()

@@ -75,17 +75,16 @@ Public Class RelationshipTabTests
                      .cbOptions(1).CheckState = CheckState.Checked
                      .cbOptions(2).CheckState = CheckState.Checked
                      ' A click on the fourth star (its MouseDown) sets confidence 4
-                     GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                         .Invoke(.lblStar(4), {New MouseEventArgs(MouseButtons.Left, 1, 3, 3, 0)})
+                     Raise(.lblStar(4), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 3, 3, 0))
                      .cbIndex(3).CheckState = CheckState.Checked
                      Answer(Sub()
-                                Dim editor As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                                Dim grid As FlexCell.Grid = CType(editor.Controls.Find("FlexGrid1", True)(0), FlexCell.Grid)
-                                grid.Cell(1, 1).Text = "120"
-                                grid.Cell(1, 2).Text = "0.25"
-                                grid.Cell(2, 1).Text = "450"
-                                grid.Cell(2, 2).Text = "0.9"
-                                CType(editor.Controls.Find("OKButton", True)(0), Button).PerformClick()
+                                With frmNewGridEditor.DefInstance
+                                    .FlexGrid1.Cell(1, 1).Text = "120"
+                                    .FlexGrid1.Cell(1, 2).Text = "0.25"
+                                    .FlexGrid1.Cell(2, 1).Text = "450"
+                                    .FlexGrid1.Cell(2, 2).Text = "0.9"
+                                    .OKButton.PerformClick()
+                                End With
                             End Sub)
                      .cmdHypoCurveEdit.PerformClick()
                      .mnuFileSave_Click(Nothing, EventArgs.Empty)

@@ -61,6 +61,11 @@ Public Module TestSupport
         Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
     End Sub
 
+    ''' <summary>Raises a control's event as the user's mouse would, through its protected On... method.</summary>
+    Public Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
     ''' <summary>Pumps the message loop until the condition holds, for at most the given seconds.</summary>
     Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 60) As Boolean
         Dim until As Date = Now.AddSeconds(seconds)
