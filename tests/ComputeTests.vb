@@ -186,6 +186,16 @@ Public Class ComputeTests
     Public Sub DurationRelationshipCountsToItsIndexAndLendsItsWaterYear()
         Dim efm As New EFMEditorLib.EFM
         Dim model As ModelData = NewModel(efm, "Existing", "Proposed")
+        ' Judged by a hypothesis curve without points, Proposed is no change (deltafactor 0): this
+        ' relationship alone is left out of index A
+        Dim unrated As Criterion = AddRelationship(model, "Unrated")
+        unrated.SeasonalLimitWanted = True
+        unrated.SeasonLimit(1) = "07/01"
+        unrated.SeasonLimit(2) = "07/10"
+        unrated.Options(1) = True
+        unrated.Options(2) = True
+        unrated.HypoTrackValue = 2
+        unrated.IndexesSelected = "A"
         Dim median As Criterion = AddRelationship(model, "July median")
         median.SeasonalLimitWanted = True
         median.SeasonLimit(1) = "07/01"
@@ -202,7 +212,7 @@ Public Class ComputeTests
         sameYear.SeasonLimit(1) = "07/01"
         sameYear.SeasonLimit(2) = "07/10"
         sameYear.TimeSeriesSpec.SpecType = TimeSeriesSpec.enuTsSpecType.UseQofAnotherCriterion
-        sameYear.TimeSeriesSpec.PriorCriterionNumber = 1
+        sameYear.TimeSeriesSpec.PriorCriterionNumber = 2
         Dim done As Boolean
         OnUi(Sub()
                  AddHandler efm.ComputeComplete, Sub() done = True

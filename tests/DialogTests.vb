@@ -194,9 +194,10 @@ Public Class DialogTests
                                 .cmdAdd.PerformClick()
                                 .fgTags.Cell(1, 1).SetFocus()
                                 Raise(.fgTags, "OnClick", EventArgs.Empty)
+                                ' Enter confirms the chosen tags
                                 Answer(Sub()
                                            frmTagSelector.DefInstance.cmdAddAll.PerformClick()
-                                           frmTagSelector.DefInstance.cmdOK.PerformClick()
+                                           Raise(frmTagSelector.DefInstance, "ProcessDialogKey", Keys.Enter)
                                        End Sub)
                                 .cmdSelectTags.PerformClick()
                                 .cmdOK.PerformClick()
@@ -218,6 +219,7 @@ Public Class DialogTests
                      frmMain.DefInstance.mobjEFM.LoadedModelData.MissingDataIdentifiers.Add(value, value)
                  Next
                  Dim refused As Integer = 0
+                 Dim listed As String = ""
                  Dim refuse As Action = Sub() Answer(Sub()
                                                          refused += 1
                                                          Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = DialogResult.OK
@@ -237,11 +239,19 @@ Public Class DialogTests
                                            frmRename.DefInstance.cmdOK.PerformClick()
                                        End Sub)
                                 .cmdRename.PerformClick()
+                                ' A value with a thousands separator is listed as the number read
+                                Answer(Sub()
+                                           frmAdd.DefInstance.txtName.Text = "1,000"
+                                           frmAdd.DefInstance.cmdOK.PerformClick()
+                                       End Sub)
+                                .cmdAdd.PerformClick()
+                                listed = .lblMissingData.Text
                                 .cmdCancel.PerformClick()
                             End With
                         End Sub)
                  frmMain.DefInstance.mnuEditMissingDataIdentifiers_Click(Nothing, EventArgs.Empty)
                  Assert.Equal(2, refused)
+                 Assert.Equal("-999, -901, 1000", listed)
                  Assert.Equal({-999.0, -901.0}, frmMain.DefInstance.mobjEFM.LoadedModelData.MissingDataIdentifiers.Values.Cast(Of Double)())
              End Sub)
     End Sub

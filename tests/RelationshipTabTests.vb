@@ -101,6 +101,54 @@ Public Class RelationshipTabTests
     End Sub
 
     <Fact>
+    Public Sub HypothesisCurveFilledToItsLastRowKeepsEveryPointAsTheNumberRead()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 frmMain.DefInstance.cbOptions(1).CheckState = CheckState.Checked
+                 Answer(Sub()
+                            With frmNewGridEditor.DefInstance
+                                For row As Integer = 1 To .FlexGrid1.Rows - 1
+                                    .FlexGrid1.Cell(row, 1).Text = (row * 1000).ToString("N0")
+                                    .FlexGrid1.Cell(row, 2).Text = "0.5"
+                                Next
+                                .OKButton.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.cmdHypoCurveEdit.PerformClick()
+                 frmMain.DefInstance.mnuFileSave_Click(Nothing, EventArgs.Empty)
+                 Dim saved As New ModelData
+                 saved.ReadFrom(file)
+                 Dim flows = saved.Criterion("Low flow").HypoCurve.GetElementsByTagName("item").Cast(Of XmlElement).Select(Function(e) e.GetAttribute("flowfreq"))
+                 Assert.Equal(100, flows.Count())
+                 Assert.Equal({"1000", "100000"}, {flows.First(), flows.Last()})
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IndicesManagerTicksAnIndexBesideOneThatBeginsWithItsName()
+        OnUi(Sub()
+                 Dim file As String = OpenProject()
+                 Dim model As ModelData = frmMain.DefInstance.mobjEFM.LoadedModelData
+                 ' 27 indexes: A to Z, then I27
+                 For row As Integer = 2 To 28
+                     CType(model.ConfTrackDesc.AppendChild(model.ConfTrackDesc.OwnerDocument.CreateElement("item")), XmlElement).SetAttribute("index", If(row < 28, Chr(row + 63).ToString, "I27"))
+                 Next
+                 model.Criterion("Low flow").Options(2) = True
+                 model.Criterion("Low flow").IndexesSelected = "I I27"
+                 frmMain.DefInstance.SetModelData(model, file)
+                 Dim ticks As String() = Nothing
+                 Answer(Sub()
+                            With frmIndicesManager.DefInstance
+                                ticks = {.fgGrid.Cell(10, 3).Text, .fgGrid.Cell(28, 3).Text}
+                                .cmdCancel.PerformClick()
+                            End With
+                        End Sub)
+                 frmMain.DefInstance.cmdConfDescriptions.PerformClick()
+                 Assert.Equal({"1", "1"}, ticks)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ComboRelationshipsRefuseADuplicateNameAndSaveTheirLayers()
         OnUi(Sub()
                  Dim file As String = OpenProject()

@@ -61,8 +61,11 @@ Public Module TestSupport
         Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
     End Sub
 
-    ''' <summary>Raises a control's event as the user's mouse would, through its protected On... method.</summary>
-    Public Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)
+    ''' <summary>
+    ''' Raises a control's event as the user's mouse or keyboard would, through its protected
+    ''' method (On..., or ProcessDialogKey with a key).
+    ''' </summary>
+    Public Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As Object)
         GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
     End Sub
 

@@ -207,8 +207,8 @@ Module ModFindPlot
                 Case REG_SZ, REG_EXPAND_SZ
                     ' lcDataBuf1 counts the terminating byte, so copying one byte less leaves it
                     ' out.
-                    strData2 = Space(lcDataBuf1 - 1)
-                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, lcDataBuf1 - 1)
+                    strData2 = Space(Math.Max(lcDataBuf1 - 1, 0))
+                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, Math.Max(lcDataBuf1 - 1, 0))
                     objItem(1) = strData2
                     objItem(2) = VariantType.String
                 Case REG_BINARY
@@ -222,8 +222,8 @@ Module ModFindPlot
                 Case REG_MULTI_SZ
                     ' The two trailing terminator bytes are dropped. Nulls separating the inner
                     ' strings stay in.
-                    strData2 = Space(lcDataBuf1 - 2)
-                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, lcDataBuf1 - 2)
+                    strData2 = Space(Math.Max(lcDataBuf1 - 2, 0))
+                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, Math.Max(lcDataBuf1 - 2, 0))
                     objItem(1) = strData2
                     objItem(2) = VariantType.String
             End Select

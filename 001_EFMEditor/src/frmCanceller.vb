@@ -683,6 +683,9 @@ ErrHandler:
         mstrErrorMessage = Err.Description & " (" & lblLatelyDoing.Text & " in state " & tmrStateMachine.Tag & ")"
         RaiseEvent StatusMessage(mstrErrorMessage, False)
 
+        ' The steps stop here; Init_Now starts them again on the next load.
+        tmrStateMachine.Enabled = False
+        insideTick = False
         Me.Close()
 
     End Sub
@@ -742,15 +745,15 @@ ErrHandler:
 
                         bolhasvalue = False
                         For Each elemdataset In elemTS.SelectNodes("dataset")
-                            ' If any non-reference dataset has a deltafactor of 0, Exit For
-                            ' abandons the remaining relationships for this index. Val of a
-                            ' missing attribute also gives 0.
+                            ' If any non-reference dataset has a deltafactor of 0, this
+                            ' relationship is left out of the index; the others still count. Val
+                            ' of a missing attribute also gives 0.
                             If Val(elemdataset.GetAttribute("reference")) = 0 And Val(elemdataset.GetAttribute("deltafactor")) = 0 Then
                                 bolhasvalue = True
                             End If
                         Next
                         If bolhasvalue Then
-                            Exit For
+                            Continue For
                         End If
 
                         eltOptions = elemTS.SelectSingleNode("dataset[@id='" & eltTS.GetAttribute("id") & "']")
@@ -790,16 +793,16 @@ ErrHandler:
     End Sub
 
     'returns whether the index is among those selected
-    Private Function IndexSelected(ByRef strIndices As String, ByRef strIndex As String) As Boolean
+    Private Function IndexSelected(ByRef strIndices As String, ByVal strIndex As String) As Boolean
         Dim strArray As String()
         Dim strArray2 As String()
 
         modMain.SplitItems(strIndices, strArray)
-        strArray2 = Filter(strArray, strIndex, True, CompareMethod.Text)
+        strArray2 = Array.FindAll(strArray, Function(item) String.Equals(item, strIndex, StringComparison.OrdinalIgnoreCase))
 
-        ' Filter keeps every entry that contains strIndex as a substring, ignoring case. The
-        ' result is True only for exactly one match. For example, "A" matches both "A" and "AB"
-        ' and gives False, and no match gives an upper bound of -1.
+        ' FindAll keeps every entry equal to strIndex, ignoring case. The result is True only for
+        ' exactly one match. For example, "I" matches "I" but not "I27", and no match gives an
+        ' upper bound of -1.
         Return strArray2.GetUpperBound(0) = 0
 
     End Function

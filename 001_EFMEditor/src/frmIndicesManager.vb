@@ -267,10 +267,11 @@ Friend Class frmIndicesManager
                     strIndexes = frmMain.DefInstance.mobjEFM.LoadedModelData.CriterionByIndex(intCounter).IndexesSelected
                     Call modMain.SplitItems(strIndexes, messages)
                     For intRow = cGridFirstRow To .Rows - 1
-                        strIndexArray = Filter(messages, .Cell(intRow, cGridColIndex).Text, True, CompareMethod.Text)
-                        ' Filter keeps every entry containing the index text, ignoring case. Only
-                        ' exactly one match gives upper bound 0; True converts to -1, so Abs
-                        ' stores "1". No match (bound -1) or several matches store "0".
+                        strIndexArray = Array.FindAll(messages, Function(item) String.Equals(item, .Cell(intRow, cGridColIndex).Text, StringComparison.OrdinalIgnoreCase))
+                        ' FindAll keeps every entry equal to the index text, ignoring case, so "I"
+                        ' does not match "I27". Only exactly one match gives upper bound 0; True
+                        ' converts to -1, so Abs stores "1". No match (bound -1) or several
+                        ' matches store "0".
                         .Cell(intRow, lngTruePos + 2).Text = Math.Abs(CInt(strIndexArray.GetUpperBound(0) = 0))
                     Next intRow
                 End If

@@ -92,6 +92,7 @@ Partial Public Class frmMain
             If Value = 0 Then Value = 1
 
             mblnDontSync = True
+            fgTSGrid.Rows = Value + 1
             'Checks to see that NumberIntervals is set to something
             'If not set NumberIntervals to 1 always
             If fgTSGrid.Rows > 1 Then

@@ -806,14 +806,14 @@ ErrHandler:
         ' Change status bar point to show saving file
         Me.StatusBar1.Items("msg").Text = "Saving to " & newPathFilename & "..."
 
-        Me.StatusBar1.Items("msg").Text = "File saved to " & newPathFilename
-
         ' The File save as makes this model the working model
         ' SourcePathname
         ' WorkingFolder
         mobjEFM.SourcePathname = newPathFilename
         mobjEFM.LoadedModelData.WorkingFolder = WorkingFolder
         mobjEFM.LoadedModelData.WriteTo(newPathFilename)
+
+        Me.StatusBar1.Items("msg").Text = "File saved to " & newPathFilename
 
         ' Update MRU list
         AddToMRUList(newPathFilename)

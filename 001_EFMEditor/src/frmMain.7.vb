@@ -321,9 +321,9 @@ Err_Handler:
 
 
         With cmbExceedancePct
-			' The magnitude is tested, so 0 and 100 are both rejected. The accepted range is
-			' 0.00001 to 99.9999.
-			sngPct = System.Math.Abs(Val(.Text))
+			' 0, 100 and negative values (other than -50 above) are rejected. The accepted range
+			' is 0.00001 to 99.9999.
+			sngPct = Val(.Text)
 			If sngPct < 0.00001 Or sngPct > 99.9999 Then
 				MessageBox.Show("Percent exceedance must be a number between 0 and 100% or equal to -50%.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Cancel = True

@@ -191,7 +191,7 @@ Friend Class frmMissingDataIdentifiers
                 If curValue.Length > 0 Then
                     MessageBox.Show(strExists, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Me.mdictMDI.Add(Val(sValue), Val(sValue))
+                    Me.mdictMDI.Add(value, value)
                     Me.lblMissingData.Text = Me.FormValueString(mdictMDI)
                     Me.cmdApply.Enabled = True
                     Me.cmdOK.Enabled = True
@@ -232,7 +232,8 @@ Friend Class frmMissingDataIdentifiers
                 Double.TryParse(sName, value)
                 'get the numeric value of the value they want to delete
 
-                If Not value = 0 Then
+                ' An empty name from the dialog means the user cancelled; 0 is a value like any other.
+                If sName.Length > 0 Then
                     Me.mdictMDI.Remove(value)
                     Me.lblMissingData.Text = Me.FormValueString(mdictMDI)
                     Me.cmdApply.Enabled = True
@@ -291,9 +292,9 @@ Friend Class frmMissingDataIdentifiers
 
     Private Function FindValue(ByVal Value As String, ByVal dictValues As IDictionary) As String
 
-        If dictValues.Contains(Val(Value)) Then
+        If dictValues.Contains(CDbl(Value)) Then
 
-            Return CStr(dictValues(Val(Value)))
+            Return CStr(dictValues(CDbl(Value)))
         Else
             'value not found
             Return ""

@@ -31,9 +31,9 @@ Friend Class frmMsgBox
     Public g_lBtnClicked As Integer
     Public g_bDontAsk As Boolean
 
-    Const MB_ICONEXCLAMATION As Integer = &H31s
-    Const MB_ICONHAND As Integer = &H11s
-    Const MB_ICONINFORMATION As Integer = &H41s
+    Const MB_ICONEXCLAMATION As Integer = &H30s
+    Const MB_ICONHAND As Integer = &H10s
+    Const MB_ICONINFORMATION As Integer = &H40s
 
     Const GWL_STYLE As Integer = (-16)
     Const WS_SYSMENU As Integer = &H80000
@@ -211,7 +211,6 @@ Friend Class frmMsgBox
 
     Private Sub LoadIcon(ByRef MsgIcon As eMsgIcon)
         Dim hBitmap As Integer
-        Dim frmPic As New frmMsgBox
         ' The enum is tested as a Boolean: mbNone (0) means no icon, and any other value means an
         ' icon.
         If MsgIcon Then
@@ -229,8 +228,13 @@ Friend Class frmMsgBox
                 Case eMsgIcon.mbQuestion
                     hBitmap = user32.LoadStandardIcon(0, StandardIconEnum.IDI_QUESTION)
             End Select
-            Using frmPic
-                user32.DrawIcon(CInt(frmPic.CreateGraphics().GetHdc()), 9, 10, hBitmap)
+            ' The icon is drawn into this form's background image, which keeps it through repaints,
+            ' left of the label (780 twips) and above the buttons (900 twips).
+            Me.BackgroundImage = New Bitmap(CInt(VB6.TwipsToPixelsX(780)), CInt(VB6.TwipsToPixelsY(900)))
+            Me.BackgroundImageLayout = ImageLayout.None
+            Using g As Graphics = Graphics.FromImage(Me.BackgroundImage)
+                user32.DrawIcon(CInt(g.GetHdc()), 9, 10, hBitmap)
+                g.ReleaseHdc()
             End Using
         Else
             'UPGRADE_WARNING: Couldn't resolve default property of object Me.Cls. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -301,7 +305,7 @@ Friend Class frmMsgBox
                 ' If this button is farther right than the maximum allowed and
                 ' it is not the first button, move it to Left 120 twips of
                 ' the first button and Top 120 twips under the bottommost button.
-                If VB6.PixelsToTwipsX(.Width) + VB6.PixelsToTwipsX(.Left) + 120 > bestWidth Then
+                If i > 0 AndAlso VB6.PixelsToTwipsX(.Width) + VB6.PixelsToTwipsX(.Left) + 120 > bestWidth Then
                     j = j + 1
                     ReDim Preserve btnWidth(j)
                     ReDim Preserve row(j)
@@ -380,11 +384,12 @@ Friend Class frmMsgBox
         ' The form is never narrower than 3330 twips.
         If VB6.PixelsToTwipsX(Me.Width) < 3330 Then Me.Width = VB6.TwipsToPixelsX(3330)
         lblMsg.Height = CreateGraphics().MeasureString(Promt, Font).Height
-        ' A prompt wider than three quarters of the screen has its label width capped there, and
-        ' the form takes the full screen width.
+        ' A prompt wider than three quarters of the screen has its label width capped there, its
+        ' lines wrapped and its height grown to fit them, and the form takes the full screen width.
         If VB6.PixelsToTwipsX(lblMsg.Left) + VB6.PixelsToTwipsX(lblMsg.Width) + 240 > VB6.PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) * 0.75 Then
-            lblMsg.AutoSize = True
+            lblMsg.AutoSize = False
             lblMsg.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) * 0.75 - (VB6.PixelsToTwipsX(lblMsg.Left) + 120))
+            lblMsg.Height = lblMsg.GetPreferredSize(New Size(lblMsg.Width, 0)).Height
             Me.Width = Screen.PrimaryScreen.Bounds.Width
         End If
     End Sub
@@ -399,6 +404,7 @@ Friend Class frmMsgBox
     End Sub
 
     Private Sub frmMsgBox_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
-
+        ' Closing disposed the controls; disposing the form makes DefInstance build a fresh one.
+        Me.Dispose()
     End Sub
 End Class

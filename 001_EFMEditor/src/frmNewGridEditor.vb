@@ -225,10 +225,10 @@ Friend Class frmNewGridEditor
         End If
         With Me
             'bound the form's size
-            If VB6.PixelsToTwipsX(.Width) < VB6.TwipsToPixelsX(4500) Then
+            If VB6.PixelsToTwipsX(.Width) < 4500 Then
                 .Width = VB6.TwipsToPixelsX(4500)
             End If
-            If VB6.PixelsToTwipsY(.Height) < VB6.TwipsToPixelsY(4320) Then
+            If VB6.PixelsToTwipsY(.Height) < 4320 Then
                 .Height = VB6.TwipsToPixelsY(4320)
             End If
             'set location and size of controls scaled to form
@@ -256,10 +256,14 @@ Friend Class frmNewGridEditor
         Dim msg As String = "There are missing data in the hypothesis curve table.  Unpaired values " _
                                      & "and blank rows (and any data that follow) will be cleared when that table is closed.  Proceed with Ok?"
         Dim result As DialogResult
+        ' The pair is the grid's last two columns: flow and value, or index and description.
+        Dim col As Integer = FlexGrid1.Cols - 2
         With FlexGrid1
+            ' A table filled to its last row keeps every row.
+            nodeCount = .Rows - 1
             For i_Renamed = 1 To .Rows - 1
-                If Len(.Cell(i_Renamed, 1).Text) > 0 Then ' if there is data in col1
-                    If Len(.Cell(i_Renamed, 2).Text) = 0 Then ' .cell(row,1) is not blank but .cell(row, 2) is blank
+                If Len(.Cell(i_Renamed, col).Text) > 0 Then ' if there is data in the pair's first column
+                    If Len(.Cell(i_Renamed, col + 1).Text) = 0 Then ' the first cell is not blank but the second is blank
                         'popup message and delete all below this row
                         result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                         If result = DialogResult.Cancel Then
@@ -270,8 +274,8 @@ Friend Class frmNewGridEditor
                             Exit For
                         End If
                     End If
-                ElseIf Len(.Cell(i_Renamed, 2).Text) > 0 Then
-                    If Len(.Cell(i_Renamed, 1).Text) = 0 Then ' .cell(row,1) is blank but .cell(row,2) is not blank
+                ElseIf Len(.Cell(i_Renamed, col + 1).Text) > 0 Then
+                    If Len(.Cell(i_Renamed, col).Text) = 0 Then ' the first cell is blank but the second is not blank
                         'popup message and delete all below this row
                         result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                         If result = DialogResult.Cancel Then
@@ -282,11 +286,11 @@ Friend Class frmNewGridEditor
                             Exit For
                         End If
                     End If
-                Else 'Both .cell(row,1) and .cell(row,2) in this row are blank -> look for more data only below this row
+                Else 'Both cells of the pair in this row are blank -> look for more data only below this row
                     ' A blank row warns only when some later row still holds data. Trailing blank
                     ' rows end the table silently.
                     For j As Integer = i_Renamed + 1 To .Rows - 1
-                        If Len(.Cell(j, 1).Text) > 0 Or Len(.Cell(j, 2).Text) > 0 Then
+                        If Len(.Cell(j, col).Text) > 0 Or Len(.Cell(j, col + 1).Text) > 0 Then
                             result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                             If result = DialogResult.Cancel Then
                                 Exit Sub
@@ -317,8 +321,8 @@ Friend Class frmNewGridEditor
                     If Double.TryParse(FlexGrid1.Cell(i_Renamed, 1).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newFlow) And _
                         Double.TryParse(FlexGrid1.Cell(i_Renamed, 2).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newValue) Then
                         ' if all is good, record flowfreq and set associated value
-                        curve.SetAttribute("flowfreq", CStr(Val(FlexGrid1.Cell(i_Renamed, 1).Text)))
-                        curve.SetAttribute("value", CStr(Val(FlexGrid1.Cell(i_Renamed, 2).Text)))
+                        curve.SetAttribute("flowfreq", newFlow.ToString(CultureInfo.InvariantCulture))
+                        curve.SetAttribute("value", newValue.ToString(CultureInfo.InvariantCulture))
                     Else
                         eltBoundData.RemoveChild(curve)
                     End If

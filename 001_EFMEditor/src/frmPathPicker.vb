@@ -137,8 +137,14 @@ Friend Class frmPathPicker
                 End Using
             Case Else
                 Mess = "Grouping..."
-                CatalogAsDataTable(strCatFile)
-                System.IO.File.Delete(strCatFile)
+                Try
+                    CatalogAsDataTable(strCatFile)
+                Finally
+                    ' The catalog goes, and so does the empty file GetTempFileName made under its
+                    ' name without ".dsc".
+                    System.IO.File.Delete(strCatFile)
+                    System.IO.File.Delete(System.IO.Path.ChangeExtension(strCatFile, Nothing))
+                End Try
                 If mDatTable.Rows.Count = 0 Then Mess = "Catalog is empty"
         End Select
     End Sub
@@ -285,6 +291,7 @@ Friend Class frmPathPicker
                 End While
                 sr.Close()
             Catch ex As Exception
+                If sr IsNot Nothing Then sr.Close()
                 Throw New Exception("Error vbObjectError + DSSErrors.dssCatalogIssue  in " & strName)
             End Try
         Catch exc As Exception

@@ -42,8 +42,9 @@ Module modBrowse
         udtBrowse.lpfn = FARPROC(AddressOf BrowseCallbackProc)
 
         ' The callback gets this block as lpData. It must stay allocated until SHBrowseForFolder
-        ' returns, which is why LocalFree comes after the dialog.
-        lpSelPath = UpgradeSupport.SafeNative.kernel32.LocalAlloc(LPTR, sSelPath.Length)
+        ' returns, which is why LocalFree comes after the dialog. The extra byte, zeroed by LPTR,
+        ' ends the string.
+        lpSelPath = UpgradeSupport.SafeNative.kernel32.LocalAlloc(LPTR, sSelPath.Length + 1)
         UpgradeSupport.SafeNative.kernel32.MoveMemory(lpSelPath, sSelPath, sSelPath.Length)
 
         udtBrowse.lParam = lpSelPath

@@ -53,8 +53,8 @@ Module modCenterMsgbox
             Call UpgradeSupport.SafeNative.user32.UnhookWindowsHookEx(plMsgHook)
         End If
 
-        ' Returning 0 lets the activation go ahead.
-        CenterMsgCallBack = 0
+        ' The event goes on to the thread's other hooks, and their answer lets the activation go ahead.
+        CenterMsgCallBack = UpgradeSupport.SafeNative.user32.CallNextHookEx(plMsgHook, lMsg, wParam, lParam)
 
 	End Function
 End Module

@@ -120,9 +120,9 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
     ''' <returns>Whether or not the path is a valid UNC path.</returns>
     Private Function IsUNC(ByRef strPath As String) As Boolean
         Dim boolStatus As Boolean = False
-        ' Any root that does not end in ":\" counts as UNC. That includes the empty root of a
-        ' relative path.
-        boolStatus = Path.GetPathRoot(strPath).Substring(Math.Max(Path.GetPathRoot(strPath).Length - 2, 0)) <> ":\"
+        ' Any root that is not a drive ("C:" or "C:\") counts as UNC. That includes the empty root
+        ' of a relative path.
+        boolStatus = Not Path.GetPathRoot(strPath).TrimEnd("\"c).EndsWith(":")
         IsUNC = boolStatus
     End Function
 

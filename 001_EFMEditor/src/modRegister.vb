@@ -11,6 +11,7 @@ Module modRegister
 
     Private Const STATUS_WAIT_0 As Integer = &H0
     Private Const WAIT_OBJECT_0 As Integer = STATUS_WAIT_0
+    Private Const INFINITE As Integer = -1
 
     Public Enum STATUS
         File_Could_Not_Be_Loaded_Into_Memory_Space = 1
@@ -77,7 +78,10 @@ Module modRegister
             ' Not -1 is 0 and Not 0 is -1, so this branch runs on a timeout or a failed wait.
             If (Not wait_status) <> 0 Then
                 GetExitCodeThread(hThread, Exit_code)
-                ExitThread(Exit_code)
+                ' The hung worker is ended, and the library is freed only once it no longer runs.
+                TerminateThread(hThread, Exit_code)
+                WaitForSingleObject(hThread, INFINITE)
+                CloseHandle(hThread)
 
                 Status_Renamed = STATUS.ActiveX_Component_Registration_Failed
 
@@ -85,7 +89,12 @@ Module modRegister
                 RegisterComponent = Status_Renamed
                 Exit Function
             Else
-                If RegFunction = REGISTER_FUNCTIONS.DllRegisterServer Then
+                ' The export's result (S_OK is 0) is the thread's exit code.
+                GetExitCodeThread(hThread, Exit_code)
+                If Exit_code <> 0 Then
+                    Status_Renamed = STATUS.ActiveX_Component_Registration_Failed
+
+                ElseIf RegFunction = REGISTER_FUNCTIONS.DllRegisterServer Then
                     Status_Renamed = STATUS.ActiveX_Component_Registered_Successfully
 
                 ElseIf RegFunction = REGISTER_FUNCTIONS.DllUnRegisterServer Then
@@ -100,6 +109,10 @@ Module modRegister
 
             End If
 
+        Else
+            ' No thread to run the export: the library is released and the registration failed.
+            Status_Renamed = STATUS.ActiveX_Component_Registration_Failed
+            FreeLibraryRegister(Handle_kernel32)
         End If
 
         RegisterComponent = Status_Renamed

@@ -433,9 +433,9 @@ Partial Public Class EFM
         End If
 
         RaiseEvent StatusMessage("Canceling Compute", False)
-        ' Tag 99 tells the canceller's state machine to cancel. Only ModelData is checked here, so
-        ' Compute must already have created the canceller.
-        mobjfrmCanceller.tmrStateMachine.Tag = 99 'set State machine to Canceling
+        ' Tag 99 tells the canceller's state machine to cancel. Before the first compute there is
+        ' no canceller and nothing to cancel.
+        If mobjfrmCanceller IsNot Nothing Then mobjfrmCanceller.tmrStateMachine.Tag = 99 'set State machine to Canceling
     End Sub
 
     Public Sub displayApplication() Implements EFMEditor.IEFM.displayApplication

@@ -96,8 +96,9 @@ Namespace UpgradeSupport.SafeNative
             Return 0
         End Function
 
-        Public Shared Sub ExitThread(ByVal dwExitCode As Integer)
-        End Sub
+        Public Shared Function TerminateThread(ByVal hThread As Integer, ByVal dwExitCode As Integer) As Integer
+            Return 0
+        End Function
 
         Public Shared Function CloseHandle(ByVal hObject As Integer) As Integer
             Return 0

@@ -5,7 +5,7 @@
 ' other programs on the X display (x11.vb; those take only the text, placement and activation
 ' calls). GetDesktopWindow is a fixed handle whose children are the top-level windows.
 ' Plain stand-ins with no meaning here: GetKeyboardState (leaves the buffer, no key is down),
-' SetWindowsHookEx/UnhookWindowsHookEx (no hook; the callback is never called), LoadStandardIcon
+' SetWindowsHookEx/UnhookWindowsHookEx/CallNextHookEx (no hook; the callback is never called), LoadStandardIcon
 ' and DrawIcon (zero handle, nothing drawn); they return 0 so the caller goes on.
 Imports UpgradeSupport.UnsafeNative
 Imports UpgradeSupport.UnsafeNative.Structures
@@ -226,6 +226,10 @@ Namespace UpgradeSupport.SafeNative
         End Function
 
         Public Shared Function UnhookWindowsHookEx(ByVal hHook As Integer) As Integer
+            Return 0
+        End Function
+
+        Public Shared Function CallNextHookEx(ByVal hHook As Integer, ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
             Return 0
         End Function
 
