@@ -155,6 +155,15 @@ Public Class FrmMainTests
                      .cmbCriterionSelector.SelectedIndex = 1
                      Assert.Equal("Low flow", .mobjEFM.CurrentCriterion.CriterionName)
                      Assert.Equal("Low flow", .cmbCriterionSelector.Text)
+
+                     ' Leaving the tab is refused too; once mended, the next change goes through
+                     Helpers.Gui.SSTabHelper.SetSelectedIndex(.SSTab1, 1)
+                     AnswerMessageBox(DialogResult.OK)
+                     Helpers.Gui.SSTabHelper.SetSelectedIndex(.SSTab1, 3)
+                     Assert.Equal(1, .SSTab1.SelectedIndex)
+                     .cmbExceedancePct.Text = "10"
+                     Helpers.Gui.SSTabHelper.SetSelectedIndex(.SSTab1, 3)
+                     Assert.True(.mnuEditCombo.Enabled)
                  End With
              End Sub)
     End Sub
