@@ -599,6 +599,8 @@ Partial Public Class frmCanceller
 
             Summarize = meltRawOutput
         Catch ex As Exception
+            ' The failure itself reaches the step's error message.
+            Throw
         End Try
 
         ' SetIndexes works on the finalresults element that was just added to meltRawOutput.
