@@ -32,11 +32,7 @@ Public Class DialogTests
             If tagName.Length > 0 Then crit.GeoQueryTags.Add(New GeoQueryTag With {.ID = 1, .Name = tagName, .TagDescription = "none yet"})
         Next
         efm.SaveProject()
-        Dim opened As New ModelData
-        opened.ReadFrom(file)
-        frmMain.DefInstance.SetModelData(opened, file)
-        frmMain.DefInstance.Show()
-        Application.DoEvents()
+        ShowInMainWindow(file)
         Return file
     End Function
 

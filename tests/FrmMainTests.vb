@@ -45,11 +45,7 @@ Public Class FrmMainTests
         combo.ConnectedLayerCount = 1
         model.WriteTo(file)
 
-        Dim opened As New ModelData
-        opened.ReadFrom(file)
-        frmMain.DefInstance.SetModelData(opened, file)
-        frmMain.DefInstance.Show()
-        Application.DoEvents()
+        ShowInMainWindow(file)
         Return file
     End Function
 

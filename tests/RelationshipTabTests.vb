@@ -19,10 +19,7 @@ Public Class RelationshipTabTests
             crit.CriterionName = name
         Next
         model.WriteTo(file)
-        Dim opened As New ModelData
-        opened.ReadFrom(file)
-        frmMain.DefInstance.SetModelData(opened, file)
-        frmMain.DefInstance.Show()
+        ShowInMainWindow(file)
         Helpers.Gui.SSTabHelper.SetSelectedIndex(frmMain.DefInstance.SSTab1, 1)
         Application.DoEvents()
         Return file

@@ -80,6 +80,15 @@ Public Module TestSupport
         Return True
     End Function
 
+    ''' <summary>Reads the project file and shows it in the main window, as opening it does.</summary>
+    Public Sub ShowInMainWindow(ByVal file As String)
+        Dim opened As New EFMEngine.ModelData
+        opened.ReadFrom(file)
+        EFMEditor.frmMain.DefInstance.SetModelData(opened, file)
+        EFMEditor.frmMain.DefInstance.Show()
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>A new empty folder for one test.</summary>
     Public Function NewFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "efmtest-" & Guid.NewGuid().ToString("N"))
