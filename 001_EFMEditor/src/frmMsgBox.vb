@@ -299,7 +299,9 @@ Friend Class frmMsgBox
             End If
             With btnAction(i)
                 ' Adjust width
-                .Width = CreateGraphics().MeasureString(CStr(btnText(i)) + "WW", Font).Width
+                Using g As Graphics = CreateGraphics()
+                    .Width = g.MeasureString(CStr(btnText(i)) + "WW", Font).Width
+                End Using
                 .Text = CStr(btnText(i))
                 .Visible = True
                 ' If this button is farther right than the maximum allowed and
@@ -372,7 +374,9 @@ Friend Class frmMsgBox
 
     Private Sub SetLabelWidth(ByRef Promt As String, ByRef MsgIcon As eMsgIcon)
         lblMsg.Text = Promt
-        lblMsg.Width = CreateGraphics().MeasureString(Promt, Font).Width
+        Using g As Graphics = CreateGraphics()
+            lblMsg.Width = g.MeasureString(Promt, Font).Width
+        End Using
         If MsgIcon Then
             ' 780 twips leaves room for the icon on the left, and 180 twips is the margin when
             ' there is no icon.
@@ -383,7 +387,9 @@ Friend Class frmMsgBox
         Me.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(lblMsg.Left) + VB6.PixelsToTwipsX(lblMsg.Width) + 240)
         ' The form is never narrower than 3330 twips.
         If VB6.PixelsToTwipsX(Me.Width) < 3330 Then Me.Width = VB6.TwipsToPixelsX(3330)
-        lblMsg.Height = CreateGraphics().MeasureString(Promt, Font).Height
+        Using g As Graphics = CreateGraphics()
+            lblMsg.Height = g.MeasureString(Promt, Font).Height
+        End Using
         ' A prompt wider than three quarters of the screen has its label width capped there, its
         ' lines wrapped and its height grown to fit them, and the form takes the full screen width.
         If VB6.PixelsToTwipsX(lblMsg.Left) + VB6.PixelsToTwipsX(lblMsg.Width) + 240 > VB6.PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) * 0.75 Then
