@@ -128,14 +128,7 @@ Public Class DialogTests
     Public Sub ReorderingRelationshipsChangesTheirOrderInTheSavedProject()
         OnUi(Sub()
                  Dim file As String = OpenProject({"Existing"}, {"Low flow", "High flow", "Spawning"})
-                 Answer(Sub()
-                            With frmReorder.DefInstance
-                                .lstItems.SelectedIndex = 2
-                                .cmdUp.PerformClick()
-                                .cmdUp.PerformClick()
-                                .cmdOK.PerformClick()
-                            End With
-                        End Sub)
+                 AnswerReorderThirdFirst()
                  frmMain.DefInstance.mnuEditRelationshipReorder_Click(Nothing, EventArgs.Empty)
                  Dim saved As ModelData = SaveAndReread(file)
                  Assert.Equal({"Spawning", "Low flow", "High flow"}, {saved.CriterionByIndex(1).CriterionName, saved.CriterionByIndex(2).CriterionName, saved.CriterionByIndex(3).CriterionName})

@@ -34,14 +34,7 @@ Public Class RelationshipTabTests
                      .cbTimeSeriesSpec(3).CheckState = CheckState.Checked
                      .cmbPriorCrit.SelectedIndex = .cmbPriorCrit.FindStringExact("Peaks")
                      ' Peaks first, as frmReorder answers
-                     Answer(Sub()
-                                With frmReorder.DefInstance
-                                    .lstItems.SelectedIndex = 2
-                                    .cmdUp.PerformClick()
-                                    .cmdUp.PerformClick()
-                                    .cmdOK.PerformClick()
-                                End With
-                            End Sub)
+                     AnswerReorderThirdFirst()
                      .mnuEditRelationshipReorder_Click(Nothing, EventArgs.Empty)
                      .mnuFileSave_Click(Nothing, EventArgs.Empty)
                      Dim saved As New ModelData

@@ -56,6 +56,18 @@ Public Module TestSupport
         t.Start()
     End Sub
 
+    ''' <summary>Answers the reorder dialog that the next call opens: the third item goes first.</summary>
+    Public Sub AnswerReorderThirdFirst()
+        Answer(Sub()
+                   With EFMEditor.frmReorder.DefInstance
+                       .lstItems.SelectedIndex = 2
+                       .cmdUp.PerformClick()
+                       .cmdUp.PerformClick()
+                       .cmdOK.PerformClick()
+                   End With
+               End Sub)
+    End Sub
+
     ''' <summary>Answers the message box that the next call opens with the given result.</summary>
     Public Sub AnswerMessageBox(ByVal result As DialogResult)
         Answer(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = result)
