@@ -914,10 +914,10 @@ Partial Class frmMain
 		Me._cbOptions_2.TabIndex = 74
 		Me._cbOptions_2.Text = "&Confidence tracking"
 		Me.MainMenuStrip = Me.MainMenu1
-		Me.InitializeComponentPart2()
-		Me.InitializeComponentPart3()
-		Me.InitializeComponentPart4()
-		Me.InitializeComponentPart5()
+		Me.InitializePropertiesTabAndQueryFrames()
+		Me.InitializeStatisticalQueriesFrame()
+		Me.InitializeOptionsTablesAndComboTabs()
+		Me.InitializeIntroPanelAndForm()
 	End Sub
 #End Region
 End Class

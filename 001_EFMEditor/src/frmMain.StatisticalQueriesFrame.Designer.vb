@@ -1,7 +1,7 @@
 Partial Class frmMain
 	Inherits System.Windows.Forms.Form
 
-    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart3()
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeStatisticalQueriesFrame()
         Me._cmdDots_1.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmdDots_1.Location = New System.Drawing.Point(202, 73)
         Me._cmdDots_1.Name = "_cmdDots_1"

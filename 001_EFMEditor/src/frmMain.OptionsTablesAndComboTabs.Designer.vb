@@ -1,7 +1,7 @@
 Partial Class frmMain
 	Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
-	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart4()
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeOptionsTablesAndComboTabs()
 		Me._cbIndex_1.BackColor = System.Drawing.SystemColors.Control
 		Me._cbIndex_1.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cbIndex_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

@@ -10,9 +10,9 @@ Imports FlexCell
 Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
-	''' <summary>Part 2 of the InitializeComponent code.</summary>
+	''' <summary>Lays out the Properties tab and the query frames of the Relationships tab.</summary>
 	<System.Diagnostics.DebuggerStepThrough()> _
-	Private Sub InitializeComponentPart2()
+	Private Sub InitializePropertiesTabAndQueryFrames()
 		'
 		'SSTab1
 		'

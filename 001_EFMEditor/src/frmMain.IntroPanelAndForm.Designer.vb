@@ -2,7 +2,7 @@ Partial Class frmMain
 	Inherits System.Windows.Forms.Form
 	
 	<System.Diagnostics.DebuggerStepThrough()> _
-	Private Sub InitializeComponentPart5()
+	Private Sub InitializeIntroPanelAndForm()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Me._cboConnectedLayer_0.BackColor = System.Drawing.SystemColors.Window
         Me._cboConnectedLayer_0.Cursor = System.Windows.Forms.Cursors.Default
