@@ -12,7 +12,7 @@ Partial Public Class frmMain
         visualControls = New String() {"components", "ToolTipMain", "mnuFileNew", "mnuFileOpen", "mnuFileSave", "mnuFileSaveAs", "mnuFileDiv6", "mnuFileReport", "mnuFileResults", "mnuFileDataSummary", _
             "mnuFileDiv4", "mnuFileOpenArray", "mnuFileDiv0", "mnuFilePrintPreview", "mnuFilePrint", "mnuFileMRUSep", "_mnuFileMRU_1", "_mnuFileMRU_2", "_mnuFileMRU_3", "_mnuFileMRU_4", _
             "_mnuFileMRU_5", "mnuRecentProjects", "mnuFileDiv3", "mnuExit", "mnuFile", "mnuEditFlowRegimeAdd", "mnuEditFlowRegimeRename", "mnuEditFlowRegimeReorder", "mnuEditFlowRegimeDelete", "mnuEditDiv1a", _
-            "mnuEditDeselect", "mnuEditFlowRegimes", "mnuEditRelationshipAdd", "mnuEditRelationshipRename", "mnuEditRelationshipReorder", "mnuEditRelationshipDuplicate", "mnuEditRelationshipDelete", "mnuEditDvi1c", "mnuEditRelationshipClearAll", "mnuEditRelationships", _
+            "mnuEditDeselect", "mnuEditFlowRegimes", "mnuEditRelationshipAdd", "mnuEditRelationshipRename", "mnuEditRelationshipReorder", "mnuEditRelationshipDuplicate", "mnuEditRelationshipDelete", "mnuEditDiv1c", "mnuEditRelationshipClearAll", "mnuEditRelationships", _
             "mnuEditComboAdd", "mnuEditComboRename", "mnuEditComboReorder", "mnuEditComboDelete", "mnuEditComboDiv2", "mnuEditComboConnectedLayerAdd", "mnuEditComboConnectedLayerDelete", "mnuEditComboConnectedLayer", "mnuEditCombo", "mnuEditDiv5a", _
             "mnuEditGeoqueryTags", "mnuEditDiv6a", "_mnuPPff_0", "_mnuPPff_1", "_mnuPPff_2", "_mnuPPff_3", "_mnuPPff_4", "_mnuPPff_5", "mnuPPffx", "_mnuPPfd_0", _
             "_mnuPPfd_1", "_mnuPPfd_2", "_mnuPPfdx_0", "mnuPP", "_mnuArrays_0", "_mnuArrays_1", "_mnuArrays_2", "mnuArraysFormat", "_mnuUnits_0", "_mnuUnits_1", _
@@ -28,7 +28,7 @@ Partial Public Class frmMain
             "_optTSanalysisType_0", "fraTSspecOptionLasso", "_optRateCalcType_0", "_optRateCalcType_1", "_optRateCalcType_2", "Frame3", "_txtDurationUserDef_1", "_txtDurationUserDef_0", "cmbDurationValues", "cmbDuration", _
             "_lblDuration_1", "_lblDuration_0", "Frame2", "txtTsWyIndividual", "_cbTimeSeriesSpec_3", "_cbTimeSeriesSpec_2", "_txtTsWyRange_0", "_cbTimeSeriesSpec_1", "cmbExceedancePct", "_optRateParam_0", _
             "_optRateParam_1", "cmbPriorCrit", "_txtTsWyRange_1", "cbSeasonWanted", "txtDuration", "cmbRateOfChangeDays", "_cbStatisticalQueryWanted_1", "_cbStatisticalQueryWanted_2", "txtRateOfChangeValue", "_txtSeasonLimit_1", _
-            "_txtSeasonLimit_2", "_cbTimeSeriesSpec_0", "S", "_Line3_0", "_Line2_0", "lblIndividualWaterYear", "_Label21_1", "lblExYear", "_lblWaterYearRange_0", "Label8", _
+            "_txtSeasonLimit_2", "_cbTimeSeriesSpec_0", "lblTimeSeriesSpecs", "_Line3_0", "_Line2_0", "lblIndividualWaterYear", "_Label21_1", "lblExYear", "_lblWaterYearRange_0", "Label8", _
             "lblratedays", "_lblfrmto_0", "_lblfrmto_1", "lblRateParm", "_lblSeasonLimit_0", "_lblSeasonLimit_1", "_fraQueries_0", "fraBoundingBox", "_cbOptions_0", "_optHypoTrackValue_0", _
             "_cbOptions_1", "_cbOptions_2", "_optHypoTrackValue_1", "_optHypoTrackValue_2", "cmdHypoCurveEdit", "_cbIndex_0", "_cbIndex_1", "_cbIndex_2", "_cbIndex_3", "cmdConfDescriptions", _
             "_cbIndex_4", "_lblWaterYearRange_2", "_lblStar_1", "_lblStar_2", "_lblStar_3", "_lblStar_4", "_lblStar_5", "fraOptions", "_SSTab1_TabPage1", "brwReports", _

@@ -69,7 +69,7 @@ Partial Public Class frmMain
     Public WithEvents mnuEditRelationshipReorder As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mnuEditRelationshipDuplicate As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mnuEditRelationshipDelete As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents mnuEditDvi1c As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuEditDiv1c As System.Windows.Forms.ToolStripSeparator
     Public WithEvents mnuEditRelationshipClearAll As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mnuEditRelationships As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mnuEditComboAdd As System.Windows.Forms.ToolStripMenuItem

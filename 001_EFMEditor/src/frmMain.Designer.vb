@@ -102,7 +102,7 @@ Partial Class frmMain
 		Me.mnuEditRelationshipReorder = New System.Windows.Forms.ToolStripMenuItem
 		Me.mnuEditRelationshipDuplicate = New System.Windows.Forms.ToolStripMenuItem
 		Me.mnuEditRelationshipDelete = New System.Windows.Forms.ToolStripMenuItem
-		Me.mnuEditDvi1c = New System.Windows.Forms.ToolStripSeparator
+		Me.mnuEditDiv1c = New System.Windows.Forms.ToolStripSeparator
 		Me.mnuEditRelationshipClearAll = New System.Windows.Forms.ToolStripMenuItem
 		Me.mnuEditRelationships = New System.Windows.Forms.ToolStripMenuItem
 		Me.mnuEditComboAdd = New System.Windows.Forms.ToolStripMenuItem
@@ -254,7 +254,7 @@ Partial Class frmMain
 		Me._txtSeasonLimit_1 = New System.Windows.Forms.TextBox
 		Me._txtSeasonLimit_2 = New System.Windows.Forms.TextBox
 		Me._cbTimeSeriesSpec_0 = New System.Windows.Forms.CheckBox
-		Me.S = New System.Windows.Forms.Label
+		Me.lblTimeSeriesSpecs = New System.Windows.Forms.Label
 		Me._Line3_0 = New System.Windows.Forms.Label
 		Me._Line2_0 = New System.Windows.Forms.Label
 		Me.lblIndividualWaterYear = New System.Windows.Forms.Label
@@ -529,7 +529,7 @@ Partial Class frmMain
 		'
 		'mnuEditRelationships
 		'
-		Me.mnuEditRelationships.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuEditRelationshipAdd, Me.mnuEditRelationshipRename, Me.mnuEditRelationshipReorder, Me.mnuEditRelationshipDuplicate, Me.mnuEditRelationshipDelete, Me.mnuEditDvi1c, Me.mnuEditRelationshipClearAll})
+		Me.mnuEditRelationships.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuEditRelationshipAdd, Me.mnuEditRelationshipRename, Me.mnuEditRelationshipReorder, Me.mnuEditRelationshipDuplicate, Me.mnuEditRelationshipDelete, Me.mnuEditDiv1c, Me.mnuEditRelationshipClearAll})
 		Me.mnuEditRelationships.Name = "mnuEditRelationships"
 		Me.mnuEditRelationships.Text = "&Relationships"
 		'
@@ -558,9 +558,9 @@ Partial Class frmMain
 		Me.mnuEditRelationshipDelete.Name = "mnuEditRelationshipDelete"
 		Me.mnuEditRelationshipDelete.Text = "&Delete..."
 		'
-		'mnuEditDvi1c
+		'mnuEditDiv1c
 		'
-		Me.mnuEditDvi1c.Name = "mnuEditDvi1c"
+		Me.mnuEditDiv1c.Name = "mnuEditDiv1c"
 		'
 		'mnuEditRelationshipClearAll
 		'

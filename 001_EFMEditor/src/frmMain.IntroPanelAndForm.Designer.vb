@@ -9,7 +9,7 @@ Partial Class frmMain
         Me._cboConnectedLayer_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me._cboConnectedLayer_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cboConnectedLayer_0.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ListBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_0, New Integer(-1) {})
+        Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_0, New Integer(-1) {})
         Me._cboConnectedLayer_0.Location = New System.Drawing.Point(445, 101)
         Me._cboConnectedLayer_0.Name = "_cboConnectedLayer_0"
         Me._cboConnectedLayer_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -20,7 +20,7 @@ Partial Class frmMain
         Me._cboAction_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me._cboAction_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cboAction_0.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ListBoxComboBoxHelper1.SetItemData(Me._cboAction_0, New Integer(-1) {})
+        Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_0, New Integer(-1) {})
         Me._cboAction_0.Location = New System.Drawing.Point(366, 101)
         Me._cboAction_0.Name = "_cboAction_0"
         Me._cboAction_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -31,7 +31,7 @@ Partial Class frmMain
         Me._cboPrimaryLayer_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me._cboPrimaryLayer_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cboPrimaryLayer_0.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ListBoxComboBoxHelper1.SetItemData(Me._cboPrimaryLayer_0, New Integer(-1) {})
+        Me.listBoxComboBoxHelper1.SetItemData(Me._cboPrimaryLayer_0, New Integer(-1) {})
         Me._cboPrimaryLayer_0.Location = New System.Drawing.Point(150, 101)
         Me._cboPrimaryLayer_0.Name = "_cboPrimaryLayer_0"
         Me._cboPrimaryLayer_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -42,7 +42,7 @@ Partial Class frmMain
         Me.cboCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboCombo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboCombo.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ListBoxComboBoxHelper1.SetItemData(Me.cboCombo, New Integer(-1) {})
+        Me.listBoxComboBoxHelper1.SetItemData(Me.cboCombo, New Integer(-1) {})
         Me.cboCombo.Location = New System.Drawing.Point(150, 40)
         Me.cboCombo.Name = "cboCombo"
         Me.cboCombo.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -55,7 +55,7 @@ Partial Class frmMain
         Me.lblConnectedLayer.Location = New System.Drawing.Point(444, 83)
         Me.lblConnectedLayer.Name = "lblConnectedLayer"
         Me.lblConnectedLayer.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblConnectedLayer.Size = New System.Drawing.Size(117, cGridColPathCStage)
+        Me.lblConnectedLayer.Size = New System.Drawing.Size(117, 14)
         Me.lblConnectedLayer.TabIndex = 166
         Me.lblConnectedLayer.Text = "Connected layer(s)"
         Me.lblAction.BackColor = System.Drawing.SystemColors.Control
@@ -65,7 +65,7 @@ Partial Class frmMain
         Me.lblAction.Location = New System.Drawing.Point(377, 83)
         Me.lblAction.Name = "lblAction"
         Me.lblAction.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblAction.Size = New System.Drawing.Size(44, cGridColPathCStage)
+        Me.lblAction.Size = New System.Drawing.Size(44, 14)
         Me.lblAction.TabIndex = 165
         Me.lblAction.Text = "Action"
         Me.lblPrimaryLayer.BackColor = System.Drawing.SystemColors.Control
@@ -75,7 +75,7 @@ Partial Class frmMain
         Me.lblPrimaryLayer.Location = New System.Drawing.Point(149, 83)
         Me.lblPrimaryLayer.Name = "lblPrimaryLayer"
         Me.lblPrimaryLayer.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblPrimaryLayer.Size = New System.Drawing.Size(102, cGridColPathCStage)
+        Me.lblPrimaryLayer.Size = New System.Drawing.Size(102, 14)
         Me.lblPrimaryLayer.TabIndex = 164
         Me.lblPrimaryLayer.Text = "Primary layer"
         Me.lblCombo.BackColor = System.Drawing.SystemColors.Control
@@ -144,7 +144,7 @@ Partial Class frmMain
         Me.shpBorder.FillStyle = CType(0, Short)
         Me.shpBorder.Location = New System.Drawing.Point(0, 0)
         Me.shpBorder.Name = "shpBorder"
-        Me.shpBorder.RoundPercent = cGridColRatingCurve
+        Me.shpBorder.RoundPercent = 15
         Me.shpBorder.Shape = CType(4, Short)
         Me.shpBorder.Size = New System.Drawing.Size(225, 113)
         Me.shpBorder.TabIndex = 52
@@ -194,7 +194,7 @@ Partial Class frmMain
         Me.fraBoundingBox24.ResumeLayout(False)
         Me.fraCombo.ResumeLayout(False)
         Me.fraIntroHelp.ResumeLayout(False)
-        CType(Me.ListBoxComboBoxHelper1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.listBoxComboBoxHelper1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

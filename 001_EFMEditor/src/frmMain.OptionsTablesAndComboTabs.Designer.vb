@@ -66,7 +66,7 @@ Partial Class frmMain
 		Me._lblWaterYearRange_2.Location = New System.Drawing.Point(165, 64)
 		Me._lblWaterYearRange_2.Name = "_lblWaterYearRange_2"
 		Me._lblWaterYearRange_2.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me._lblWaterYearRange_2.Size = New System.Drawing.Size(59, cGridColRatingCurve)
+		Me._lblWaterYearRange_2.Size = New System.Drawing.Size(59, 15)
 		Me._lblWaterYearRange_2.TabIndex = 85
 		Me._lblWaterYearRange_2.Text = "eco-health"
 		Me._lblStar_1.BackColor = System.Drawing.Color.Transparent
@@ -118,7 +118,7 @@ Partial Class frmMain
 		Me._lblStar_5.Name = "_lblStar_5"
 		Me._lblStar_5.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me._lblStar_5.Size = New System.Drawing.Size(20, 21)
-		Me._lblStar_5.TabIndex = cGridColWidth
+		Me._lblStar_5.TabIndex = 80
 		Me._lblStar_5.Text = "«"
 		Me._SSTab1_TabPage2.Controls.Add(Me.brwReports)
 		Me._SSTab1_TabPage2.Location = New System.Drawing.Point(4, 4)
@@ -126,7 +126,7 @@ Partial Class frmMain
 		Me._SSTab1_TabPage2.Size = New System.Drawing.Size(721, 590)
 		Me._SSTab1_TabPage2.TabIndex = 2
 		Me._SSTab1_TabPage2.Text = "Tables"
-		Me.brwReports.Location = New System.Drawing.Point(cGridColPathAStage, 25)
+		Me.brwReports.Location = New System.Drawing.Point(10, 25)
 		Me.brwReports.Name = "brwReports"
 		Me.brwReports.Size = New System.Drawing.Size(656, 554)
 		Me.brwReports.TabIndex = 38
@@ -198,7 +198,7 @@ Partial Class frmMain
 		Me._cboAction_10.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_10.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_10, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_10, New Integer(){})
 		Me._cboAction_10.Location = New System.Drawing.Point(366, 346)
 		Me._cboAction_10.Name = "_cboAction_10"
 		Me._cboAction_10.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -209,7 +209,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_10.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_10.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_10, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_10, New Integer(){})
 		Me._cboConnectedLayer_10.Location = New System.Drawing.Point(445, 346)
 		Me._cboConnectedLayer_10.Name = "_cboConnectedLayer_10"
 		Me._cboConnectedLayer_10.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -220,7 +220,7 @@ Partial Class frmMain
 		Me._cboAction_11.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_11.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_11, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_11, New Integer(){})
 		Me._cboAction_11.Location = New System.Drawing.Point(366, 371)
 		Me._cboAction_11.Name = "_cboAction_11"
 		Me._cboAction_11.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -231,7 +231,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_11.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_11.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_11, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_11, New Integer(){})
 		Me._cboConnectedLayer_11.Location = New System.Drawing.Point(445, 370)
 		Me._cboConnectedLayer_11.Name = "_cboConnectedLayer_11"
 		Me._cboConnectedLayer_11.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -242,7 +242,7 @@ Partial Class frmMain
 		Me._cboAction_12.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_12.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_12, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_12, New Integer(){})
 		Me._cboAction_12.Location = New System.Drawing.Point(366, 395)
 		Me._cboAction_12.Name = "_cboAction_12"
 		Me._cboAction_12.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -253,7 +253,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_12.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_12.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_12, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_12, New Integer(){})
 		Me._cboConnectedLayer_12.Location = New System.Drawing.Point(445, 395)
 		Me._cboConnectedLayer_12.Name = "_cboConnectedLayer_12"
 		Me._cboConnectedLayer_12.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -264,7 +264,7 @@ Partial Class frmMain
 		Me._cboAction_13.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_13.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_13.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_13, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_13, New Integer(){})
 		Me._cboAction_13.Location = New System.Drawing.Point(366, 420)
 		Me._cboAction_13.Name = "_cboAction_13"
 		Me._cboAction_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -275,7 +275,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_13.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_13.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_13.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_13, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_13, New Integer(){})
 		Me._cboConnectedLayer_13.Location = New System.Drawing.Point(445, 420)
 		Me._cboConnectedLayer_13.Name = "_cboConnectedLayer_13"
 		Me._cboConnectedLayer_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -286,7 +286,7 @@ Partial Class frmMain
 		Me._cboAction_14.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_14.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_14, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_14, New Integer(){})
 		Me._cboAction_14.Location = New System.Drawing.Point(366, 445)
 		Me._cboAction_14.Name = "_cboAction_14"
 		Me._cboAction_14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -297,7 +297,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_14.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_14.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_14, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_14, New Integer(){})
 		Me._cboConnectedLayer_14.Location = New System.Drawing.Point(445, 445)
 		Me._cboConnectedLayer_14.Name = "_cboConnectedLayer_14"
 		Me._cboConnectedLayer_14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -308,7 +308,7 @@ Partial Class frmMain
 		Me._cboAction_5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_5.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_5, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_5, New Integer(){})
 		Me._cboAction_5.Location = New System.Drawing.Point(366, 224)
 		Me._cboAction_5.Name = "_cboAction_5"
 		Me._cboAction_5.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -319,7 +319,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_5.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_5, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_5, New Integer(){})
 		Me._cboConnectedLayer_5.Location = New System.Drawing.Point(445, 224)
 		Me._cboConnectedLayer_5.Name = "_cboConnectedLayer_5"
 		Me._cboConnectedLayer_5.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -330,7 +330,7 @@ Partial Class frmMain
 		Me._cboAction_6.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_6.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_6, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_6, New Integer(){})
 		Me._cboAction_6.Location = New System.Drawing.Point(366, 248)
 		Me._cboAction_6.Name = "_cboAction_6"
 		Me._cboAction_6.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -341,7 +341,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_6.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_6.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_6, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_6, New Integer(){})
 		Me._cboConnectedLayer_6.Location = New System.Drawing.Point(445, 248)
 		Me._cboConnectedLayer_6.Name = "_cboConnectedLayer_6"
 		Me._cboConnectedLayer_6.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -352,7 +352,7 @@ Partial Class frmMain
 		Me._cboAction_7.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_7.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_7, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_7, New Integer(){})
 		Me._cboAction_7.Location = New System.Drawing.Point(366, 273)
 		Me._cboAction_7.Name = "_cboAction_7"
 		Me._cboAction_7.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -363,7 +363,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_7.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_7.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_7, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_7, New Integer(){})
 		Me._cboConnectedLayer_7.Location = New System.Drawing.Point(445, 273)
 		Me._cboConnectedLayer_7.Name = "_cboConnectedLayer_7"
 		Me._cboConnectedLayer_7.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -374,7 +374,7 @@ Partial Class frmMain
 		Me._cboAction_8.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_8.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_8, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_8, New Integer(){})
 		Me._cboAction_8.Location = New System.Drawing.Point(366, 297)
 		Me._cboAction_8.Name = "_cboAction_8"
 		Me._cboAction_8.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -385,7 +385,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_8.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_8.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_8, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_8, New Integer(){})
 		Me._cboConnectedLayer_8.Location = New System.Drawing.Point(445, 297)
 		Me._cboConnectedLayer_8.Name = "_cboConnectedLayer_8"
 		Me._cboConnectedLayer_8.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -396,7 +396,7 @@ Partial Class frmMain
 		Me._cboAction_9.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_9.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_9, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_9, New Integer(){})
 		Me._cboAction_9.Location = New System.Drawing.Point(366, 322)
 		Me._cboAction_9.Name = "_cboAction_9"
 		Me._cboAction_9.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -407,7 +407,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_9.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_9.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_9, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_9, New Integer(){})
 		Me._cboConnectedLayer_9.Location = New System.Drawing.Point(445, 322)
 		Me._cboConnectedLayer_9.Name = "_cboConnectedLayer_9"
 		Me._cboConnectedLayer_9.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -418,7 +418,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_4.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_4, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_4, New Integer(){})
 		Me._cboConnectedLayer_4.Location = New System.Drawing.Point(445, 199)
 		Me._cboConnectedLayer_4.Name = "_cboConnectedLayer_4"
 		Me._cboConnectedLayer_4.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -429,7 +429,7 @@ Partial Class frmMain
 		Me._cboAction_4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_4.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_4, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_4, New Integer(){})
 		Me._cboAction_4.Location = New System.Drawing.Point(366, 199)
 		Me._cboAction_4.Name = "_cboAction_4"
 		Me._cboAction_4.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -440,7 +440,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_3.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_3, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_3, New Integer(){})
 		Me._cboConnectedLayer_3.Location = New System.Drawing.Point(445, 175)
 		Me._cboConnectedLayer_3.Name = "_cboConnectedLayer_3"
 		Me._cboConnectedLayer_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -451,7 +451,7 @@ Partial Class frmMain
 		Me._cboAction_3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_3.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_3, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_3, New Integer(){})
 		Me._cboAction_3.Location = New System.Drawing.Point(366, 175)
 		Me._cboAction_3.Name = "_cboAction_3"
 		Me._cboAction_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -462,7 +462,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_2.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_2, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_2, New Integer(){})
 		Me._cboConnectedLayer_2.Location = New System.Drawing.Point(445, 150)
 		Me._cboConnectedLayer_2.Name = "_cboConnectedLayer_2"
 		Me._cboConnectedLayer_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -473,7 +473,7 @@ Partial Class frmMain
 		Me._cboAction_2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_2.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_2, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_2, New Integer(){})
 		Me._cboAction_2.Location = New System.Drawing.Point(366, 150)
 		Me._cboAction_2.Name = "_cboAction_2"
 		Me._cboAction_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -484,7 +484,7 @@ Partial Class frmMain
 		Me._cboConnectedLayer_1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboConnectedLayer_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboConnectedLayer_1.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboConnectedLayer_1, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboConnectedLayer_1, New Integer(){})
 		Me._cboConnectedLayer_1.Location = New System.Drawing.Point(445, 126)
 		Me._cboConnectedLayer_1.Name = "_cboConnectedLayer_1"
 		Me._cboConnectedLayer_1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -495,7 +495,7 @@ Partial Class frmMain
 		Me._cboAction_1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me._cboAction_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboAction_1.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.listBoxComboBoxHelper1.SetItemData(DirectCast(Me._cboAction_1, System.Windows.Forms.ListControl), New Integer(){})
+		Me.listBoxComboBoxHelper1.SetItemData(Me._cboAction_1, New Integer(){})
 		Me._cboAction_1.Location = New System.Drawing.Point(366, 126)
 		Me._cboAction_1.Name = "_cboAction_1"
 		Me._cboAction_1.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -195,10 +195,10 @@ Partial Public Class frmMain
 		Me._lblFileLocation_0.Cursor = System.Windows.Forms.Cursors.Default
 		Me._lblFileLocation_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._lblFileLocation_0.ForeColor = System.Drawing.SystemColors.ControlText
-		Me._lblFileLocation_0.Location = New System.Drawing.Point(cGridColRatingCurve, 167)
+		Me._lblFileLocation_0.Location = New System.Drawing.Point(15, 167)
 		Me._lblFileLocation_0.Name = "_lblFileLocation_0"
 		Me._lblFileLocation_0.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me._lblFileLocation_0.Size = New System.Drawing.Size(107, cGridColPathCStage)
+		Me._lblFileLocation_0.Size = New System.Drawing.Size(107, 14)
 		Me._lblFileLocation_0.TabIndex = 123
 		Me._lblFileLocation_0.Text = "Working directory:"
 		Me._lblFileLocation_0.Visible = False
@@ -209,7 +209,7 @@ Partial Public Class frmMain
 		Me.Label18.Cursor = System.Windows.Forms.Cursors.Default
 		Me.Label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label18.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Label18.Location = New System.Drawing.Point(cGridColRatingCurve, 144)
+		Me.Label18.Location = New System.Drawing.Point(15, 144)
 		Me.Label18.Name = "Label18"
 		Me.Label18.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.Label18.Size = New System.Drawing.Size(115, 17)
@@ -275,7 +275,7 @@ Partial Public Class frmMain
 		Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
 		Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label5.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Label5.Location = New System.Drawing.Point(8, cGridColPathFStage)
+		Me.Label5.Location = New System.Drawing.Point(8, 12)
 		Me.Label5.Name = "Label5"
 		Me.Label5.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.Label5.Size = New System.Drawing.Size(100, 17)
@@ -377,7 +377,7 @@ Partial Public Class frmMain
 		Me._optDurType_0.Name = "_optDurType_0"
 		Me._optDurType_0.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me._optDurType_0.Size = New System.Drawing.Size(89, 20)
-		Me._optDurType_0.TabIndex = cStarActive
+		Me._optDurType_0.TabIndex = 171
 		Me._optDurType_0.TabStop = True
 		Me._optDurType_0.Tag = "256"
 		Me._optDurType_0.Text = "Average low"

@@ -60,7 +60,7 @@ Partial Class frmMain
         Me._fraQueries_0.Controls.Add(Me._txtSeasonLimit_1)
         Me._fraQueries_0.Controls.Add(Me._txtSeasonLimit_2)
         Me._fraQueries_0.Controls.Add(Me._cbTimeSeriesSpec_0)
-        Me._fraQueries_0.Controls.Add(Me.S)
+        Me._fraQueries_0.Controls.Add(Me.lblTimeSeriesSpecs)
         Me._fraQueries_0.Controls.Add(Me._Line3_0)
         Me._fraQueries_0.Controls.Add(Me._Line2_0)
         Me._fraQueries_0.Controls.Add(Me.lblIndividualWaterYear)
@@ -224,7 +224,7 @@ Partial Class frmMain
         Me._txtDurationUserDef_0.Name = "_txtDurationUserDef_0"
         Me._txtDurationUserDef_0.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._txtDurationUserDef_0.Size = New System.Drawing.Size(50, 20)
-        Me._txtDurationUserDef_0.TabIndex = cGridColPathCStage
+        Me._txtDurationUserDef_0.TabIndex = 14
         Me._txtDurationUserDef_0.Text = "12.3456"
         Me._txtDurationUserDef_0.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.cmbDurationValues.BackColor = System.Drawing.SystemColors.Window
@@ -238,7 +238,7 @@ Partial Class frmMain
         Me.cmbDurationValues.Name = "cmbDurationValues"
         Me.cmbDurationValues.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cmbDurationValues.Size = New System.Drawing.Size(110, 21)
-        Me.cmbDurationValues.TabIndex = cGridColRatingCurve
+        Me.cmbDurationValues.TabIndex = 15
         Me.cmbDuration.BackColor = System.Drawing.SystemColors.Window
         Me.cmbDuration.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmbDuration.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
@@ -250,7 +250,7 @@ Partial Class frmMain
         Me.cmbDuration.Name = "cmbDuration"
         Me.cmbDuration.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cmbDuration.Size = New System.Drawing.Size(110, 21)
-        Me.cmbDuration.TabIndex = cGridColPathCFlow
+        Me.cmbDuration.TabIndex = 13
         Me._lblDuration_1.BackColor = System.Drawing.SystemColors.Control
         Me._lblDuration_1.Cursor = System.Windows.Forms.Cursors.Default
         Me._lblDuration_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -258,7 +258,7 @@ Partial Class frmMain
         Me._lblDuration_1.Location = New System.Drawing.Point(3, 42)
         Me._lblDuration_1.Name = "_lblDuration_1"
         Me._lblDuration_1.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me._lblDuration_1.Size = New System.Drawing.Size(177, cGridColPathCFlow)
+        Me._lblDuration_1.Size = New System.Drawing.Size(177, 13)
         Me._lblDuration_1.TabIndex = 173
         Me._lblDuration_1.Text = "From computed values, select the:"
         Me._lblDuration_0.BackColor = System.Drawing.SystemColors.Control
@@ -269,7 +269,7 @@ Partial Class frmMain
         Me._lblDuration_0.Margin = New System.Windows.Forms.Padding(0)
         Me._lblDuration_0.Name = "_lblDuration_0"
         Me._lblDuration_0.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me._lblDuration_0.Size = New System.Drawing.Size(160, cGridColPathCStage)
+        Me._lblDuration_0.Size = New System.Drawing.Size(160, 14)
         Me._lblDuration_0.TabIndex = 172
         Me._lblDuration_0.Text = "For each duration, compute:"
         Me._lblDuration_0.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -289,7 +289,7 @@ Partial Class frmMain
         Me._cbTimeSeriesSpec_3.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbTimeSeriesSpec_3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbTimeSeriesSpec_3.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbTimeSeriesSpec_3.Location = New System.Drawing.Point(cGridColPathAStage, 374)
+        Me._cbTimeSeriesSpec_3.Location = New System.Drawing.Point(10, 374)
         Me._cbTimeSeriesSpec_3.Name = "_cbTimeSeriesSpec_3"
         Me._cbTimeSeriesSpec_3.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbTimeSeriesSpec_3.Size = New System.Drawing.Size(206, 16)
@@ -301,7 +301,7 @@ Partial Class frmMain
         Me._cbTimeSeriesSpec_2.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbTimeSeriesSpec_2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbTimeSeriesSpec_2.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbTimeSeriesSpec_2.Location = New System.Drawing.Point(cGridColPathAStage, 351)
+        Me._cbTimeSeriesSpec_2.Location = New System.Drawing.Point(10, 351)
         Me._cbTimeSeriesSpec_2.Name = "_cbTimeSeriesSpec_2"
         Me._cbTimeSeriesSpec_2.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbTimeSeriesSpec_2.Size = New System.Drawing.Size(26, 16)
@@ -324,7 +324,7 @@ Partial Class frmMain
         Me._cbTimeSeriesSpec_1.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbTimeSeriesSpec_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbTimeSeriesSpec_1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbTimeSeriesSpec_1.Location = New System.Drawing.Point(cGridColPathAStage, 323)
+        Me._cbTimeSeriesSpec_1.Location = New System.Drawing.Point(10, 323)
         Me._cbTimeSeriesSpec_1.Name = "_cbTimeSeriesSpec_1"
         Me._cbTimeSeriesSpec_1.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbTimeSeriesSpec_1.Size = New System.Drawing.Size(26, 16)
@@ -384,7 +384,7 @@ Partial Class frmMain
         Me.cbSeasonWanted.Cursor = System.Windows.Forms.Cursors.Default
         Me.cbSeasonWanted.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cbSeasonWanted.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cbSeasonWanted.Location = New System.Drawing.Point(cGridColPathAStage, 24)
+        Me.cbSeasonWanted.Location = New System.Drawing.Point(10, 24)
         Me.cbSeasonWanted.Name = "cbSeasonWanted"
         Me.cbSeasonWanted.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cbSeasonWanted.Size = New System.Drawing.Size(189, 17)
@@ -402,7 +402,7 @@ Partial Class frmMain
         Me.txtDuration.Name = "txtDuration"
         Me.txtDuration.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.txtDuration.Size = New System.Drawing.Size(32, 20)
-        Me.txtDuration.TabIndex = cGridColPathFStage
+        Me.txtDuration.TabIndex = 12
         Me.txtDuration.Tag = "number of days the region was inundated"
         Me.txtDuration.Text = "21"
         Me.txtDuration.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
@@ -424,18 +424,18 @@ Partial Class frmMain
         Me._cbStatisticalQueryWanted_1.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbStatisticalQueryWanted_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbStatisticalQueryWanted_1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbStatisticalQueryWanted_1.Location = New System.Drawing.Point(cGridColPathAStage, 92)
+        Me._cbStatisticalQueryWanted_1.Location = New System.Drawing.Point(10, 92)
         Me._cbStatisticalQueryWanted_1.Name = "_cbStatisticalQueryWanted_1"
         Me._cbStatisticalQueryWanted_1.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbStatisticalQueryWanted_1.Size = New System.Drawing.Size(104, 17)
-        Me._cbStatisticalQueryWanted_1.TabIndex = cGridColPathBStage
+        Me._cbStatisticalQueryWanted_1.TabIndex = 11
         Me._cbStatisticalQueryWanted_1.Text = "&Duration of"
         Me._cbStatisticalQueryWanted_1.UseVisualStyleBackColor = False
         Me._cbStatisticalQueryWanted_2.BackColor = System.Drawing.SystemColors.Control
         Me._cbStatisticalQueryWanted_2.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbStatisticalQueryWanted_2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbStatisticalQueryWanted_2.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbStatisticalQueryWanted_2.Location = New System.Drawing.Point(cGridColPathAStage, 197)
+        Me._cbStatisticalQueryWanted_2.Location = New System.Drawing.Point(10, 197)
         Me._cbStatisticalQueryWanted_2.Name = "_cbStatisticalQueryWanted_2"
         Me._cbStatisticalQueryWanted_2.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbStatisticalQueryWanted_2.Size = New System.Drawing.Size(105, 16)
@@ -478,30 +478,30 @@ Partial Class frmMain
         Me._txtSeasonLimit_2.Name = "_txtSeasonLimit_2"
         Me._txtSeasonLimit_2.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._txtSeasonLimit_2.Size = New System.Drawing.Size(52, 20)
-        Me._txtSeasonLimit_2.TabIndex = cGridColPathAStage
+        Me._txtSeasonLimit_2.TabIndex = 10
         Me._txtSeasonLimit_2.Tag = "ending (month and day) of the annual data to analyze"
         Me._txtSeasonLimit_2.Text = "10/15"
         Me._cbTimeSeriesSpec_0.BackColor = System.Drawing.SystemColors.Control
         Me._cbTimeSeriesSpec_0.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbTimeSeriesSpec_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbTimeSeriesSpec_0.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbTimeSeriesSpec_0.Location = New System.Drawing.Point(cGridColPathAStage, 281)
+        Me._cbTimeSeriesSpec_0.Location = New System.Drawing.Point(10, 281)
         Me._cbTimeSeriesSpec_0.Name = "_cbTimeSeriesSpec_0"
         Me._cbTimeSeriesSpec_0.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbTimeSeriesSpec_0.Size = New System.Drawing.Size(26, 16)
         Me._cbTimeSeriesSpec_0.TabIndex = 25
         Me._cbTimeSeriesSpec_0.Tag = "0"
         Me._cbTimeSeriesSpec_0.UseVisualStyleBackColor = False
-        Me.S.BackColor = System.Drawing.SystemColors.Control
-        Me.S.Cursor = System.Windows.Forms.Cursors.Default
-        Me.S.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.S.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.S.Location = New System.Drawing.Point(6, 259)
-        Me.S.Name = "S"
-        Me.S.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.S.Size = New System.Drawing.Size(132, cGridColRatingCurve)
-        Me.S.TabIndex = 128
-        Me.S.Text = "Time series specifications"
+        Me.lblTimeSeriesSpecs.BackColor = System.Drawing.SystemColors.Control
+        Me.lblTimeSeriesSpecs.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblTimeSeriesSpecs.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTimeSeriesSpecs.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblTimeSeriesSpecs.Location = New System.Drawing.Point(6, 259)
+        Me.lblTimeSeriesSpecs.Name = "lblTimeSeriesSpecs"
+        Me.lblTimeSeriesSpecs.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.lblTimeSeriesSpecs.Size = New System.Drawing.Size(132, 15)
+        Me.lblTimeSeriesSpecs.TabIndex = 128
+        Me.lblTimeSeriesSpecs.Text = "Time series specifications"
         Me._Line3_0.BackColor = System.Drawing.SystemColors.ControlLight
         Me._Line3_0.Enabled = False
         Me._Line3_0.Location = New System.Drawing.Point(145, 267)
@@ -658,7 +658,7 @@ Partial Class frmMain
         Me._cbOptions_0.Cursor = System.Windows.Forms.Cursors.Default
         Me._cbOptions_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cbOptions_0.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._cbOptions_0.Location = New System.Drawing.Point(cGridColPathBStage, 17)
+        Me._cbOptions_0.Location = New System.Drawing.Point(11, 17)
         Me._cbOptions_0.Name = "_cbOptions_0"
         Me._cbOptions_0.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cbOptions_0.Size = New System.Drawing.Size(165, 19)

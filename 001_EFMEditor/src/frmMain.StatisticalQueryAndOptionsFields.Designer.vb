@@ -13,7 +13,7 @@ Partial Class frmMain
 	Private WithEvents _txtSeasonLimit_1 As System.Windows.Forms.TextBox
 	Private WithEvents _txtSeasonLimit_2 As System.Windows.Forms.TextBox
 	Private WithEvents _cbTimeSeriesSpec_0 As System.Windows.Forms.CheckBox
-	Public WithEvents S As System.Windows.Forms.Label
+	Public WithEvents lblTimeSeriesSpecs As System.Windows.Forms.Label
 	Private WithEvents _Line3_0 As System.Windows.Forms.Label
 	Private WithEvents _Line2_0 As System.Windows.Forms.Label
 	Public WithEvents lblIndividualWaterYear As System.Windows.Forms.Label
