@@ -154,9 +154,9 @@ Exit_Sub:
     Public Sub mnuEditComboConnectedLayerAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles mnuEditComboConnectedLayerAdd.Click
         'This procedure adds a connected layer to the model for this combo relationship
         Dim i As Integer
-        ' The first hidden slot from 0 up to cGridColPathCStage is shown. When every slot is
+        ' The first hidden slot from 0 up to the last one is shown. When every slot is
         ' already visible, nothing happens.
-        For i = 0 To cGridColPathCStage
+        For i = 0 To cboAction.GetUpperBound(0)
             If Not cboAction(i).Visible Then
                 cboAction(i).Visible = True
                 ' The Tag marks the slot as in use, alongside its visibility.
@@ -176,7 +176,7 @@ Exit_Sub:
         Dim i As Integer
         ' Slots are cleared from the highest index down, so the most recently shown layer goes
         ' first. Delete is disabled only once slot 0 is hidden.
-        For i = cGridColPathCStage To 0 Step -1
+        For i = cboAction.GetUpperBound(0) To 0 Step -1
             If cboAction(i).Visible Then
                 'Mantis 1949 - update prompt
                 Prompt = "Delete connected layer """ + cboConnectedLayer(i).Text + """ ?"
@@ -373,9 +373,9 @@ Exit_Sub:
         Call TSGridAddRows(1)
         ' The new row is the last grid row. Column 3 holds the name, column 4 the file name and
         ' column 16 the ID.
-        fgTSGrid.Cell(fgTSGrid.Rows - 1, 3).Text = strName
-        fgTSGrid.Cell(fgTSGrid.Rows - 1, 4).SetFocus()
-        fgTSGrid.Cell(fgTSGrid.Rows - 1, 16).Text = CStr(mobjEFM.LoadedModelData.GetNextTSID())
+        fgTSGrid.Cell(fgTSGrid.Rows - 1, cGridColIdentifier).Text = strName
+        fgTSGrid.Cell(fgTSGrid.Rows - 1, cGridColFilename).SetFocus()
+        fgTSGrid.Cell(fgTSGrid.Rows - 1, cGridColID).Text = CStr(mobjEFM.LoadedModelData.GetNextTSID())
         Exit Sub
 
 Exit_Sub:
@@ -410,15 +410,15 @@ Exit_Sub:
                         ' blanked to a placeholder instead of removed, and add, delete and reorder
                         ' are disabled until a rename re-enables them.
                         If .Rows = 2 Then
-                            .Cell(1, 1).Text = "1"
-                            .Cell(1, 2).Text = "1"
-                            .Cell(1, 3).Text = "Use edit menu to rename"
-                            .Cell(1, 4).Text = ""
-                            .Cell(1, 5).Text = ""
-                            .Cell(1, 6).Text = ""
-                            .Cell(1, 7).Text = ""
-                            .Cell(1, 8).Text = ""
-                            .Cell(1, 9).Text = ""
+                            .Cell(1, cGridColRef).Text = "1"
+                            .Cell(1, cGridColActive).Text = "1"
+                            .Cell(1, cGridColIdentifier).Text = "Use edit menu to rename"
+                            .Cell(1, cGridColFilename).Text = ""
+                            .Cell(1, cGridColPathA).Text = ""
+                            .Cell(1, cGridColPathB).Text = ""
+                            .Cell(1, cGridColPathF).Text = ""
+                            .Cell(1, cGridColStart).Text = ""
+                            .Cell(1, cGridColEnd).Text = ""
                             .Cell(1, cGridColPathAStage).Text = ""
                             .Cell(1, cGridColPathBStage).Text = ""
                             .Cell(1, cGridColPathFStage).Text = ""
@@ -464,7 +464,7 @@ Exit_Sub:
                     ' With a single record, the name is taken from the grid cell rather than from
                     ' QZData.
                     If mobjEFM.LoadedModelData.TimeSeriesRecordFileCount = 1 Then
-                        .cboExisting.AddItem(fgTSGrid.Cell(1, 3).Text)
+                        .cboExisting.AddItem(fgTSGrid.Cell(1, cGridColIdentifier).Text)
                     Else
                         For lngIndex As Integer = 1 To mobjEFM.LoadedModelData.TimeSeriesRecordFileCount
                             .cboExisting.AddItem(mobjEFM.LoadedModelData.QZData(lngIndex).TSIdentifier)
@@ -492,7 +492,7 @@ Exit_Sub:
         If strNewName.Length > 0 Then
             strOldName = mobjEFM.LoadedModelData.TimeSeriesIdentifier(lngTS)
             mobjEFM.LoadedModelData.TimeSeriesIdentifier(lngTS) = strNewName
-            fgTSGrid.Cell(lngTS, 3).Text = strNewName
+            fgTSGrid.Cell(lngTS, cGridColIdentifier).Text = strNewName
             ' Update spatial layers and layer properties and combo relationships.
             mobjEFM.LoadedModelData.GeoEFMData.RenameElements("FlowRegime", strOldName, strNewName)
             ' Renaming re-enables the items that deleting the last flow regime disabled.
@@ -500,7 +500,7 @@ Exit_Sub:
             mnuEditFlowRegimeDelete.Enabled = True
             mnuEditFlowRegimeReorder.Enabled = True
             If mobjEFM.LoadedModelData.TimeSeriesRecordFileCount = 1 Then
-                fgTSGrid.Cell(lngTS, 4).SetFocus()
+                fgTSGrid.Cell(lngTS, cGridColFilename).SetFocus()
             End If
             ' With one record, the deselect flag is set before the options handler is run on
             ' cbOptions(1), and the controls are resynced afterwards.
@@ -538,18 +538,18 @@ Exit_Sub:
                     ' Only the grid rows are rewritten here, each from the model record found by
                     ' name. The final TSGridSave writes the new row order back to the model.
                     For lngIndex As Integer = 1 To .NewOrder.Count
-                        fgTSGrid.Cell(lngIndex, 3).Text = CStr(.NewOrder.Item(lngIndex - 1))
+                        fgTSGrid.Cell(lngIndex, cGridColIdentifier).Text = CStr(.NewOrder.Item(lngIndex - 1))
                         actTS = FindFRId(CStr(.NewOrder.Item(lngIndex - 1)))
                         With mobjEFM.LoadedModelData
-                            fgTSGrid.Cell(lngIndex, 2).Text = CStr(IIf(.TimeSeriesRecordActive(actTS), "1", "0"))
+                            fgTSGrid.Cell(lngIndex, cGridColActive).Text = CStr(IIf(.TimeSeriesRecordActive(actTS), "1", "0"))
                             ' Column 1 flags the reference record. That row's active flag in
                             ' column 2 is locked.
                             If .ReferenceTimeSeriesRecord = actTS Then
-                                fgTSGrid.Cell(lngIndex, 1).Text = "1"
-                                fgTSGrid.Cell(lngIndex, 2).Locked = True
+                                fgTSGrid.Cell(lngIndex, cGridColRef).Text = "1"
+                                fgTSGrid.Cell(lngIndex, cGridColActive).Locked = True
                             Else
-                                fgTSGrid.Cell(lngIndex, 1).Text = "0"
-                                fgTSGrid.Cell(lngIndex, 2).Locked = False
+                                fgTSGrid.Cell(lngIndex, cGridColRef).Text = "0"
+                                fgTSGrid.Cell(lngIndex, cGridColActive).Locked = False
                             End If
                             ' IndexOf + 1 <> 0 means the stored file contains a directory
                             ' separator. A full path keeps its file name in column 4 and the path
@@ -557,26 +557,26 @@ Exit_Sub:
                             ' separator prefixed in column 17. An empty name stays empty in both
                             ' columns.
                             If .TimeSeriesRecordFile(actTS).IndexOf(Path.DirectorySeparatorChar) + 1 <> 0 Then
-                                fgTSGrid.Cell(lngIndex, 4).Text = Path.GetFileName(.TimeSeriesRecordFile(actTS))
-                                fgTSGrid.Cell(lngIndex, 17).Text = .TimeSeriesRecordFile(actTS)
+                                fgTSGrid.Cell(lngIndex, cGridColFilename).Text = Path.GetFileName(.TimeSeriesRecordFile(actTS))
+                                fgTSGrid.Cell(lngIndex, cGridColFullPath).Text = .TimeSeriesRecordFile(actTS)
                             ElseIf .TimeSeriesRecordFile(actTS).Length > 0 Then
-                                fgTSGrid.Cell(lngIndex, 4).Text = .TimeSeriesRecordFile(actTS)
-                                fgTSGrid.Cell(lngIndex, 17).Text = mobjEFM.WorkingPath & Path.DirectorySeparatorChar & .TimeSeriesRecordFile(actTS)
+                                fgTSGrid.Cell(lngIndex, cGridColFilename).Text = .TimeSeriesRecordFile(actTS)
+                                fgTSGrid.Cell(lngIndex, cGridColFullPath).Text = mobjEFM.WorkingPath & Path.DirectorySeparatorChar & .TimeSeriesRecordFile(actTS)
                             Else
-                                fgTSGrid.Cell(lngIndex, 4).Text = .TimeSeriesRecordFile(actTS)
-                                fgTSGrid.Cell(lngIndex, 17).Text = .TimeSeriesRecordFile(actTS)
+                                fgTSGrid.Cell(lngIndex, cGridColFilename).Text = .TimeSeriesRecordFile(actTS)
+                                fgTSGrid.Cell(lngIndex, cGridColFullPath).Text = .TimeSeriesRecordFile(actTS)
                             End If
-                            fgTSGrid.Cell(lngIndex, 16).Text = .TimeSeriesID(actTS)
+                            fgTSGrid.Cell(lngIndex, cGridColID).Text = .TimeSeriesID(actTS)
                             With .QZData(actTS).DSSInfo
-                                fgTSGrid.Cell(lngIndex, 5).Text = "" & .GetAttribute("ApartFlow")
-                                fgTSGrid.Cell(lngIndex, 6).Text = "" & .GetAttribute("BpartFlow")
-                                fgTSGrid.Cell(lngIndex, 7).Text = "" & .GetAttribute("FpartFlow")
+                                fgTSGrid.Cell(lngIndex, cGridColPathA).Text = "" & .GetAttribute("ApartFlow")
+                                fgTSGrid.Cell(lngIndex, cGridColPathB).Text = "" & .GetAttribute("BpartFlow")
+                                fgTSGrid.Cell(lngIndex, cGridColPathF).Text = "" & .GetAttribute("FpartFlow")
                                 strStarting = "" & .GetAttribute("starting")
                                 ' Start and end values are reformatted only when IsDate accepts
                                 ' them; anything else leaves the cell blank.
-                                fgTSGrid.Cell(lngIndex, 8).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
+                                fgTSGrid.Cell(lngIndex, cGridColStart).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
                                 strStarting = "" & .GetAttribute("ending")
-                                fgTSGrid.Cell(lngIndex, 9).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
+                                fgTSGrid.Cell(lngIndex, cGridColEnd).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
                                 fgTSGrid.Cell(lngIndex, cGridColPathCFlow).Text = "" & .GetAttribute("CpartFlow")
                                 fgTSGrid.Cell(lngIndex, cGridColPathCStage).Text = "" & .GetAttribute("CpartStage")
                                 fgTSGrid.Cell(lngIndex, cGridColPathAStage).Text = "" & .GetAttribute("ApartStage")

@@ -428,7 +428,7 @@ Err_Handler:
         Dim TSLongFileName As String = ""
 
         ' Only column 4 holds the file picker button.
-        If eventArgs.Col <> 4 Then Exit Sub
+        If eventArgs.Col <> cGridColFilename Then Exit Sub
 
         With CommonDialog1Open
             .Title = "Select time series record file"
@@ -466,7 +466,7 @@ Err_Handler:
             If .ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
             fgTSGrid.ActiveCell.Text = System.IO.Path.GetFileName(.FileName)
             ' Column 4 shows the file name and column 17 keeps the full path for later use.
-            fgTSGrid.Cell(fgTSGrid.ActiveCell.Row, 17).Text = .FileName
+            fgTSGrid.Cell(fgTSGrid.ActiveCell.Row, cGridColFullPath).Text = .FileName
             mInitDir = GetPath(.FileName) 'NOTE: returns with a trailing "\"
         End With
 
@@ -486,7 +486,7 @@ Err_Handler:
         With fgTSGrid
             Select Case .ActiveCell.Col
 
-                Case 1 : 'Determine whether the Y/N col has been clicked.
+                Case cGridColRef : 'Determine whether the Y/N col has been clicked.
 
                     'If a TS is currently highlighted then deselect it.
                     For Row = 1 To .Rows - 1
@@ -494,7 +494,7 @@ Err_Handler:
                         ' starting at 1 because row 0 is the header, so exactly one row ends up
                         ' marked.
                         .Cell(Row, .ActiveCell.Col).Text = "0"
-                        .Cell(Row, 2).Locked = False
+                        .Cell(Row, cGridColActive).Locked = False
                     Next Row
 
                     'Select the time series row for the subsequent geoquery manipulation
@@ -502,10 +502,10 @@ Err_Handler:
                     ' Locking the marked cell stops it from being toggled off by editing.
                     .Cell(.ActiveCell.Row, .ActiveCell.Col).Locked = True
                     'Force a value into the TS pick-list
-                    .Cell(.ActiveCell.Row, 2).Locked = True
+                    .Cell(.ActiveCell.Row, cGridColActive).Locked = True
                     ' The selected row is forced into the column 2 pick-list and locked there, so
                     ' it cannot be dropped.
-                    .Cell(.ActiveCell.Row, 2).Text = "1"
+                    .Cell(.ActiveCell.Row, cGridColActive).Text = "1"
 
 
                     ' Selections are stored only when a criterion exists to hold them.
@@ -851,7 +851,7 @@ err_handler:
             With SSTab1
                 ' Refresh requires both a time series in the first grid row and at least one
                 ' criterion.
-                If Len(fgTSGrid.Cell(1, 3).Text) > 0 And _
+                If Len(fgTSGrid.Cell(1, cGridColIdentifier).Text) > 0 And _
                     mobjEFM.LoadedModelData.CriterionCount > 0 Then hasCriterion = True
                 PlayRelationship = Helpers.Gui.SSTabHelper.GetSelectedIndex(SSTab1) = 1
 
@@ -1041,9 +1041,9 @@ err_handler:
             .txtName.SelectionStart = 0
             .txtName.SelectionLength = Len(.txtName.Text)
 
-            ' The dialog is shown modally (style 1) with this form as owner. The default frmAdd
+            ' The dialog is shown modally with this form as owner. The default frmAdd
             ' instance is reused, so its title and prompt are reset on every call.
-            VB6.ShowForm(frmAdd.DefInstance, 1, Me)
+            VB6.ShowForm(frmAdd.DefInstance, VB6.FormShowConstants.Modal, Me)
             NewName = .NewName
         End With
 

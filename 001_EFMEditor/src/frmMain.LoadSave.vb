@@ -312,7 +312,7 @@ Partial Public Class frmMain
         With frmIndicesManager.DefInstance
             .BoundData = mobjEFM.LoadedModelData.ConfTrackDesc
             .Initialize()
-            VB6.ShowForm(frmIndicesManager.DefInstance, 1, Me)
+            VB6.ShowForm(frmIndicesManager.DefInstance, VB6.FormShowConstants.Modal, Me)
         End With
     End Sub
 
@@ -323,7 +323,7 @@ Partial Public Class frmMain
             .Tag = CStr(cbTimeSeriesSpec(4).CheckState = CheckState.Checked)
             .BoundData = mobjEFM.CurrentCriterion.HypoCurve
             .Initialize()
-            VB6.ShowForm(frmNewGridEditor.DefInstance, 1, Me)
+            VB6.ShowForm(frmNewGridEditor.DefInstance, VB6.FormShowConstants.Modal, Me)
         End With
     End Sub
 
@@ -562,8 +562,8 @@ Partial Public Class frmMain
 
         Call UpgradeSupport.SafeNative.user32.GetKeyboardState(abytKeyBoardState(0))
 
-        ' Index 9 is the Win32 Tab virtual key. A set high bit (128) means the key is down.
-        Return ((CInt(abytKeyBoardState(9)) And 128) = 128)
+        ' A set high bit (128) means the key is down.
+        Return ((CInt(abytKeyBoardState(VK_TAB)) And 128) = 128)
 
     End Function
 

@@ -98,10 +98,10 @@ Partial Public Class frmMain
             If fgTSGrid.Rows > 1 Then
                 Dim lngRow As Integer
                 For lngRow = 1 To fgTSGrid.Rows - 1
-                    NumberIntervalsIsSet = NumberIntervalsIsSet Or (fgTSGrid.Cell(lngRow, 1).Text = "1")
+                    NumberIntervalsIsSet = NumberIntervalsIsSet Or (fgTSGrid.Cell(lngRow, cGridColRef).Text = "1")
                 Next
 
-                If Not NumberIntervalsIsSet Then fgTSGrid.Cell(1, 1).Text = "1"
+                If Not NumberIntervalsIsSet Then fgTSGrid.Cell(1, cGridColRef).Text = "1"
 
             End If
             mblnDontSync = False
@@ -150,18 +150,18 @@ Partial Public Class frmMain
         With objZF.DSSInfo
             ' Concatenating with "" turns a missing attribute into an empty cell. Columns 5 to 7
             ' hold the flow A, B and F parts.
-            fgTSGrid.Cell(i, 5).Text = "" & .GetAttribute("ApartFlow")
-            fgTSGrid.Cell(i, 6).Text = "" & .GetAttribute("BpartFlow")
-            fgTSGrid.Cell(i, 7).Text = "" & .GetAttribute("FpartFlow")
+            fgTSGrid.Cell(i, cGridColPathA).Text = "" & .GetAttribute("ApartFlow")
+            fgTSGrid.Cell(i, cGridColPathB).Text = "" & .GetAttribute("BpartFlow")
+            fgTSGrid.Cell(i, cGridColPathF).Text = "" & .GetAttribute("FpartFlow")
             strTmp = "" & .GetAttribute("starting")
 
             ' Dates that do not parse are shown as blank rather than raw text.
             strDateStart = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
-            fgTSGrid.Cell(i, 8).Text = strDateStart
+            fgTSGrid.Cell(i, cGridColStart).Text = strDateStart
 
             strTmp = "" & .GetAttribute("ending")
             strDateEnd = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
-            fgTSGrid.Cell(i, 9).Text = strDateEnd
+            fgTSGrid.Cell(i, cGridColEnd).Text = strDateEnd
 
             fgTSGrid.Cell(i, cGridColPathCFlow).Text = "" & .GetAttribute("CpartFlow")
 
@@ -461,11 +461,11 @@ err_Renamed:
     Private Sub cmdDots_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _cmdDots_7.Click, _cmdDots_6.Click, _cmdDots_5.Click, _cmdDots_4.Click, _cmdDots_3.Click, _cmdDots_2.Click, _cmdDots_1.Click, _cmdDots_0.Click
         Dim Index As Integer = Array.IndexOf(Me.cmdDots, eventSender)
 
-        ' Style 1 shows the dialog modally, so TagDescription is read only after it closes. An
+        ' The dialog is modal, so TagDescription is read only after it closes. An
         ' empty description leaves the label unchanged.
         With frmGeoQueries.DefInstance
             .txtTagDescription.Text = txtTagLabel(Index).Text
-            VB6.ShowForm(frmGeoQueries.DefInstance, 1, Me)
+            VB6.ShowForm(frmGeoQueries.DefInstance, VB6.FormShowConstants.Modal, Me)
 
             If VB.Len(.TagDescription) > 0 Then
                 'Tag label array will do our necessary set;
@@ -481,12 +481,12 @@ err_Renamed:
         i = fgTSGrid.ActiveCell.Row
 
         'i will be greater than 0 as long as it is not the header row
-        If i > 0 AndAlso fgTSGrid.Cell(i, 4).Text.Substring(Math.Max(fgTSGrid.Cell(i, 4).Text.Length - 3, 0)).ToLower = "dss" Then
+        If i > 0 AndAlso fgTSGrid.Cell(i, cGridColFilename).Text.Substring(Math.Max(fgTSGrid.Cell(i, cGridColFilename).Text.Length - 3, 0)).ToLower = "dss" Then
             ' The grid values are saved into DSSInfo before the picker reads them. Afterwards the
             ' row is refreshed from whatever the picker changed.
             Call SaveDssInfo(i, True)
             frmPathPicker.DefInstance.DSSInfo = mobjEFM.LoadedModelData.QZData(i).DSSInfo
-            frmPathPicker.DefInstance.DSSFileName = fgTSGrid.Cell(i, 17).Text
+            frmPathPicker.DefInstance.DSSFileName = fgTSGrid.Cell(i, cGridColFullPath).Text
             frmPathPicker.DefInstance.ShowDialog(Me)
 
             Call SyncPathnameParts(i)
@@ -497,17 +497,17 @@ err_Renamed:
     Private Sub fgTSGrid_CellChange(ByVal eventSender As System.Object, ByVal eventArgs As FlexCell.Grid.CellChangeEventArgs) Handles fgTSGrid.CellChange
         With fgTSGrid
             Select Case eventArgs.Col
-                Case 4
+                Case cGridColFilename
 
-                    Dim FileExtension As String = .Cell(eventArgs.Row, 4).Text.Substring(Math.Max(.Cell(eventArgs.Row, 4).Text.Length - 3, 0)).ToLower
+                    Dim FileExtension As String = .Cell(eventArgs.Row, cGridColFilename).Text.Substring(Math.Max(.Cell(eventArgs.Row, cGridColFilename).Text.Length - 3, 0)).ToLower
                     ' Switching away from a .dss file clears the pathname parts and dates. The C
                     ' parts and the rating curve column are kept.
                     If FileExtension <> "dss" Then
-                        .Cell(eventArgs.Row, 5).Text = ""
-                        .Cell(eventArgs.Row, 6).Text = ""
-                        .Cell(eventArgs.Row, 7).Text = ""
-                        .Cell(eventArgs.Row, 8).Text = ""
-                        .Cell(eventArgs.Row, 9).Text = ""
+                        .Cell(eventArgs.Row, cGridColPathA).Text = ""
+                        .Cell(eventArgs.Row, cGridColPathB).Text = ""
+                        .Cell(eventArgs.Row, cGridColPathF).Text = ""
+                        .Cell(eventArgs.Row, cGridColStart).Text = ""
+                        .Cell(eventArgs.Row, cGridColEnd).Text = ""
                         .Cell(eventArgs.Row, cGridColPathAStage).Text = ""
                         .Cell(eventArgs.Row, cGridColPathBStage).Text = ""
                         .Cell(eventArgs.Row, cGridColPathFStage).Text = ""
@@ -517,7 +517,7 @@ err_Renamed:
                     End If
 
                     ' Column 17 holds the full file path, so clearing the file name clears it too.
-                    If Len(.Cell(eventArgs.Row, 4).Text) = 0 Then .Cell(eventArgs.Row, 17).Text = ""
+                    If Len(.Cell(eventArgs.Row, cGridColFilename).Text) = 0 Then .Cell(eventArgs.Row, cGridColFullPath).Text = ""
             End Select
 
 
@@ -532,17 +532,17 @@ err_Renamed:
     Private Sub fgTSGrid_ColWidthChange(ByVal eventSender As System.Object, ByVal eventArgs As FlexCell.Grid.ColWidthChangeEventArgs) Handles fgTSGrid.ColWidthChange
         With fgTSGrid
             .Column(0).Width = 0
-            .Column(1).Width = 30
-            .Column(2).Width = 40
-            .Column(8).Width = 70
-            .Column(9).Width = 70
+            .Column(cGridColRef).Width = 30
+            .Column(cGridColActive).Width = 40
+            .Column(cGridColStart).Width = 70
+            .Column(cGridColEnd).Width = 70
 
 
-            If .Column(3).Width <= cGridColWidth Then .Column(3).Width = cGridColWidth
-            If .Column(4).Width <= 95 Then .Column(4).Width = 95
-            If .Column(5).Width <= 75 Then .Column(5).Width = 75
-            If .Column(6).Width <= 75 Then .Column(6).Width = 75
-            If .Column(7).Width <= 75 Then .Column(7).Width = 75
+            If .Column(cGridColIdentifier).Width <= cGridColWidth Then .Column(cGridColIdentifier).Width = cGridColWidth
+            If .Column(cGridColFilename).Width <= 95 Then .Column(cGridColFilename).Width = 95
+            If .Column(cGridColPathA).Width <= 75 Then .Column(cGridColPathA).Width = 75
+            If .Column(cGridColPathB).Width <= 75 Then .Column(cGridColPathB).Width = 75
+            If .Column(cGridColPathF).Width <= 75 Then .Column(cGridColPathF).Width = 75
             .Column(cGridColPathAStage).Width = 0
             .Column(cGridColPathBStage).Width = 0
             .Column(cGridColPathFStage).Width = 0
@@ -558,7 +558,7 @@ err_Renamed:
         Dim FileExtension As String
 
         With fgTSGrid
-            FileExtension = .Cell(eventArgs.Row, 4).Text.Substring(Math.Max(.Cell(eventArgs.Row, 4).Text.Length - 3, 0)).ToLower
+            FileExtension = .Cell(eventArgs.Row, cGridColFilename).Text.Substring(Math.Max(.Cell(eventArgs.Row, cGridColFilename).Text.Length - 3, 0)).ToLower
             If FileExtension = "dss" Then
                 Me.cmdOpenDSS.Enabled = True
             Else
@@ -571,7 +571,7 @@ err_Renamed:
     Private Sub fgTSGrid_LeaveCell(ByVal eventSender As System.Object, ByVal eventArgs As FlexCell.Grid.LeaveCellEventArgs) Handles fgTSGrid.LeaveCell
         'the rating curve column is now a flag based on config file
         If eventArgs.NewCol = cGridColRatingCurve Then
-            eventArgs.NewCol = 1
+            eventArgs.NewCol = cGridColRef
         End If
     End Sub
 
@@ -594,21 +594,21 @@ err_Renamed:
                     ' Pathname tooltips appear only on .dss rows over columns 5 to 7. The flow
                     ' path comes from the visible cells and the stage path comes from the hidden
                     ' DSSInfo attributes.
-                    If .Cell(.MouseRow, 4).Text.Substring(Math.Max(.Cell(.MouseRow, 4).Text.Length - 3, 0)).ToLower = "dss" And (.MouseCol >= 5 And .MouseCol <= 7) Then
+                    If .Cell(.MouseRow, cGridColFilename).Text.Substring(Math.Max(.Cell(.MouseRow, cGridColFilename).Text.Length - 3, 0)).ToLower = "dss" And (.MouseCol >= cGridColPathA And .MouseCol <= cGridColPathF) Then
                         obj = mobjEFM.LoadedModelData.QZData(.MouseRow)
 
                         If (obj Is Nothing) Then Exit Sub
 
                         'sets the file info on the grid
-                        If Not .Cell(.MouseRow, 5) Is Nothing Then
-                            builder = New System.Text.StringBuilder("flow = /" & .Cell(.MouseRow, 5).Text)
+                        If Not .Cell(.MouseRow, cGridColPathA) Is Nothing Then
+                            builder = New System.Text.StringBuilder("flow = /" & .Cell(.MouseRow, cGridColPathA).Text)
                         End If
 
-                        If Not .Cell(.MouseRow, 6) Is Nothing Then
-                            builder.Append("/" & .Cell(.MouseRow, 6).Text)
+                        If Not .Cell(.MouseRow, cGridColPathB) Is Nothing Then
+                            builder.Append("/" & .Cell(.MouseRow, cGridColPathB).Text)
                         End If
 
-                        builder.Append("//1DAY/" & .Cell(.MouseRow, 7).Text & "/" & Environment.NewLine)
+                        builder.Append("//1DAY/" & .Cell(.MouseRow, cGridColPathF).Text & "/" & Environment.NewLine)
 
                         builder.Append("stage = /" & obj.DSSInfo.GetAttribute("ApartStage"))
                         builder.Append("/" & obj.DSSInfo.GetAttribute("BpartStage"))
@@ -620,36 +620,36 @@ err_Renamed:
                     ' The Append call inside the condition always adds the browse hint before the
                     ' test, and its nonzero length counts as True, so every column-4 tooltip
                     ' starts with that hint.
-                    ElseIf .MouseCol = 4 AndAlso .MouseRow <> -1 AndAlso builder.Append("Select to browse for new file.").Length Then
-                        If Len(.Cell(.MouseRow, 4).Text) > 0 Then
+                    ElseIf .MouseCol = cGridColFilename AndAlso .MouseRow <> -1 AndAlso builder.Append("Select to browse for new file.").Length Then
+                        If Len(.Cell(.MouseRow, cGridColFilename).Text) > 0 Then
 
 
                             max = 50
 
                             ' The full path in column 17 is wrapped at 50 characters, or at 60
                             ' once it runs past 100 characters.
-                            If (Len(.Cell(.MouseRow, 17).Text) / max) > 2 Then max = 60
+                            If (Len(.Cell(.MouseRow, cGridColFullPath).Text) / max) > 2 Then max = 60
 
                             ' The division here is floating point, so the result is 0 only for an
                             ' empty path; any other length takes the wrapping branch.
-                            If (Len(.Cell(.MouseRow, 17).Text) / max) = 0 Then
-                                builder.Append(vbCrLf & vbLf & .Cell(.MouseRow, 17).Text)
+                            If (Len(.Cell(.MouseRow, cGridColFullPath).Text) / max) = 0 Then
+                                builder.Append(vbCrLf & vbLf & .Cell(.MouseRow, cGridColFullPath).Text)
                             Else
                                 'Lets see if number divides evenly
-                                remainder = Len(.Cell(.MouseRow, 17).Text) Mod max
+                                remainder = Len(.Cell(.MouseRow, cGridColFullPath).Text) Mod max
                                 If remainder = 0 Then
                                     'If our string divides evenly by max, just strip it out
                                     'us math.floor instead of cint
                                     'cint takes into account negative ints, so if the arghs are negative
                                     'Such as strings dividing (-5 / 60)  = 0 chars didnt divide evenly (result between 0 and -1)
                                     'Math.floor implies that 0 and greater char division is ok (result between 0 and 1)
-                                    count = Math.Floor(Len(.Cell(.MouseRow, 17).Text) / max)
+                                    count = Math.Floor(Len(.Cell(.MouseRow, cGridColFullPath).Text) / max)
                                 Else
                                     'Remainder means that the string is shorter than gridcolwidth (ratio less than 1)
                                     'or it does NOT divide equally into max (ratio greater than 1)
                                     'convert it to integer
                                     'add one so that remainder of string is added to msgbox
-                                    count = Math.Floor(Len(.Cell(.MouseRow, 17).Text) / max) + 1
+                                    count = Math.Floor(Len(.Cell(.MouseRow, cGridColFullPath).Text) / max) + 1
                                 End If
                                 starting = 1
 
@@ -662,9 +662,9 @@ err_Renamed:
                                     ' blank line separates it from the hint. The Math.Min keeps
                                     ' the last chunk's Substring length inside the string.
                                     If i = 1 Then
-                                        builder.Append(vbCrLf & vbLf & .Cell(.MouseRow, 17).Text.Substring(starting - 1, Math.Min(max, .Cell(.MouseRow, 17).Text.Length - (starting - 1))))
+                                        builder.Append(vbCrLf & vbLf & .Cell(.MouseRow, cGridColFullPath).Text.Substring(starting - 1, Math.Min(max, .Cell(.MouseRow, cGridColFullPath).Text.Length - (starting - 1))))
                                     Else
-                                        builder.Append(vbCrLf + .Cell(.MouseRow, 17).Text.Substring(starting - 1, Math.Min(max, .Cell(.MouseRow, 17).Text.Length - (starting - 1))))
+                                        builder.Append(vbCrLf + .Cell(.MouseRow, cGridColFullPath).Text.Substring(starting - 1, Math.Min(max, .Cell(.MouseRow, cGridColFullPath).Text.Length - (starting - 1))))
                                     End If
 
                                     starting = starting + max
@@ -699,19 +699,19 @@ err_Renamed:
                 Select Case .ActiveCell.Col
                     ' Start and end dates in columns 8 and 9 must be non-empty valid dates,
                     ' otherwise focus stays in the cell.
-                    Case 8, 9
+                    Case cGridColStart, cGridColEnd
                         If Not .ActiveCell.Text.Trim.Length > 0 Or Not IsDate(.ActiveCell.Text) Then Cancel = True
                 End Select
                 ' Tab moves in a custom order. Column 2 jumps to 4, and column 4 jumps to 8,
                 ' skipping columns 3 and 5 to 7. Other columns step right. Setting Cancel keeps
                 ' focus inside the grid.
                 If IsTabPressed() Then
-                    If .ActiveCell.Col < 9 Then
+                    If .ActiveCell.Col < cGridColEnd Then
 
-                        If .ActiveCell.Col = 4 Then
-                            .Cell(.ActiveCell.Row, 8).SetFocus()
-                        ElseIf .ActiveCell.Col = 2 Then
-                            .Cell(.ActiveCell.Row, 4).SetFocus()
+                        If .ActiveCell.Col = cGridColFilename Then
+                            .Cell(.ActiveCell.Row, cGridColStart).SetFocus()
+                        ElseIf .ActiveCell.Col = cGridColActive Then
+                            .Cell(.ActiveCell.Row, cGridColFilename).SetFocus()
 
                         Else : .Cell(.ActiveCell.Row, .ActiveCell.Col + 1).SetFocus()
                         End If

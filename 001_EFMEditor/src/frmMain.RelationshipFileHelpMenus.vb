@@ -24,7 +24,7 @@ Partial Public Class frmMain
         ' The current criterion is saved before the dialog so it works on current data. Tags are
         ' reloaded afterwards to show changes made there.
         SaveCurrentCriterion()
-        Call VB6.ShowForm(frmManageGeoQueries.DefInstance, 1, Me)
+        Call VB6.ShowForm(frmManageGeoQueries.DefInstance, VB6.FormShowConstants.Modal, Me)
         RefreshCriterionTags()
 
     End Sub
@@ -142,7 +142,7 @@ Partial Public Class frmMain
         With frmDeleteRelationship.DefInstance
             .Text = strCaption
             .lblPrompt.Text = errMsg
-            VB6.ShowForm(frmDeleteRelationship.DefInstance, 1, Me)
+            VB6.ShowForm(frmDeleteRelationship.DefInstance, VB6.FormShowConstants.Modal, Me)
             ' Leaving the dialog with Cancel stops the delete; a second warning follows before
             ' anything is removed.
             If .Button = "Cancel" Then Exit Sub
@@ -204,15 +204,15 @@ Partial Public Class frmMain
         For i = 1 To fgTSGrid.Rows - 1
             ' Row 0 is the header, so rows start at 1. Column 1 holds "1" for a ticked tag and "0"
             ' otherwise.
-            If fgTSGrid.Cell(i, 1).Text = "1" Then
-                fgTSGrid.Cell(i, 1).Text = "0"
+            If fgTSGrid.Cell(i, cGridColRef).Text = "1" Then
+                fgTSGrid.Cell(i, cGridColRef).Text = "0"
                 mblnDeselectEnabled = False
 
                 ' Keep all tags with/without geoquery tags available for selection
                 ' when custom geoqueries exist.
-                If fgTSGrid.Cell(i, 2).Text = "0" Then fgTSGrid.Cell(i, 2).Text = "1"
+                If fgTSGrid.Cell(i, cGridColActive).Text = "0" Then fgTSGrid.Cell(i, cGridColActive).Text = "1"
                 ' Unticked tags are unlocked in column 2 so they can be chosen again.
-                fgTSGrid.Cell(i, 2).Locked = False
+                fgTSGrid.Cell(i, cGridColActive).Locked = False
             End If
         Next
 
@@ -434,7 +434,7 @@ Partial Public Class frmMain
                 Helpers.Gui.ListBoxHelper.SetSelectedIndex(.lstItems, 0)
 
                 ' Call form
-                VB6.ShowForm(frmReorder.DefInstance, 1, Me)
+                VB6.ShowForm(frmReorder.DefInstance, VB6.FormShowConstants.Modal, Me)
 
                 ' Reorder criteria according to supplied order
                 If .NewOrder.Count = mobjEFM.LoadedModelData.CriterionCount Then
@@ -832,7 +832,7 @@ ErrHandler:
     Public Sub mnuHelpAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpAbout.Click
 
         ' Show About dialog
-        Call VB6.ShowForm(frmAbout.DefInstance, 1, Me)
+        Call VB6.ShowForm(frmAbout.DefInstance, VB6.FormShowConstants.Modal, Me)
 
     End Sub
     Public Sub mnuHelpInstallDemo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpInstallDemo.Click
@@ -930,7 +930,7 @@ ErrHandler:
     Public Sub mnuEditMissingDataIdentifiers_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditMissingDataIdentifiers.Click
 
         With frmMissingDataIdentifiers.DefInstance
-            Call VB6.ShowForm(frmMissingDataIdentifiers.DefInstance, 1, Me)
+            Call VB6.ShowForm(frmMissingDataIdentifiers.DefInstance, VB6.FormShowConstants.Modal, Me)
         End With
 
     End Sub

@@ -149,7 +149,7 @@ Friend Class frmManageGeoQueries
 					.lstTags.Items.Add(mProjectTags.Item(X - 1).Name)
 				End If
 			Next X
-			Call VB6.ShowForm(frmTagSelector.DefInstance, 1, Me)
+			Call VB6.ShowForm(frmTagSelector.DefInstance, VB6.FormShowConstants.Modal, Me)
 			' The method leaves only when the selector was cancelled without an earlier Apply.
 			If .WasCancelled And Not .Applied Then Exit Sub
 			If Not cmdApply.Enabled Then
@@ -283,7 +283,7 @@ Friend Class frmManageGeoQueries
                 .txtName.Text = ""
                 .txtName.SelectionStart = 0
                 .txtName.SelectionLength = VB.Len(.txtName.Text)
-                Call VB6.ShowForm(frmAdd.DefInstance, 1, Me)
+                Call VB6.ShowForm(frmAdd.DefInstance, VB6.FormShowConstants.Modal, Me)
                 NewName = .NewName
             End With
             ' An empty name is taken as cancel.
@@ -326,7 +326,7 @@ Friend Class frmManageGeoQueries
                 ' Index 0 needs at least one tag, which UpdateButtons ensures by disabling Delete
                 ' and Rename when the list is empty.
                 .cboName.SelectedIndex = 0
-                Call VB6.ShowForm(frmDelete.DefInstance, 1, Me)
+                Call VB6.ShowForm(frmDelete.DefInstance, VB6.FormShowConstants.Modal, Me)
                 Name = .DeleteName
                 If Name = "" Then Exit Sub
             End With
@@ -368,7 +368,7 @@ Friend Class frmManageGeoQueries
                     .txtName.Text = .cboExisting.Text
                     .txtName.SelectionStart = 0
                     .txtName.SelectionLength = VB.Len(.cboExisting.Text)
-                    Call VB6.ShowForm(frmRename.DefInstance, 1, Me)
+                    Call VB6.ShowForm(frmRename.DefInstance, VB6.FormShowConstants.Modal, Me)
                     NewName = .NewName
                     OldName = .OldName
                 End With

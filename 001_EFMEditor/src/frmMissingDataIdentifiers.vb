@@ -167,7 +167,7 @@ Friend Class frmMissingDataIdentifiers
             .txtName.SelectionLength = Len(.txtName.Text)
 
             ' Show the form and get the results
-            Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmAdd.DefInstance, 1, Me)
+            Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmAdd.DefInstance, Microsoft.VisualBasic.Compatibility.VB6.FormShowConstants.Modal, Me)
             sValue = .NewName
         End With
 
@@ -223,7 +223,7 @@ Friend Class frmMissingDataIdentifiers
                 .cboName.SelectedIndex = 0
 
 
-                Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmDelete.DefInstance, 1, Me)
+                Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmDelete.DefInstance, Microsoft.VisualBasic.Compatibility.VB6.FormShowConstants.Modal, Me)
 
                 Dim sName As String
                 Dim value As Double
@@ -330,7 +330,7 @@ Friend Class frmMissingDataIdentifiers
                 .txtName.SelectionLength = Len(.cboExisting.Text)
 
                 ' Show the form and get the results
-                Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmRename.DefInstance, 1, Me)
+                Microsoft.VisualBasic.Compatibility.VB6.Support.ShowForm(frmRename.DefInstance, Microsoft.VisualBasic.Compatibility.VB6.FormShowConstants.Modal, Me)
 
                 Double.TryParse(.NewName, value)
                 Double.TryParse(.OldName, oldValue)

@@ -342,8 +342,8 @@ Friend Class frmNewGridEditor
 
         Call UpgradeSupport.SafeNative.user32.GetKeyboardState(abytKeyBoardState(0))
 
-        ' Index 9 is the Win32 Tab virtual key. A set high bit (128) means the key is down.
-        Return ((CInt(abytKeyBoardState(9)) And 128) = 128)
+        ' A set high bit (128) means the key is down.
+        Return ((CInt(abytKeyBoardState(VK_TAB)) And 128) = 128)
 
     End Function
 
