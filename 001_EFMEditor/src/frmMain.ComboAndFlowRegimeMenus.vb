@@ -25,7 +25,7 @@ Partial Public Class frmMain
     ''' Closing can be cancelled from the save prompt. Temp files and statistics are handled only
     ''' when the exit goes ahead and mIsWATOutPut is false.
     ''' </summary>
-    Private Sub frmMain_Closed(ByVal eventSender As System.Object, ByVal eventArgs As CancelEventArgs) Handles Me.Closing
+    Private Sub frmMain_Closing(ByVal eventSender As System.Object, ByVal eventArgs As CancelEventArgs) Handles Me.Closing
         Dim Cancel As Boolean
         Dim blnChanged As Boolean
 
@@ -514,7 +514,7 @@ Exit_Sub:
 Exit_Sub:
     End Sub
     Public Sub mnuEditFlowRegimeReorder_Click(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles mnuEditFlowRegimeReorder.Click
-        Dim strStarting As String = ""
+        Dim strDate As String = ""
         Dim actTS As Integer
 
         ' Pending grid edits are saved first, because the rows below are rebuilt from model data.
@@ -571,12 +571,12 @@ Exit_Sub:
                                 fgTSGrid.Cell(lngIndex, cGridColPathA).Text = "" & .GetAttribute("ApartFlow")
                                 fgTSGrid.Cell(lngIndex, cGridColPathB).Text = "" & .GetAttribute("BpartFlow")
                                 fgTSGrid.Cell(lngIndex, cGridColPathF).Text = "" & .GetAttribute("FpartFlow")
-                                strStarting = "" & .GetAttribute("starting")
+                                strDate = "" & .GetAttribute("starting")
                                 ' Start and end values are reformatted only when IsDate accepts
                                 ' them; anything else leaves the cell blank.
-                                fgTSGrid.Cell(lngIndex, cGridColStart).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
-                                strStarting = "" & .GetAttribute("ending")
-                                fgTSGrid.Cell(lngIndex, cGridColEnd).Text = CStr(IIf(IsDate(strStarting), StringsHelper.Format(strStarting, cstrDateFormat), ""))
+                                fgTSGrid.Cell(lngIndex, cGridColStart).Text = CStr(IIf(IsDate(strDate), StringsHelper.Format(strDate, cstrDateFormat), ""))
+                                strDate = "" & .GetAttribute("ending")
+                                fgTSGrid.Cell(lngIndex, cGridColEnd).Text = CStr(IIf(IsDate(strDate), StringsHelper.Format(strDate, cstrDateFormat), ""))
                                 fgTSGrid.Cell(lngIndex, cGridColPathCFlow).Text = "" & .GetAttribute("CpartFlow")
                                 fgTSGrid.Cell(lngIndex, cGridColPathCStage).Text = "" & .GetAttribute("CpartStage")
                                 fgTSGrid.Cell(lngIndex, cGridColPathAStage).Text = "" & .GetAttribute("ApartStage")

@@ -169,7 +169,7 @@ Partial Public Class frmMain
         SSTab1PreviousTab = SSTab1.SelectedIndex
         If addEvents Then
             AddHandler Me.Resize, AddressOf Me.frmMain_Resize
-            AddHandler Me.Closing, AddressOf Me.frmMain_Closed
+            AddHandler Me.Closing, AddressOf Me.frmMain_Closing
             AddHandler Me.KeyDown, AddressOf Me.frmMain_KeyDown
         End If
     End Sub
@@ -421,7 +421,6 @@ Partial Public Class frmMain
         cboAction(1) = _cboAction_1
         cboAction(0) = _cboAction_0
     End Sub
-    'Begin VB6.CheckBox cbTimeSeriesSpec 
     Public Sub InitializecbTimeSeriesSpec()
 
         ReDim cbTimeSeriesSpec(5)

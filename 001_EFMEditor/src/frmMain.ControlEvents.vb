@@ -56,12 +56,12 @@ Partial Public Class frmMain
     ''' <param name="eventArgs"></param>
 	Private Sub SSTab1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SSTab1.SelectedIndexChanged
 
-        Dim instop As Boolean
+        Dim bCancel As Boolean
 
         Select Case SSTab1PreviousTab
             Case 1
-                ValidateRelationshipControls(instop)
-                If instop Then
+                ValidateRelationshipControls(bCancel)
+                If bCancel Then
 
                     ' The SetSelectedIndex call below raises this event again. This flag makes
                     ' that nested call skip the saves and SyncControls, so the rejected tab change
@@ -103,7 +103,7 @@ Partial Public Class frmMain
 		Dim panel As System.Windows.Forms.ToolStripStatusLabel = CType(eventSender, System.Windows.Forms.ToolStripStatusLabel)
         ' Only the refresh panel acts on a click, and only while SyncControls has enabled it,
         ' which requires a criterion.
-        If CBool(panel.Name = "refresh_Renamed") And panel.Enabled Then Call mnuEditRefresh_Click(mnuEditRefresh, New System.EventArgs())
+        If panel.Name = "refresh_Renamed" And panel.Enabled Then Call mnuEditRefresh_Click(mnuEditRefresh, New System.EventArgs())
 	End Sub
 
     ''' <summary>
@@ -317,7 +317,7 @@ Err_Handler:
 		Dim sngPct As Single
 
         'if percent -50 , dont do any checking
-        If CDbl(Val(cmbExceedancePct.Text)) = StringsHelper.ToDoubleSafe("-50") Then Exit Sub
+        If Val(cmbExceedancePct.Text) = -50 Then Exit Sub
 
 
         With cmbExceedancePct
@@ -623,13 +623,13 @@ Err_Handler:
 	''' Be sure that the user has selected 2 or more days and that the percent is less than 100
 	''' </summary>
 	''' <param name="intDays"></param>
-	''' <param name="sngUserPec"></param>
+	''' <param name="sngUserPct"></param>
 	''' <returns>True - this is a valid setting, False - the settings are not valid</returns>
-	Private Function IsValidUserDuration(ByRef intDays As Integer, ByRef sngUserPec As Single) As Boolean
+	Private Function IsValidUserDuration(ByRef intDays As Integer, ByRef sngUserPct As Single) As Boolean
 
         ' The percent must be at least 100/intDays. For example, 4 days needs at least 25%. Zero
         ' days makes the bound infinite, so the result is False.
-        IsValidUserDuration = sngUserPec >= 100 / intDays And sngUserPec <= 100
+        IsValidUserDuration = sngUserPct >= 100 / intDays And sngUserPct <= 100
 
 	End Function
 
@@ -1027,17 +1027,16 @@ err_handler:
     ''' Initializes the "Add" frame
     ''' </summary>
     ''' <param name="strTitle">The Window title to display</param>
-    ''' <param name="strPrompt">The suggested name to display</param>
+    ''' <param name="strDefaultName">The suggested name to display</param>
     ''' <returns>The value that the user entered</returns>
     ''' <remarks>Helper proc used by numerous other subs to get a name</remarks>
-    Private Function GetNewName(ByVal strTitle As String, ByVal strPrompt As String) As String
-        Dim strRet As String
+    Private Function GetNewName(ByVal strTitle As String, ByVal strDefaultName As String) As String
         Dim NewName As String = String.Empty
 
         With frmAdd.DefInstance
             .Text = strTitle
-            .txtName.Text = strPrompt
-            ' The whole prompt is selected so typing replaces the suggested name.
+            .txtName.Text = strDefaultName
+            ' The suggested name is selected whole, so typing replaces it.
             .txtName.SelectionStart = 0
             .txtName.SelectionLength = Len(.txtName.Text)
 
@@ -1047,8 +1046,7 @@ err_handler:
             NewName = .NewName
         End With
 
-        strRet = NewName
-        GetNewName = strRet
+        GetNewName = NewName
 
     End Function
 

@@ -87,21 +87,21 @@ Partial Public Class frmMain
             NumFilesVisible = fgTSGrid.Rows - 1
         End Get
         Set(ByVal Value As Integer)
-            Dim NumberIntervalsIsSet As Boolean
+            Dim blnRefIsSet As Boolean
 
             If Value = 0 Then Value = 1
 
             mblnDontSync = True
             fgTSGrid.Rows = Value + 1
-            'Checks to see that NumberIntervals is set to something
-            'If not set NumberIntervals to 1 always
+            'Checks to see that a row is marked as the reference
+            'If none is, the first row is
             If fgTSGrid.Rows > 1 Then
                 Dim lngRow As Integer
                 For lngRow = 1 To fgTSGrid.Rows - 1
-                    NumberIntervalsIsSet = NumberIntervalsIsSet Or (fgTSGrid.Cell(lngRow, cGridColRef).Text = "1")
+                    blnRefIsSet = blnRefIsSet Or (fgTSGrid.Cell(lngRow, cGridColRef).Text = "1")
                 Next
 
-                If Not NumberIntervalsIsSet Then fgTSGrid.Cell(1, cGridColRef).Text = "1"
+                If Not blnRefIsSet Then fgTSGrid.Cell(1, cGridColRef).Text = "1"
 
             End If
             mblnDontSync = False
@@ -138,8 +138,6 @@ Partial Public Class frmMain
     Private Sub SyncPathnameParts(ByVal i As Integer)
         Dim objZF As QZData
         Dim strTmp As String = ""
-        Dim strDateStart As String = ""
-        Dim strDateEnd As String = ""
 
         If i <= NumFilesVisible Then objZF = mobjEFM.LoadedModelData.QZData(i)
 
@@ -156,12 +154,10 @@ Partial Public Class frmMain
             strTmp = "" & .GetAttribute("starting")
 
             ' Dates that do not parse are shown as blank rather than raw text.
-            strDateStart = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
-            fgTSGrid.Cell(i, cGridColStart).Text = strDateStart
+            fgTSGrid.Cell(i, cGridColStart).Text = If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), "")
 
             strTmp = "" & .GetAttribute("ending")
-            strDateEnd = CStr(If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), ""))
-            fgTSGrid.Cell(i, cGridColEnd).Text = strDateEnd
+            fgTSGrid.Cell(i, cGridColEnd).Text = If(IsDate(strTmp), StringsHelper.Format(CDate(strTmp), cstrDateFormat), "")
 
             fgTSGrid.Cell(i, cGridColPathCFlow).Text = "" & .GetAttribute("CpartFlow")
 
@@ -308,7 +304,7 @@ AllDone:
     ''' </summary>
     Private Sub cbIndex_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _cbIndex_0.CheckStateChanged, _cbIndex_1.CheckStateChanged, _cbIndex_2.CheckStateChanged, _cbIndex_3.CheckStateChanged, _cbIndex_4.CheckStateChanged
         Dim i As Integer
-        Dim pos As String()
+        Dim selectedIndexes As String()
         Dim IndexToCheck() As String
         Dim builder As New System.Text.StringBuilder()
 
@@ -319,28 +315,28 @@ AllDone:
         ' Find out which control is being checked/unchecked.
         i = Array.IndexOf(Me.cbIndex, eventSender)
 
-        Dim temp As EFMEngine.Criterion
-        temp = mobjEFM.CurrentCriterion
+        Dim crit As EFMEngine.Criterion
+        crit = mobjEFM.CurrentCriterion
 
-        SplitItems(temp.IndexesSelected, pos)
+        SplitItems(crit.IndexesSelected, selectedIndexes)
         ' Find out if the control to be checked/unchecked is already in
         ' mobjEFM.CurrentCriterion.Indexes
 
-        IndexToCheck = Filter(pos, Me.cbIndex(i).Text, True, CompareMethod.Text)
+        IndexToCheck = Filter(selectedIndexes, Me.cbIndex(i).Text, True, CompareMethod.Text)
 
         ' If it was already checked/unchecked, get rid of it.
         ' Otherwise, add it.
 
         If Me.cbIndex(i).CheckState > 0 AndAlso IndexToCheck.GetUpperBound(0) < 0 Then
-            ReDim Preserve pos(pos.GetUpperBound(0) + 1)
-            pos(pos.GetUpperBound(0)) = Me.cbIndex(i).Text
+            ReDim Preserve selectedIndexes(selectedIndexes.GetUpperBound(0) + 1)
+            selectedIndexes(selectedIndexes.GetUpperBound(0)) = Me.cbIndex(i).Text
         End If
 
         ' Rebuild the Indexes string for mobjEFM.CurrentCriterion.
         builder = New System.Text.StringBuilder("")
         Dim idx As String
 
-        For Each idx In pos
+        For Each idx In selectedIndexes
             If idx <> Me.cbIndex(i).Text Then
                 builder.Append(idx & " ")
             Else
@@ -348,8 +344,8 @@ AllDone:
             End If
         Next
 
-        temp.IndexesSelected = builder.ToString.Trim
-        temp = Nothing
+        crit.IndexesSelected = builder.ToString.Trim
+        crit = Nothing
 
     End Sub
 
@@ -387,7 +383,7 @@ HandleErr:
     End Sub
 
     Private Sub cmbCriterionSelector_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbCriterionSelector.SelectedIndexChanged
-        Dim Result As Boolean
+        Dim bCancel As Boolean
         Dim OldComboText As String
         Static OldCriterionText As String
 
@@ -404,8 +400,8 @@ HandleErr:
             'Moving the validation of the relationship controls to here
             'because we do not want to save currentcriterioncontrols if ValidateRelationshipControls fails
             'because the newcriterion could be the same as the oldcriterion
-            ValidateRelationshipControls(Result)
-            If Result Then
+            ValidateRelationshipControls(bCancel)
+            If bCancel Then
                 mblnValidated = True
                 cmbCriterionSelector.Text = mobjEFM.CurrentCriterion.CriterionName
                 Exit Sub
@@ -579,7 +575,7 @@ err_Renamed:
 
         Dim max As Integer, starting As Integer
         Dim i As Integer, remainder As Integer, count As Integer
-        Dim obj As QZData, objCriterion As Criterion
+        Dim objZF As QZData, objCriterion As Criterion
         Dim strID As String = ""
         Dim builder As New System.Text.StringBuilder()
 
@@ -595,9 +591,9 @@ err_Renamed:
                     ' path comes from the visible cells and the stage path comes from the hidden
                     ' DSSInfo attributes.
                     If .Cell(.MouseRow, cGridColFilename).Text.Substring(Math.Max(.Cell(.MouseRow, cGridColFilename).Text.Length - 3, 0)).ToLower = "dss" And (.MouseCol >= cGridColPathA And .MouseCol <= cGridColPathF) Then
-                        obj = mobjEFM.LoadedModelData.QZData(.MouseRow)
+                        objZF = mobjEFM.LoadedModelData.QZData(.MouseRow)
 
-                        If (obj Is Nothing) Then Exit Sub
+                        If (objZF Is Nothing) Then Exit Sub
 
                         'sets the file info on the grid
                         If Not .Cell(.MouseRow, cGridColPathA) Is Nothing Then
@@ -610,10 +606,10 @@ err_Renamed:
 
                         builder.Append("//1DAY/" & .Cell(.MouseRow, cGridColPathF).Text & "/" & Environment.NewLine)
 
-                        builder.Append("stage = /" & obj.DSSInfo.GetAttribute("ApartStage"))
-                        builder.Append("/" & obj.DSSInfo.GetAttribute("BpartStage"))
-                        builder.Append("/" & obj.DSSInfo.GetAttribute("CpartStage"))
-                        builder.Append("//1DAY/" & obj.DSSInfo.GetAttribute("FpartStage") & "/")
+                        builder.Append("stage = /" & objZF.DSSInfo.GetAttribute("ApartStage"))
+                        builder.Append("/" & objZF.DSSInfo.GetAttribute("BpartStage"))
+                        builder.Append("/" & objZF.DSSInfo.GetAttribute("CpartStage"))
+                        builder.Append("//1DAY/" & objZF.DSSInfo.GetAttribute("FpartStage") & "/")
                         ToolTipMain.SetToolTip(fgTSGrid, builder.ToString)
 
 

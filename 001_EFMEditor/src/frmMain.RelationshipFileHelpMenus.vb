@@ -37,7 +37,7 @@ Partial Public Class frmMain
         Dim errMsg As String
         Dim strNewName As String = ""
         Dim result As DialogResult
-        Dim bExists As Boolean
+        Dim bCanSaveName As Boolean
 
         ' First check validity of criterion relationship being exited
         Call ValidateRelationshipControls(bCancel)
@@ -54,7 +54,7 @@ Partial Public Class frmMain
         ' No or Cancel leaves without adding anything.
         Do
             ' Set flag
-            bExists = True
+            bCanSaveName = True
 
             ' Get a new name
             strNewName = GetNewName("Add Relationship", "")
@@ -75,11 +75,11 @@ Partial Public Class frmMain
                     If result <> DialogResult.Yes Then Exit Sub
 
                     ' Reset flag
-                    bExists = False
+                    bCanSaveName = False
                 End If
             Next iCrit
             ' Continue until unique name is achieved
-        Loop While Not bExists
+        Loop While Not bCanSaveName
 
         ' Add the new criterion to the current version of model
         newCrit = mobjEFM.LoadedModelData.AddNewCriterion()
@@ -226,13 +226,13 @@ Partial Public Class frmMain
 
         Dim iCrit As Integer
         Dim bCancel As Boolean
-        Dim newCrit As Criterion
+        Dim sourceCrit As Criterion
         Dim errMsg As String
         Dim strNewName As String = ""
         Dim result As DialogResult
         Dim modifiedName As String
         Dim i As Integer
-        Dim bExists As Boolean
+        Dim bCanSaveName As Boolean
 
         ' First check validity of criterion being exited
         Call ValidateRelationshipControls(bCancel)
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         With cmbCriterionSelector
             ' GetItemData maps the combo position to the model index. This is the source
             ' criterion; the copy is made only after a unique name is chosen.
-            newCrit = mobjEFM.LoadedModelData.CriterionByIndex(.GetItemData(.SelectedIndex))
+            sourceCrit = mobjEFM.LoadedModelData.CriterionByIndex(.GetItemData(.SelectedIndex))
         End With
 
         strNewName = ""
@@ -264,10 +264,10 @@ Partial Public Class frmMain
 
         Do
             ' Set flag
-            bExists = True
+            bCanSaveName = True
 
             ' Get a new name
-            strNewName = GetNewName("Duplicate Relationship", newCrit.CriterionName & " - Copy")
+            strNewName = GetNewName("Duplicate Relationship", sourceCrit.CriterionName & " - Copy")
             modifiedName = strNewName.ToUpper()
 
             ' Escape key comes back as vbNullString
@@ -285,16 +285,16 @@ Partial Public Class frmMain
                         If result <> DialogResult.Yes Then Exit Sub
 
                         ' Reset flag
-                        bExists = False
+                        bCanSaveName = False
                     End If
                 Next i
             End With
             ' Continue until unique name is achieved
-        Loop While Not bExists
+        Loop While Not bCanSaveName
 
         ' The clone keeps the source's ID, so it gets a fresh ID after being added. AddCriterion
         ' returns the index of the added copy.
-        iCrit = mobjEFM.LoadedModelData.AddCriterion(newCrit.Clone())
+        iCrit = mobjEFM.LoadedModelData.AddCriterion(sourceCrit.Clone())
         With mobjEFM.LoadedModelData
             .CriterionByIndex(iCrit).CriterionName = strNewName
             .CriterionByIndex(iCrit).ID = mobjEFM.LoadedModelData.GetNextCritID()
@@ -650,10 +650,8 @@ ErrHandler:
         ' Show summary data in a report
         On Error GoTo ErrorHandler
 
-        Dim fileName As String = mstrSummaryDataXmlFilename
-
         ' Show the summary in the browser
-        Call brwReports.Navigate(New Uri(fileName))
+        Call brwReports.Navigate(New Uri(mstrSummaryDataXmlFilename))
 
         On Error GoTo 0
 
@@ -712,7 +710,7 @@ ErrorHandler:
 ErrHandler2:
 
         ' Report error with stylesheet
-        eMsg = Err.Description & " at stylesheet line " & CType(CObj(UpgradeStubs.MSXML2_DOMDocument30.getparseError(xDoc)), XmlException).LineNumber
+        eMsg = Err.Description & " at stylesheet line " & CType(UpgradeStubs.MSXML2_DOMDocument30.getparseError(xDoc), XmlException).LineNumber
 
         eMsg = "Sorry; unable to create report due to the following error:" & Environment.NewLine & Err.Description & Environment.NewLine & eMsg
         MessageBox.Show(eMsg, Application.ProductName)
