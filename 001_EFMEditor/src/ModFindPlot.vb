@@ -34,16 +34,16 @@ Module ModFindPlot
 	''' is absent. Each entry is an object array whose element 1 holds the data.
 	''' </summary>
 	Private Function GetInstallLocationValue(ByRef colin As Object) As String
-		Dim displayString As String
+		Dim strInstallLocation As String
 
 		For Each displayitem As DictionaryEntry In colin
 			If String.Equals(LOCATION_NAME, displayitem.Key, StringComparison.OrdinalIgnoreCase) Then
-				displayString = displayitem.Value(1)
+				strInstallLocation = displayitem.Value(1)
 				Exit For
 			End If
 		Next displayitem
 
-		Return displayString
+		Return strInstallLocation
 	End Function
 
 	''' <summary>
@@ -136,8 +136,8 @@ Module ModFindPlot
         Dim retValue As Integer = 0
         Dim lIndex As Integer = 0
         Dim lDataTypeValue As Integer
-        Dim strData1 As String = ""
-        Dim strData2 As String = ""
+        Dim strValueName As String = ""
+        Dim strValueData As String = ""
         Dim lcNameBuf1 As Integer
         Dim lcDataBuf1 As Integer
         Dim phKey1 As Integer
@@ -147,7 +147,7 @@ Module ModFindPlot
         retValues = Nothing
         retValue = 0
 
-        Dim lPolicyType As Integer
+        Dim lDwordValue As Integer
 
         Dim objItem(2) As Object
         retValues = New Specialized.OrderedDictionary
@@ -167,7 +167,7 @@ Module ModFindPlot
         Do
             'Calculate the required buffer size
             lcNameBuf1 = 260
-            strData1 = New String(" "c, lcNameBuf1)
+            strValueName = New String(" "c, lcNameBuf1)
 
             ' The first try uses a 4096-byte buffer. On ERROR_MORE_DATA, lcDataBuf1 holds the size
             ' needed, and the call is repeated with a buffer of that size.
@@ -175,12 +175,12 @@ Module ModFindPlot
             ReDim arrByte1(lcDataBuf1 - 1)
 
             'Collect the registry value names and values
-            retValue = UpgradeSupport.SafeNative.advapi32.RegEnumValue(hKey, lIndex, strData1, lcNameBuf1, 0, lDataTypeValue, arrByte1(0), lcDataBuf1)
+            retValue = UpgradeSupport.SafeNative.advapi32.RegEnumValue(hKey, lIndex, strValueName, lcNameBuf1, 0, lDataTypeValue, arrByte1(0), lcDataBuf1)
             If retValue = ERROR_MORE_DATA Then
                 ReDim arrByte1(lcDataBuf1 - 1)
 
                 'Get Buffer size
-                retValue = UpgradeSupport.SafeNative.advapi32.RegEnumValue(hKey, lIndex, strData1, lcNameBuf1, 0, lDataTypeValue, arrByte1(0), lcDataBuf1)
+                retValue = UpgradeSupport.SafeNative.advapi32.RegEnumValue(hKey, lIndex, strValueName, lcNameBuf1, 0, lDataTypeValue, arrByte1(0), lcDataBuf1)
             End If
 
             'Exit Do when all values are enumerated.
@@ -194,22 +194,22 @@ Module ModFindPlot
             '.NET does not handle and array in an object, but will handle an array of objects.
             objItem = New Object(2) {}
             ' After the call, lcNameBuf1 holds the name length without its terminator.
-            objItem(0) = strData1.Substring(0, System.Math.Min(lcNameBuf1, strData1.Length))
+            objItem(0) = strValueName.Substring(0, System.Math.Min(lcNameBuf1, strValueName.Length))
 
 
             'Assign the proper value according to its data type
             Select Case lDataTypeValue
                 Case REG_DWORD
                     ' A DWORD is the first 4 bytes of the buffer.
-                    UpgradeSupport.SafeNative.kernel32.CopyMemory(lPolicyType, arrByte1(0), 4)
-                    objItem(1) = lPolicyType
+                    UpgradeSupport.SafeNative.kernel32.CopyMemory(lDwordValue, arrByte1(0), 4)
+                    objItem(1) = lDwordValue
                     objItem(2) = VariantType.Integer
                 Case REG_SZ, REG_EXPAND_SZ
                     ' lcDataBuf1 counts the terminating byte, so copying one byte less leaves it
                     ' out.
-                    strData2 = Space(Math.Max(lcDataBuf1 - 1, 0))
-                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, Math.Max(lcDataBuf1 - 1, 0))
-                    objItem(1) = strData2
+                    strValueData = Space(Math.Max(lcDataBuf1 - 1, 0))
+                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strValueData, arrByte1, Math.Max(lcDataBuf1 - 1, 0))
+                    objItem(1) = strValueData
                     objItem(2) = VariantType.String
                 Case REG_BINARY
                     ' Shrink the array to the reported length. For example, 16 bytes reported in a
@@ -222,9 +222,9 @@ Module ModFindPlot
                 Case REG_MULTI_SZ
                     ' The two trailing terminator bytes are dropped. Nulls separating the inner
                     ' strings stay in.
-                    strData2 = Space(Math.Max(lcDataBuf1 - 2, 0))
-                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strData2, arrByte1, Math.Max(lcDataBuf1 - 2, 0))
-                    objItem(1) = strData2
+                    strValueData = Space(Math.Max(lcDataBuf1 - 2, 0))
+                    UpgradeSupport.SafeNative.kernel32.CopyMemory(strValueData, arrByte1, Math.Max(lcDataBuf1 - 2, 0))
+                    objItem(1) = strValueData
                     objItem(2) = VariantType.String
             End Select
 

@@ -47,7 +47,7 @@ Public Module modMain
     Private Const flags As Integer = SWP_NOMOVE Or SWP_NOSIZE
 
     Private m_TargetHwnd As Integer
-    Private hWndCtlApp As Integer
+    Private hWndPlotter As Integer
     Private Found_hWnd As Integer
 
     Public Const SW_SHOWNORMAL As Integer = 1, SW_SHOWMINIMIZED As Integer = 2, SW_SHOWMAXIMIZED As Integer = 3, SW_SHOWNOACTIVATE As Integer = 4
@@ -119,11 +119,9 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
     ''' <param name="strPath">UNC path.</param>
     ''' <returns>Whether or not the path is a valid UNC path.</returns>
     Private Function IsUNC(ByRef strPath As String) As Boolean
-        Dim boolStatus As Boolean = False
         ' Any root that is not a drive ("C:" or "C:\") counts as UNC. That includes the empty root
         ' of a relative path.
-        boolStatus = Not Path.GetPathRoot(strPath).TrimEnd("\"c).EndsWith(":")
-        IsUNC = boolStatus
+        IsUNC = Not Path.GetPathRoot(strPath).TrimEnd("\"c).EndsWith(":")
     End Function
 
     <STAThread()> _
@@ -160,9 +158,9 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
         If strCommandLine.Length > 0 Then
             ' A name relative to the current folder becomes a full path (WorkingFolder needs its folder)
             strCommandLine = Path.GetFullPath(strCommandLine)
-            Dim aIn As New ModelData
-            aIn.ReadFrom(strCommandLine)
-            frmMain.DefInstance.SetModelData(aIn, strCommandLine)
+            Dim objModelData As New ModelData
+            objModelData.ReadFrom(strCommandLine)
+            frmMain.DefInstance.SetModelData(objModelData, strCommandLine)
             frmSplash.DefInstance.CloseSoon()
         End If
 
@@ -218,7 +216,7 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
         Dim strFolder As String
         On Error GoTo EH
 
-        Dim TargetHWnd As Integer
+        Dim lngResult As Integer
         Dim strArraysFolder As String, strArraysDSS As String
         Dim strPath As String
         Dim flgFound As Boolean
@@ -251,22 +249,22 @@ Private Const SingleQuote As Integer = 39, ReverseQuote As Integer = 96, Slash A
 
         ' The title match is partial and looks for "<plot name>.plt - HEC-EFM Plotter". A plotter
         ' already showing this plot is reused instead of a second process being started.
-        hWndCtlApp = FindWindowByPartialTitle(strPlotTitle)
+        hWndPlotter = FindWindowByPartialTitle(strPlotTitle)
 
-        If hWndCtlApp <> 0 Then
+        If hWndPlotter <> 0 Then
             'EFM_Plotter is already open, so we don't need to start it, just activate it
             wndpl.length = Marshal.SizeOf(wndpl)
-            If user32.GetWindowPlacement(hWndCtlApp, wndpl) Then
+            If user32.GetWindowPlacement(hWndPlotter, wndpl) Then
                 ' A minimized window is restored through SetWindowPlacement. Any other state is
-                ' only brought to the front. The return values kept in TargetHWnd are not checked.
+                ' only brought to the front. The return values kept in lngResult are not checked.
                 If wndpl.showCmd = SW_SHOWMINIMIZED Then
                     wndpl.length = Marshal.SizeOf(wndpl)
                     wndpl.flags = 0
                     wndpl.showCmd = SW_SHOWNORMAL
-                    TargetHWnd = user32.SetWindowPlacement(hWndCtlApp, wndpl)
+                    lngResult = user32.SetWindowPlacement(hWndPlotter, wndpl)
                 Else
-                    TargetHWnd = user32.SetForegroundWindow(hWndCtlApp)
-                    TargetHWnd = user32.BringWindowToTop(hWndCtlApp)
+                    lngResult = user32.SetForegroundWindow(hWndPlotter)
+                    lngResult = user32.BringWindowToTop(hWndPlotter)
                 End If
             End If
 
@@ -393,7 +391,6 @@ EH:
         Dim Apart As String = CStr(dictPathname.Item("A"))
         Dim Bpart As String = CStr(dictPathname.Item("B"))
         Dim Cpart As String = CStr(dictPathname.Item("C"))
-        Dim strCpart As String = dictPathname.Item("C")
         Dim Fpart As String = CStr(dictPathname.Item("F"))
 
         On Error GoTo EH
@@ -408,12 +405,12 @@ EH:
             ' The D part is left empty because the read window sets the time span. The E part
             ' fixes the interval at one value per day.
             Dim strTS As String = "/" & Apart & "/" & Bpart & "/" & Cpart & "//1DAY/" & Fpart & "/"
-            Dim datFirstLastYear As Date = datFirst
-            Dim datLastBegin As Date = datFirst.AddYears(1).AddDays(-1)
+            Dim datWindowStart As Date = datFirst
+            Dim datWindowEnd As Date = datFirst.AddYears(1).AddDays(-1)
             ' This window runs from datFirst to one year later minus a day, inclusive. It holds
             ' 366 values when it spans a 29 February, otherwise 365.
-            Dim tlnLook As New TimeLineArray((datLastBegin - datFirstLastYear).TotalDays + 1, _
-                                             QZData.GetDays(datFirstLastYear))
+            Dim tlnLook As New TimeLineArray((datWindowEnd - datWindowStart).TotalDays + 1, _
+                                             QZData.GetDays(datWindowStart))
             Dim status2 As Integer
             Dim unitsOut As String
             Dim typeOut As String
@@ -421,26 +418,26 @@ EH:
                 ' Errors are suppressed, so a read with gaps comes back as a status code rather
                 ' than an exception. Codes up to 5 are accepted, and only higher codes raise.
                 .SuppressErrors = True
-                status2 = .ZRRTS(strTS, datFirstLastYear.AddMinutes(1), _
+                status2 = .ZRRTS(strTS, datWindowStart.AddMinutes(1), _
                                  tlnLook.DataArray, unitsOut, typeOut, 0, _
                                  status)
                 If status > 5 Then
                     Err.Raise(vbObjectError + 8193, , "DSS: severe error, code " & status)
                 End If
   
-                datFirst = datFirstLastYear
+                datFirst = datWindowStart
                 ' Now back up until we get to the first day of data.
-                For nDay As Integer = QZData.GetDays(datFirstLastYear) To QZData.GetDays(datLastBegin)
+                For nDay As Integer = QZData.GetDays(datWindowStart) To QZData.GetDays(datWindowEnd)
                     ' Days equal to -901 are skipped as missing. If the whole year is missing,
                     ' datFirst stays at the window start.
                     If tlnLook.Item(nDay) <> -901.0F Then
-                        datFirst = QZData.GetDate(CType(nDay, Day))
+                        datFirst = QZData.GetDate(nDay)
                         Exit For
                     End If
                 Next
-                datFirstLastYear = datLast
-                datLastBegin = datLast.AddYears(+1).AddDays(-1)
-                tlnLook = New TimeLineArray((datLastBegin - datLast).TotalDays + 1, _
+                datWindowStart = datLast
+                datWindowEnd = datLast.AddYears(+1).AddDays(-1)
+                tlnLook = New TimeLineArray((datWindowEnd - datLast).TotalDays + 1, _
                                             QZData.GetDays(datLast))
                 status2 = .ZRRTS(strTS, datLast.AddMinutes(1), _
                                  tlnLook.DataArray, unitsOut, typeOut, 0, _
@@ -449,11 +446,11 @@ EH:
                     Err.Raise(vbObjectError + 8193, , "DSS: severe error, code " & status)
                 End If
   
-                datLast = datLastBegin
+                datLast = datWindowEnd
                 ' Now back down until we get the first real piece of data
-                For nDay As Integer = QZData.GetDays(datLastBegin) To QZData.GetDays(datFirstLastYear) Step -1
+                For nDay As Integer = QZData.GetDays(datWindowEnd) To QZData.GetDays(datWindowStart) Step -1
                     If tlnLook.Item(nDay) <> -901.0F Then
-                        datLast = QZData.GetDate(CType(nDay, Day))
+                        datLast = QZData.GetDate(nDay)
                         Exit For
                     End If
                 Next
@@ -599,7 +596,7 @@ EH:
             Else
                 For intSplit As Integer = 1 To strIndex.Length
                     ReDim Preserve astrSplitItems(intSplit - 1)
-                    astrSplitItems(intSplit - 1) = strIndex.Substring(CInt(intSplit) - 1, Math.Min(1, strIndex.Length - (intSplit - 1)))
+                    astrSplitItems(intSplit - 1) = strIndex.Substring(intSplit - 1, Math.Min(1, strIndex.Length - (intSplit - 1)))
                 Next
             End If
         Else
