@@ -172,12 +172,12 @@ Partial Public Class frmCanceller
 
         Dim crit As Criterion
         Dim i As Integer
-        Dim sngPercent As Integer
+        Dim intPercent As Integer
         Dim criterionName As String = ""
         Dim qzResult As QZ
         Dim refQZ As QZ
         Dim targetQZData As QZData
-        Dim refQZData As QZData
+        Dim qzDataToRun As QZData
         Dim dictResultsByTarget As IDictionary
         Dim dictOutputByTarget As IDictionary
         Dim dictArrayDumpsByTarget As IDictionary
@@ -208,7 +208,7 @@ Partial Public Class frmCanceller
         RaiseEvent ComputeStatus(0)
         ' This is an Integer, so the share is rounded. For example, 3 criteria and 4 records give
         ' 100 / 12 = 8.33, which becomes 8.
-        sngPercent = 100 / mModelData.CriterionNames.Count / mcolQZsToRun.Count
+        intPercent = 100 / mModelData.CriterionNames.Count / mcolQZsToRun.Count
         mdictPriorResults = New SortedDictionary
         For Each entry In mModelData.CriterionNames  'loop through all the criteria
             criterionName = entry.Value
@@ -348,9 +348,9 @@ Partial Public Class frmCanceller
                             End If
                         Next
 
-                        For Each refQZData In mcolQZsToRun.Values
-                            eltArrayDump = dictArrayDumpsByTarget(refQZData)
-                            crit.ComputeTSEcoValue(eltArrayDump, eltRefOutput, refQZData, mModelData)
+                        For Each qzDataToRun In mcolQZsToRun.Values
+                            eltArrayDump = dictArrayDumpsByTarget(qzDataToRun)
+                            crit.ComputeTSEcoValue(eltArrayDump, eltRefOutput, qzDataToRun, mModelData)
                         Next
                     End If
                     eltRefOutput = Nothing
@@ -359,7 +359,7 @@ Partial Public Class frmCanceller
                 mdictPriorResults.Add(crit, dictResultsByTarget)
             End If
             i = i + 1
-            RaiseEvent ComputeStatus((ProgressBar1.Value + sngPercent) Mod ProgressBar1.Maximum)
+            RaiseEvent ComputeStatus((ProgressBar1.Value + intPercent) Mod ProgressBar1.Maximum)
         Next
 
         ' Prior results are needed only while criteria are being evaluated.
@@ -501,7 +501,7 @@ Partial Public Class frmCanceller
     Private Function Summarize() As XmlElement
         Dim i As Integer
         Dim cnt2 As Integer
-        Dim frmQZOutput As XmlElement    'formatted results
+        Dim eltQZOutput As XmlElement    'formatted results
         Dim eltTSList As Xml.XmlNodeList
         Dim eltFQList As Xml.XmlNodeList
         Dim eltFDList As Xml.XmlNodeList
@@ -513,89 +513,89 @@ Partial Public Class frmCanceller
         Dim eltChild As Xml.XmlNode
         Dim strTemp As String
 
-        Dim aryty1 As IList
-        Dim aryty2 As IList
-        Dim aryty3 As IList
+        Dim aryTSNodes As IList
+        Dim aryFQNodes As IList
+        Dim aryFDNodes As IList
 
         If Not mModelData.ConfTrackDesc Is Nothing Then
             meltRawOutput.AppendChild(meltRawOutput.OwnerDocument.ImportNode(mModelData.ConfTrackDesc, True))
         End If
 
         Try
-            frmQZOutput = mModelData.NewResultOutputElt("rawresults", IsNetworkDrive(mModelData.WorkingFolder))
+            eltQZOutput = mModelData.NewResultOutputElt("rawresults", IsNetworkDrive(mModelData.WorkingFolder))
 
             'copy in the raw output into the formatted output
-            frmQZOutput = meltRawOutput.OwnerDocument.ImportNode(frmQZOutput, True)
+            eltQZOutput = meltRawOutput.OwnerDocument.ImportNode(eltQZOutput, True)
             ' AppendChild moves the node out of meltRawOutput, so index 0 is always the next child
             ' and the loop ends when meltRawOutput is empty.
             While meltRawOutput.HasChildNodes
-                frmQZOutput.AppendChild(meltRawOutput.ChildNodes(0))
+                eltQZOutput.AppendChild(meltRawOutput.ChildNodes(0))
             End While
 
             ' These lists are live and change as nodes are removed. They are copied to ArrayLists
             ' first, so removal and re-append visit every node.
-            eltTSList = frmQZOutput.GetElementsByTagName("TSrelationship")
-            eltFQList = frmQZOutput.GetElementsByTagName("FQrelationship")
-            eltFDList = frmQZOutput.GetElementsByTagName("FDrelationship")
-            aryty1 = New ArrayList
-            aryty2 = New ArrayList
-            aryty3 = New ArrayList
+            eltTSList = eltQZOutput.GetElementsByTagName("TSrelationship")
+            eltFQList = eltQZOutput.GetElementsByTagName("FQrelationship")
+            eltFDList = eltQZOutput.GetElementsByTagName("FDrelationship")
+            aryTSNodes = New ArrayList
+            aryFQNodes = New ArrayList
+            aryFDNodes = New ArrayList
 
             'collect the results in temporary arrays
             cnt2 = eltTSList.Count
             For Each eltTS In eltTSList
-                aryty1.Add(eltTS)
+                aryTSNodes.Add(eltTS)
             Next
             For Each eltFQ In eltFQList
-                aryty2.Add(eltFQ)
+                aryFQNodes.Add(eltFQ)
             Next
             For Each eltFD In eltFDList
-                aryty3.Add(eltFD)
+                aryFDNodes.Add(eltFD)
             Next
 
             'remove the elements from the tree
             For i = 0 To cnt2 - 1
-                frmQZOutput.RemoveChild(aryty1.Item(i))
+                eltQZOutput.RemoveChild(aryTSNodes.Item(i))
             Next
 
-            cnt2 = aryty2.Count
+            cnt2 = aryFQNodes.Count
             For i = 0 To cnt2 - 1
-                frmQZOutput.RemoveChild(aryty2.Item(i))
+                eltQZOutput.RemoveChild(aryFQNodes.Item(i))
             Next
 
-            cnt2 = aryty3.Count
+            cnt2 = aryFDNodes.Count
             For i = 0 To cnt2 - 1
-                frmQZOutput.RemoveChild(aryty3.Item(i))
+                eltQZOutput.RemoveChild(aryFDNodes.Item(i))
             Next
 
             'put results back into tree in order
-            cnt2 = aryty1.Count
+            cnt2 = aryTSNodes.Count
             For i = 0 To cnt2 - 1
-                frmQZOutput.AppendChild(aryty1.Item(i))
+                eltQZOutput.AppendChild(aryTSNodes.Item(i))
             Next
-            cnt2 = aryty2.Count
+            cnt2 = aryFQNodes.Count
             For i = 0 To cnt2 - 1
-                frmQZOutput.AppendChild(aryty2.Item(i))
+                eltQZOutput.AppendChild(aryFQNodes.Item(i))
             Next
-            cnt2 = aryty3.Count
+            cnt2 = aryFDNodes.Count
             For i = 0 To cnt2 - 1
-                frmQZOutput.AppendChild(aryty3.Item(i))
+                eltQZOutput.AppendChild(aryFDNodes.Item(i))
             Next
 
             'report both raw and formatted results
-            eltReRun = frmQZOutput.CloneNode(True)
+            eltReRun = eltQZOutput.CloneNode(True)
             strTemp = eltReRun.InnerText
 
             'copy to a re-usable raw output area
-            frmQZOutput = mModelData.NewResultOutputElt("finalresults", IsNetworkDrive(mModelData.WorkingFolder))
-            frmQZOutput = meltRawOutput.OwnerDocument.ImportNode(frmQZOutput, True)
+            eltQZOutput = mModelData.NewResultOutputElt("finalresults", IsNetworkDrive(mModelData.WorkingFolder))
+            eltQZOutput = meltRawOutput.OwnerDocument.ImportNode(eltQZOutput, True)
             For Each eltChild In eltReRun.ChildNodes
-                frmQZOutput.AppendChild(eltChild.CloneNode(True))
+                eltQZOutput.AppendChild(eltChild.CloneNode(True))
             Next
-            meltRawOutput.AppendChild(frmQZOutput)
+            meltRawOutput.AppendChild(eltQZOutput)
 
             ' The rawresults copy is appended only when its text differs from finalresults.
-            If frmQZOutput.InnerText <> strTemp Then meltRawOutput.AppendChild(meltRawOutput.OwnerDocument.ImportNode(eltReRun, True))
+            If eltQZOutput.InnerText <> strTemp Then meltRawOutput.AppendChild(meltRawOutput.OwnerDocument.ImportNode(eltReRun, True))
 
             Summarize = meltRawOutput
         Catch ex As Exception
@@ -699,11 +699,11 @@ ErrHandler:
         Dim j As Integer
         Dim dblTotal As Double
         Dim intCount As Integer
-        Dim bolhasvalue As Boolean
+        Dim bolHasZeroFactor As Boolean
         Dim strIndexs() As String
 
         Dim docSummary As XmlDocument
-        Dim eltTSList As Xml.XmlElement
+        Dim eltIndexValue As Xml.XmlElement
         Dim eltTS As Xml.XmlElement    'dataanalysis element
         Dim eltIndexItem As Xml.XmlElement
         Dim strThisIndex As String
@@ -745,16 +745,16 @@ ErrHandler:
                     If IndexSelected(eltOptions.SelectSingleNode("IndexesSelected").InnerText, strThisIndex) And _
                         CBool(eltOptions.GetAttribute("TrackConfidence")) And eltOptions.GetAttribute("TrackHypotheses") = "true" Then
 
-                        bolhasvalue = False
+                        bolHasZeroFactor = False
                         For Each elemdataset In elemTS.SelectNodes("dataset")
                             ' If any non-reference dataset has a deltafactor of 0, this
                             ' relationship is left out of the index; the others still count. Val
                             ' of a missing attribute also gives 0.
                             If Val(elemdataset.GetAttribute("reference")) = 0 And Val(elemdataset.GetAttribute("deltafactor")) = 0 Then
-                                bolhasvalue = True
+                                bolHasZeroFactor = True
                             End If
                         Next
-                        If bolhasvalue Then
+                        If bolHasZeroFactor Then
                             Continue For
                         End If
 
@@ -772,19 +772,19 @@ ErrHandler:
                 Next
 
                 docSummary = New Xml.XmlDocument
-                eltTSList = docSummary.CreateElement("item")
+                eltIndexValue = docSummary.CreateElement("item")
                 docSummary = Nothing
-                eltTSList.SetAttribute("index", strThisIndex)
+                eltIndexValue.SetAttribute("index", strThisIndex)
 
                 If intCount = 0 Then
-                    eltTSList.SetAttribute("value", "n/a")
+                    eltIndexValue.SetAttribute("value", "n/a")
                 Else
                     dblTotal = dblTotal * (1 / (intCount))
                     ' "N1" gives one decimal place with the current culture's separators.
-                    eltTSList.SetAttribute("value", dblTotal.ToString("N1"))
+                    eltIndexValue.SetAttribute("value", dblTotal.ToString("N1"))
                 End If
 
-                eltTS.AppendChild(eltTS.OwnerDocument.ImportNode(eltTSList.CloneNode(True), True))
+                eltTS.AppendChild(eltTS.OwnerDocument.ImportNode(eltIndexValue.CloneNode(True), True))
                 ' The totals are reset so that each index is averaged separately.
                 intCount = 0
                 dblTotal = 0
