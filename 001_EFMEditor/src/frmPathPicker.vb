@@ -166,10 +166,10 @@ Friend Class frmPathPicker
     Private Sub FillTreeViewFromDataTable()
         Dim i1 As Integer
         Dim i2 As Integer
-        Dim gprcrChildren(6) As TreeNode
-        Dim dblPercentPerChild As Single
-        Dim dblPercentComplete As Single
-        Dim dbl10PercComplete As Integer
+        Dim tnLevelNodes(6) As TreeNode
+        Dim sngPercentPerChild As Single
+        Dim sngPercentComplete As Single
+        Dim int10PercComplete As Integer
         Dim intLast10PercComplete As Integer
         Dim strPathpartLetter As String
         Dim strPathPartValue(5) As String
@@ -179,19 +179,19 @@ Friend Class frmPathPicker
         For i1 = 1 To 5
             strPathPartValue(i1 - 1) = "@"
         Next i1
-        gprcrChildren(0) = tvCatalog.Nodes.Add(System.IO.Path.GetFileName(mstrDSSfilename))
-        gprcrChildren(0).Name = gprcrChildren(0).Text
-        gprcrChildren(0).ImageKey = "FILE"
-        gprcrChildren(0).SelectedImageKey = "FILE"
+        tnLevelNodes(0) = tvCatalog.Nodes.Add(System.IO.Path.GetFileName(mstrDSSfilename))
+        tnLevelNodes(0).Name = tnLevelNodes(0).Text
+        tnLevelNodes(0).ImageKey = "FILE"
+        tnLevelNodes(0).SelectedImageKey = "FILE"
         If mDatTable.Rows.Count = 0 Then
             Exit Sub
         End If
         Mess = "Setting up tree..."
         With mDatTable
             ' An empty table has already exited above, so the divisor is never zero.
-            dblPercentPerChild = 100 / .Rows.Count
-            Dim mr(strGroupOrder.Length) As TreeNode
-            mr(0) = gprcrChildren(0)
+            sngPercentPerChild = 100 / .Rows.Count
+            Dim tnLevelParents(strGroupOrder.Length) As TreeNode
+            tnLevelParents(0) = tnLevelNodes(0)
             Dim drow As Data.DataRow
             ' Sorting by the group order keeps rows that share leading parts next to each other.
             ' That is what lets one pass group them by comparing each row with the previous one.
@@ -202,14 +202,14 @@ Friend Class frmPathPicker
                     ' that level. The "@" start value forces nodes for the first row.
                     If strPathPartValue(i1 - 1) <> drow(strPathpartLetter).ToString Then
                         strPathPartValue(i1 - 1) = drow(strPathpartLetter).ToString
-                        gprcrChildren(i1) = mr(i1 - 1).Nodes.Add("", strPathPartValue(i1 - 1))
-                        mr(i1) = gprcrChildren(i1)
-                        gprcrChildren(i1).Name = gprcrChildren(i1).Text
+                        tnLevelNodes(i1) = tnLevelParents(i1 - 1).Nodes.Add("", strPathPartValue(i1 - 1))
+                        tnLevelParents(i1) = tnLevelNodes(i1)
+                        tnLevelNodes(i1).Name = tnLevelNodes(i1).Text
                         ' Tag holds the part letter, which cmdSelect reads back to rebuild the
                         ' pathname. The same letter is also the image key in imlIcons.
-                        gprcrChildren(i1).Tag = strPathpartLetter
-                        gprcrChildren(i1).ImageKey = strPathpartLetter
-                        gprcrChildren(i1).SelectedImageKey = strPathpartLetter
+                        tnLevelNodes(i1).Tag = strPathpartLetter
+                        tnLevelNodes(i1).ImageKey = strPathpartLetter
+                        tnLevelNodes(i1).SelectedImageKey = strPathpartLetter
                         ' Once a level changes, every deeper level is reset to "@". This gives
                         ' repeated child values new nodes under the new parent.
                         For i2 = i1 + 1 To strGroupOrder.Length
@@ -217,16 +217,16 @@ Friend Class frmPathPicker
                         Next i2
                     End If
                 Next i1
-                dblPercentComplete = dblPercentComplete + dblPercentPerChild
+                sngPercentComplete = sngPercentComplete + sngPercentPerChild
                 ' Status updates only when the whole tens of percent change. Example: 250 rows
                 ' give 0.4% each, so the message changes about every 25 rows.
-                dbl10PercComplete = dblPercentComplete \ 10
-                If dbl10PercComplete <> intLast10PercComplete Then
-                    Mess = "Setting up tree..." & dblPercentComplete & "%"
-                    intLast10PercComplete = dbl10PercComplete
+                int10PercComplete = sngPercentComplete \ 10
+                If int10PercComplete <> intLast10PercComplete Then
+                    Mess = "Setting up tree..." & sngPercentComplete & "%"
+                    intLast10PercComplete = int10PercComplete
                 End If
             Next
-            If Not gprcrChildren(0).FirstNode Is Nothing Then gprcrChildren(0).FirstNode.EnsureVisible()
+            If Not tnLevelNodes(0).FirstNode Is Nothing Then tnLevelNodes(0).FirstNode.EnsureVisible()
             Mess = "Done"
         End With ' mDatTable.
     End Sub
@@ -250,10 +250,10 @@ Friend Class frmPathPicker
                 .Add("E", Type.GetType("System.String"))
                 .Add("F", Type.GetType("System.String"))
             End With ' mDatTable.Columns
-            Dim pthy As clsDom2Dss.typPathname = clsDom2Dss.typPathname.CreateInstance
+            Dim pnLine As clsDom2Dss.typPathname = clsDom2Dss.typPathname.CreateInstance
             Dim sr As IO.TextReader
             Dim vntParts() As String
-            Dim lngH As Integer
+            Dim lngRecNum As Integer
             Dim drnThis As DataRow
             Try
                 sr = New IO.StreamReader(strCatFileName)
@@ -270,23 +270,23 @@ Friend Class frmPathPicker
                     strTag = Trim(Mid(vntParts(0), 8))
                     ' The first 8 characters hold the record number. A non-numeric value raises,
                     ' and every read error surfaces as the generic exception below.
-                    lngH = CLng(vntParts(0).Substring(0, 8).Trim)
-                    pthy.A = vntParts(1)
-                    pthy.B = vntParts(2)
-                    pthy.C = vntParts(3)
-                    pthy.D = vntParts(4)
-                    pthy.E = vntParts(5)
-                    pthy.F = vntParts(6)
+                    lngRecNum = CLng(vntParts(0).Substring(0, 8).Trim)
+                    pnLine.A = vntParts(1)
+                    pnLine.B = vntParts(2)
+                    pnLine.C = vntParts(3)
+                    pnLine.D = vntParts(4)
+                    pnLine.E = vntParts(5)
+                    pnLine.F = vntParts(6)
 
                     drnThis = mDatTable.NewRow
-                    drnThis("RecNum") = lngH
+                    drnThis("RecNum") = lngRecNum
                     drnThis("Tag") = Trim(strTag)
-                    drnThis("A") = pthy.A
-                    drnThis("B") = pthy.B
-                    drnThis("C") = pthy.C
-                    drnThis("D") = pthy.D
-                    drnThis("E") = pthy.E
-                    drnThis("F") = pthy.F
+                    drnThis("A") = pnLine.A
+                    drnThis("B") = pnLine.B
+                    drnThis("C") = pnLine.C
+                    drnThis("D") = pnLine.D
+                    drnThis("E") = pnLine.E
+                    drnThis("F") = pnLine.F
                     mDatTable.Rows.Add(drnThis)
                 End While
                 sr.Close()
@@ -372,13 +372,13 @@ Friend Class frmPathPicker
 			cllPathname.Add(tn.Tag, tn.Text)
 			tn = tn.Parent
 		Loop While Not tn Is Nothing
-        If CType(cllPathname, Hashtable).Count <> 6 Then Exit Sub
+        If cllPathname.Count <> 6 Then Exit Sub
 		With cllPathname
             ' The tree has no D level, so D joins as an empty part, e.g. "/A/B/FLOW//1DAY/F/".
-            CType(cllPathname, Hashtable)("D") = ""
+            cllPathname("D") = ""
 			i = 0
 			For Each strPartLetter In vntPartLetters
-                strPathparts(i) = CStr(CType(cllPathname, Hashtable)(strPartLetter))
+                strPathparts(i) = CStr(cllPathname(strPartLetter))
 				i = i + 1
 			Next strPartLetter
 		End With ' cllPathname.
@@ -397,7 +397,7 @@ Friend Class frmPathPicker
                     ' Replaces FLOW inside the whole C part, e.g. "FLOW-RES" becomes "STAGE-RES".
                     ' It then looks for that record with the same A, B, E and F.
                     strPathparts(2) = strPathparts(2).Replace(mstrPrimVariable, "STAGE")
-					CType(cllPathname, Hashtable)("C") = strPathparts(2)
+					cllPathname("C") = strPathparts(2)
                     If PathnameExists(cllPathname) Then
                         ' Stage is checked before asking, so a No answer leaves the next Select
                         ' filling the stage series.
@@ -472,7 +472,7 @@ Friend Class frmPathPicker
 		
         Dim vPathname(5) As String
         Dim vStage(5) As String
-        Dim _chkRating As Object
+        Dim vntRatingCurve As Object
 		
 		Me.Icon = frmMain.DefInstance.Icon
         mlngState = 0
@@ -501,22 +501,22 @@ Friend Class frmPathPicker
             lblDateFrom.Text = "" & .GetAttribute("starting")
             lblDateTo.Text = "" & .GetAttribute("ending")
 
-            _chkRating = .GetAttribute("RatingCurve")
+            vntRatingCurve = .GetAttribute("RatingCurve")
             ' A missing attribute reads as an empty string and becomes 0, i.e. unchecked. Only
             ' "true" or "false" in any case parse, and other text leaves the box unchecked.
-            If Len(CStr(_chkRating)) = 0 Then _chkRating = 0
+            If Len(CStr(vntRatingCurve)) = 0 Then vntRatingCurve = 0
 
             Dim bolChecked As Boolean = False
-            If Convert.IsDBNull(_chkRating) Then
+            If Convert.IsDBNull(vntRatingCurve) Then
                 bolChecked = True
-            ElseIf TypeOf _chkRating Is String Then
-                Boolean.TryParse(_chkRating, bolChecked)
+            ElseIf TypeOf vntRatingCurve Is String Then
+                Boolean.TryParse(vntRatingCurve, bolChecked)
             Else
-                bolChecked = CInt(_chkRating) <> 0
+                bolChecked = CInt(vntRatingCurve) <> 0
             End If
-            chkRatingCurve.CheckState = IIf(bolChecked, 1, 0)
+            chkRatingCurve.CheckState = IIf(bolChecked, CheckState.Checked, CheckState.Unchecked)
             ' With a rating curve the second label's E part is left blank instead of 1DAY.
-            If 0 <> chkRatingCurve.CheckState Then
+            If CheckState.Unchecked <> chkRatingCurve.CheckState Then
                 vStage(4) = ""
                 lblPathnameStage.Text = ("/" & String.Join("/", vStage) & "/").ToUpper
             End If
@@ -675,7 +675,6 @@ ErrHandler:
         Dim intMonth, intYear As Integer
 		Dim strMonth As String = ""
 		Dim dummyDate As Object
-		Dim datValue As Date
 		
 		ParseDate = Nothing
 		On Error GoTo ErrHandler
@@ -686,8 +685,7 @@ ErrHandler:
 			intYear = CInt(str.Substring(5))
 			dummyDate = strMonth & " " & intMonth & ", " & intYear
 			If IsDate(dummyDate) Then
-				datValue = CDate(dummyDate)
-				ParseDate = datValue
+				ParseDate = CDate(dummyDate)
 			End If
 		End If
 		
@@ -699,11 +697,9 @@ ErrHandler:
 	
 	Private Function PathnameExists(ByRef dictPathname As IDictionary) As Boolean
 		Dim strFilter As String
-		Dim rowsFound() As Data.DataRow
 		
 		strFilter = "A='" & EscapeFilterValue(dictPathname("A")) & "' and B='" & EscapeFilterValue(dictPathname("B")) & "' and C='" & EscapeFilterValue(dictPathname("C")) & "' and E='" & EscapeFilterValue(dictPathname("E")) & "' and F='" & EscapeFilterValue(dictPathname("F")) & "'"
-		rowsFound = mDatTable.Select(strFilter)
-		PathnameExists = rowsFound.Length > 0
+		PathnameExists = mDatTable.Select(strFilter).Length > 0
 		
 	End Function
 	
