@@ -158,7 +158,7 @@ Friend Class frmIndicesManager
                 lngTruePos = -1
                 For n = cGridFirstRow To fgGrid.Rows - 1
                     ' A ticked checkbox reads back as "1".
-                    If fgGrid.Cell(n, lngTrueCounter + 2).Text = "1" Then
+                    If fgGrid.Cell(n, lngTrueCounter + cGridColDescription).Text = "1" Then
                         lngTruePos = lngTruePos + 1
                         ' The array grows one slot per ticked row, so it stays Nothing when
                         ' nothing is ticked, which stores an empty string.
@@ -195,7 +195,7 @@ Friend Class frmIndicesManager
     Private Sub SetUpGrid()
         Dim objElt As System.Xml.XmlElement
         Dim strIndexes As String = ""
-        Dim messages() As String, strIndexArray() As String
+        Dim strSelectedIndexes() As String, strIndexArray() As String
         Dim lngTruePos As Integer, intCounter As Integer, intRow As Integer, intCol As Integer
         Dim eltList As System.Xml.XmlNodeList
 
@@ -213,30 +213,30 @@ Friend Class frmIndicesManager
             .EnterKeyMoveTo = MoveToEnum.NextCol
             ' Row 0 holds the merged "Relationships" heading and row 1 the column titles and
             ' criterion names.
-            .FixedRows = 2 'reserves two rows for criterion relationship
+            .FixedRows = cGridFirstRow 'reserves two rows for criterion relationship
             .FixedCols = 1
 
             .Column(0).Width = 20
             .Column(0).Locked = True
-            .Column(1).CellType = CellTypeEnum.TextBox
-            .Column(1).Width = 35
-            .Column(1).Alignment = AlignmentEnum.CenterCenter
-            .Column(1).Locked = True
-            .Cell(1, 1).Text = "Index"
-            .Column(2).CellType = CellTypeEnum.TextBox
-            .Column(2).Width = 70
-            .Cell(1, 2).Text = "Description"
+            .Column(cGridColIndex).CellType = CellTypeEnum.TextBox
+            .Column(cGridColIndex).Width = 35
+            .Column(cGridColIndex).Alignment = AlignmentEnum.CenterCenter
+            .Column(cGridColIndex).Locked = True
+            .Cell(1, cGridColIndex).Text = "Index"
+            .Column(cGridColDescription).CellType = CellTypeEnum.TextBox
+            .Column(cGridColDescription).Width = 70
+            .Cell(1, cGridColDescription).Text = "Description"
 
             'Loads the bound data values in the grid
             eltList = eltBoundData.GetElementsByTagName("item")
             If eltList.Count = 0 Then
                 ' With no stored items the grid gets the minimum five blank data rows, labelled A
                 ' to E.
-                .Rows = 7
+                .Rows = cGridMinRows
                 FillIndexValues()
             Else
-                For intRow = 2 To eltList.Count + 2 - 1
-                    objElt = CType(eltList.Item(intRow - 2), System.Xml.XmlElement)
+                For intRow = cGridFirstRow To eltList.Count + cGridFirstRow - 1
+                    objElt = CType(eltList.Item(intRow - cGridFirstRow), System.Xml.XmlElement)
                     .Cell(intRow, cGridColIndex).Text = objElt.GetAttribute("index")
                     .Cell(intRow, cGridColDescription).Text = objElt.GetAttribute("description")
                     ' The row count stays one past the row just filled so the next pass can write
@@ -260,19 +260,19 @@ Friend Class frmIndicesManager
                     .Cols = lngTruePos + (cGridColDescription + 1)    'Sets column count
 
                     ' Sets criterion name in the criterion name area
-                    .Cell(1, lngTruePos + 2).Alignment = AlignmentEnum.CenterBottom
-                    .Cell(1, lngTruePos + 2).Text = frmMain.DefInstance.mobjEFM.LoadedModelData.CriterionByIndex(intCounter).CriterionName
+                    .Cell(1, lngTruePos + cGridColDescription).Alignment = AlignmentEnum.CenterBottom
+                    .Cell(1, lngTruePos + cGridColDescription).Text = frmMain.DefInstance.mobjEFM.LoadedModelData.CriterionByIndex(intCounter).CriterionName
 
                     ' Sets indices selected for each criterion
                     strIndexes = frmMain.DefInstance.mobjEFM.LoadedModelData.CriterionByIndex(intCounter).IndexesSelected
-                    Call modMain.SplitItems(strIndexes, messages)
+                    Call modMain.SplitItems(strIndexes, strSelectedIndexes)
                     For intRow = cGridFirstRow To .Rows - 1
-                        strIndexArray = Array.FindAll(messages, Function(item) String.Equals(item, .Cell(intRow, cGridColIndex).Text, StringComparison.OrdinalIgnoreCase))
+                        strIndexArray = Array.FindAll(strSelectedIndexes, Function(item) String.Equals(item, .Cell(intRow, cGridColIndex).Text, StringComparison.OrdinalIgnoreCase))
                         ' FindAll keeps every entry equal to the index text, ignoring case, so "I"
                         ' does not match "I27". Only exactly one match gives upper bound 0; True
                         ' converts to -1, so Abs stores "1". No match (bound -1) or several
                         ' matches store "0".
-                        .Cell(intRow, lngTruePos + 2).Text = Math.Abs(CInt(strIndexArray.GetUpperBound(0) = 0))
+                        .Cell(intRow, lngTruePos + cGridColDescription).Text = Math.Abs(CInt(strIndexArray.GetUpperBound(0) = 0))
                     Next intRow
                 End If
             Next intCounter
@@ -287,7 +287,7 @@ Friend Class frmIndicesManager
             For intCol = 3 To .Cols - 1
                 .Column(intCol).CellType = FlexCell.CellTypeEnum.CheckBox
             Next intCol
-            .Cell(2, 2).SetFocus()
+            .Cell(cGridFirstRow, cGridColDescription).SetFocus()
             .AutoRedraw = True
         End With
     End Sub
@@ -305,7 +305,7 @@ Friend Class frmIndicesManager
         With fgGrid
             ' Row-header and index columns are forced back to fixed widths after any user resize.
             .Column(0).Width = 20
-            .Column(1).Width = 35
+            .Column(cGridColIndex).Width = 35
         End With
     End Sub
 
@@ -332,7 +332,7 @@ Friend Class frmIndicesManager
                 '
                 ' Sets delete row menu item to enabled
                 '
-                mnuDeleteRow.Enabled = Not (.Rows = 7)
+                mnuDeleteRow.Enabled = Not (.Rows = cGridMinRows)
 
                 '
                 ' Sets delete seletion menu item depending on the
@@ -341,7 +341,7 @@ Friend Class frmIndicesManager
                 mnuDeleteSelection.Enabled = False
                 ' Delete selection is offered only when the selection spans from the index column
                 ' to the last column, that is whole rows.
-                If .Selection.FirstCol = 1 And .Selection.LastCol = .Cols - 1 Then
+                If .Selection.FirstCol = cGridColIndex And .Selection.LastCol = .Cols - 1 Then
                     mnuDeleteSelection.Enabled = True
                 End If
             End With
@@ -372,7 +372,7 @@ Friend Class frmIndicesManager
                 Else
                     .Cell(.ActiveCell.Row, .FixedCols + 1).SetFocus()
                     If .ActiveCell.Row < .Rows - 1 Then
-                        .Cell(.ActiveCell.Row + 1, 2).SetFocus()
+                        .Cell(.ActiveCell.Row + 1, cGridColDescription).SetFocus()
                         e_Cancel = True
                     Else
                         e_Cancel = False
@@ -435,7 +435,7 @@ Friend Class frmIndicesManager
             .Rows = .Rows + 1
             FillIndexValues()
             ' With cGridFirstRow at 2 this is .Rows - 1, the last row's description cell.
-            .Cell(.Rows - cGridFirstRow + 1, 2).SetFocus()
+            .Cell(.Rows - cGridFirstRow + 1, cGridColDescription).SetFocus()
         End With
         cmdApply.Enabled = True
         cmdOK.Enabled = True
@@ -456,8 +456,8 @@ Friend Class frmIndicesManager
         With Me.fgGrid
             StartColumn = .Selection.FirstCol
             ' Columns 0 and 1 are never cleared; the index symbol is generated, not typed.
-            If StartColumn < 2 Then
-                StartColumn = 2
+            If StartColumn < cGridColDescription Then
+                StartColumn = cGridColDescription
             End If
             Call .Range(.Selection.FirstRow, StartColumn, .Selection.LastRow, .Selection.LastCol).ClearText()
         End With
@@ -554,7 +554,7 @@ Friend Class frmIndicesManager
                     .Selection.PasteData()
                 End If
 
-                .Range(.ActiveCell.Row, cGridColDescription, .ActiveCell.Row, 2).SelectCells()
+                .Range(.ActiveCell.Row, cGridColDescription, .ActiveCell.Row, cGridColDescription).SelectCells()
                 .AutoRedraw = True
                 Call .Refresh()
                 FillIndexValues()
@@ -595,20 +595,20 @@ Friend Class frmIndicesManager
 
     Public Sub mnuMoveToTop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMoveToTop.Click
         With Me.fgGrid
-            If .ActiveCell.Row > 2 Then
+            If .ActiveCell.Row > cGridFirstRow Then
                 If .Rows + 1 > cGridMaxRows Then
                     Exit Sub
                 End If
                 .AutoRedraw = False
                 ' Inserting at row 2 pushes the active row down by one, hence the + 1 below.
-                Call .InsertRow(2, 1)
+                Call .InsertRow(cGridFirstRow, 1)
 
                 .Range(.ActiveCell.Row + 1, cGridColDescription, .ActiveCell.Row + 1, .Cols - 1).SelectCells()
                 .Selection.CopyData()
                 .Selection.DeleteByRow()
-                .Range(2, cGridColDescription, 2, .Cols - 1).SelectCells()
+                .Range(cGridFirstRow, cGridColDescription, cGridFirstRow, .Cols - 1).SelectCells()
                 .Selection.PasteData()
-                .Range(2, cGridColDescription, 2, cGridColDescription).SelectCells()
+                .Range(cGridFirstRow, cGridColDescription, cGridFirstRow, cGridColDescription).SelectCells()
                 .AutoRedraw = True
                 Call .Refresh()
                 FillIndexValues()
@@ -621,7 +621,7 @@ Friend Class frmIndicesManager
     Public Sub mnuMoveUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMoveUp.Click
         Dim addnewrow As Integer
         With Me.fgGrid
-            If .ActiveCell.Row > 2 Then
+            If .ActiveCell.Row > cGridFirstRow Then
                 .AutoRedraw = False
                 addnewrow = 0
                 ' addnewrow is 0 only when the active row is the last row; it shifts the insert
@@ -635,7 +635,7 @@ Friend Class frmIndicesManager
                 Call .InsertRow(.ActiveCell.Row - addnewrow, 1)
                 .Range(.ActiveCell.Row - addnewrow, cGridColDescription, .ActiveCell.Row - addnewrow, .Cols - 1).SelectCells()
                 .Selection.PasteData()
-                .Range(.ActiveCell.Row, 2, .ActiveCell.Row, 2).SelectCells()
+                .Range(.ActiveCell.Row, cGridColDescription, .ActiveCell.Row, cGridColDescription).SelectCells()
                 .AutoRedraw = True
                 Call .Refresh()
                 FillIndexValues()
@@ -671,7 +671,7 @@ Friend Class frmIndicesManager
     Private Sub FillIndexValues()
         'this function provides an incremental symbol for each index
         'program after a manner similar to that used by Excel
-        Dim intRow As Integer, strTag As Integer
+        Dim intRow As Integer
 
         With Me.fgGrid
             .AutoRedraw = False
@@ -682,8 +682,7 @@ Friend Class frmIndicesManager
                 Else
                     ' Later rows use the row number minus one, so row 28 becomes "I27". Str adds a
                     ' leading sign space, which Trim removes.
-                    strTag = intRow - 1
-                    .Cell(intRow, cGridColIndex).Text = "I" & Str(strTag).Trim
+                    .Cell(intRow, cGridColIndex).Text = "I" & Str(intRow - 1).Trim
                 End If
             Next intRow
             .AutoRedraw = True
