@@ -24,7 +24,7 @@ Friend Class frmMsgBox
     '
     'Public Functions and Subroutines
     '----------------------------------
-    'Msg(Promt,Buttons,Title,MsgIcon,DefaultBtn,ShowDontAsk)as integer
+    'Msg(Prompt,Buttons,Title,MsgIcon,DefaultBtn,ShowDontAsk)as integer
     'MsgCstm(Prompt,Title,MsgIcon,DefaultBtn,ShowDontAsk,btnText(0),btnText(1)...btnText(n))as integer
 
 
@@ -119,10 +119,10 @@ Friend Class frmMsgBox
     ''' This returns the 1-based button number, for example Yes=1, No=2, Cancel=3 for mbYesNoCancel,
     ''' or 0 if the form closed without a click.
     ''' </summary>
-    Public Function Msg(ByRef Promt As String, Optional ByRef Buttons As eBtns = eBtns.mbOKOnly, Optional ByRef Title As String = "", Optional ByRef MsgIcon As eMsgIcon = eMsgIcon.mbNone, Optional ByRef DefaultBtn As Integer = 1, Optional ByRef ShowDontAsk As Boolean = False) As Integer
+    Public Function Msg(ByRef Prompt As String, Optional ByRef Buttons As eBtns = eBtns.mbOKOnly, Optional ByRef Title As String = "", Optional ByRef MsgIcon As eMsgIcon = eMsgIcon.mbNone, Optional ByRef DefaultBtn As Integer = 1, Optional ByRef ShowDontAsk As Boolean = False) As Integer
         Call SetTitleBar(Title)
         Call LoadIcon(MsgIcon)
-        Call SetLabelWidth(Promt, MsgIcon)
+        Call SetLabelWidth(Prompt, MsgIcon)
         Dim btnText() As String
         Select Case Buttons
             Case eBtns.mbOKOnly
@@ -148,12 +148,12 @@ Friend Class frmMsgBox
         Msg = g_lBtnClicked
     End Function
 
-    Public Function MsgCstm(ByRef Promt As String, ByRef Title As String, ByRef MsgIcon As eMsgIcon, ByRef DefaultBtn As Integer, ByRef ShowDontAsk As Boolean, ByVal ParamArray btnText() As Object) As Integer
+    Public Function MsgCstm(ByRef Prompt As String, ByRef Title As String, ByRef MsgIcon As eMsgIcon, ByRef DefaultBtn As Integer, ByRef ShowDontAsk As Boolean, ByVal ParamArray btnText() As Object) As Integer
         Dim i As Integer
         Dim strBtnText() As String
         Call SetTitleBar(Title)
         Call LoadIcon(MsgIcon)
-        Call SetLabelWidth(Promt, MsgIcon)
+        Call SetLabelWidth(Prompt, MsgIcon)
         ' Each ParamArray argument becomes a button text through CStr, and argument i returns i +
         ' 1.
         ReDim strBtnText(btnText.GetUpperBound(0))
@@ -210,30 +210,30 @@ Friend Class frmMsgBox
     End Sub
 
     Private Sub LoadIcon(ByRef MsgIcon As eMsgIcon)
-        Dim hBitmap As Integer
+        Dim hIcon As Integer
         ' The enum is tested as a Boolean: mbNone (0) means no icon, and any other value means an
         ' icon.
         If MsgIcon Then
             Select Case MsgIcon
                 Case eMsgIcon.mbExclamation
-                    hBitmap = user32.LoadStandardIcon(0, StandardIconEnum.IDI_EXCLAMATION)
+                    hIcon = user32.LoadStandardIcon(0, StandardIconEnum.IDI_EXCLAMATION)
                     Call user32.MessageBeep(MB_ICONEXCLAMATION)
                 Case eMsgIcon.mbInformation
-                    hBitmap = user32.LoadStandardIcon(0, StandardIconEnum.IDI_ASTERISK)
+                    hIcon = user32.LoadStandardIcon(0, StandardIconEnum.IDI_ASTERISK)
                     Call user32.MessageBeep(MB_ICONINFORMATION)
                 Case eMsgIcon.mbCritical
-                    hBitmap = user32.LoadStandardIcon(0, StandardIconEnum.IDI_HAND)
+                    hIcon = user32.LoadStandardIcon(0, StandardIconEnum.IDI_HAND)
                     Call user32.MessageBeep(MB_ICONHAND)
                 ' Question shows an icon but plays no sound.
                 Case eMsgIcon.mbQuestion
-                    hBitmap = user32.LoadStandardIcon(0, StandardIconEnum.IDI_QUESTION)
+                    hIcon = user32.LoadStandardIcon(0, StandardIconEnum.IDI_QUESTION)
             End Select
             ' The icon is drawn into this form's background image, which keeps it through repaints,
             ' left of the label (780 twips) and above the buttons (900 twips).
             Me.BackgroundImage = New Bitmap(CInt(VB6.TwipsToPixelsX(780)), CInt(VB6.TwipsToPixelsY(900)))
             Me.BackgroundImageLayout = ImageLayout.None
             Using g As Graphics = Graphics.FromImage(Me.BackgroundImage)
-                user32.DrawIcon(CInt(g.GetHdc()), 9, 10, hBitmap)
+                user32.DrawIcon(CInt(g.GetHdc()), 9, 10, hIcon)
                 g.ReleaseHdc()
             End Using
         Else
@@ -261,7 +261,7 @@ Friend Class frmMsgBox
         Dim l As Integer
         Dim maxWidth As Double
         Dim w As Integer
-        Dim bnot As Integer
+        Dim lastBtn As Integer
         Dim btnWidth() As Integer
         Dim row() As Integer
         Dim maxRow As Integer
@@ -288,8 +288,8 @@ Friend Class frmMsgBox
 
         ReDim btnWidth(0)
         ReDim row(0)
-        bnot = btnText.GetUpperBound(0)
-        For i = 0 To bnot
+        lastBtn = btnText.GetUpperBound(0)
+        For i = 0 To lastBtn
             ' Load new buttons in control array
             If i Then
                 'UPGRADE_WARNING: Load has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88AAF326-81FA-4446-97DD-C1DDFB7B423B"'
@@ -300,9 +300,9 @@ Friend Class frmMsgBox
             With btnAction(i)
                 ' Adjust width
                 Using g As Graphics = CreateGraphics()
-                    .Width = g.MeasureString(CStr(btnText(i)) + "WW", Font).Width
+                    .Width = g.MeasureString(btnText(i) + "WW", Font).Width
                 End Using
-                .Text = CStr(btnText(i))
+                .Text = btnText(i)
                 .Visible = True
                 ' If this button is farther right than the maximum allowed and
                 ' it is not the first button, move it to Left 120 twips of
@@ -328,7 +328,7 @@ Friend Class frmMsgBox
         Next
         w = VB6.PixelsToTwipsX(Me.Width)
         ' If maxRow is still 0, the last button is used as the end of the widest row.
-        If maxRow = 0 Then maxRow = bnot
+        If maxRow = 0 Then maxRow = lastBtn
         ' The form only grows here, leaving a right margin equal to the first button's left
         ' offset.
         If VB6.PixelsToTwipsX(btnAction(maxRow).Left) + VB6.PixelsToTwipsX(btnAction(maxRow).Width) + VB6.PixelsToTwipsX(btnAction(0).Left) > w Then
@@ -355,27 +355,27 @@ Friend Class frmMsgBox
     End Sub
 
     Private Sub SetDontAsk(ByRef ShowDontAsk As Boolean)
-        Dim btnNot As Integer
+        Dim lastBtn As Integer
         ' The last button sits in the lowest row, so the checkbox and the form bottom are measured
         ' from it.
-        btnNot = btnAction.Length - 1
+        lastBtn = btnAction.Length - 1
         If ShowDontAsk Then
             chkDontAsk.CheckState = System.Windows.Forms.CheckState.Unchecked
-            chkDontAsk.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(btnAction(btnNot).Top) + VB6.PixelsToTwipsY(btnAction(btnNot).Height) + 120)
+            chkDontAsk.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(btnAction(lastBtn).Top) + VB6.PixelsToTwipsY(btnAction(lastBtn).Height) + 120)
             chkDontAsk.Visible = True
             ' Height here is the form's own Height, unlike the local of that name in SetBtns. 630
             ' twips are left under the lowest control.
             Height = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(chkDontAsk.Top) + VB6.PixelsToTwipsY(chkDontAsk.Height) + 630)
         Else
             chkDontAsk.Visible = False
-            Height = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(btnAction(btnNot).Top) + VB6.PixelsToTwipsY(btnAction(btnNot).Height) + 630)
+            Height = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(btnAction(lastBtn).Top) + VB6.PixelsToTwipsY(btnAction(lastBtn).Height) + 630)
         End If
     End Sub
 
-    Private Sub SetLabelWidth(ByRef Promt As String, ByRef MsgIcon As eMsgIcon)
-        lblMsg.Text = Promt
+    Private Sub SetLabelWidth(ByRef Prompt As String, ByRef MsgIcon As eMsgIcon)
+        lblMsg.Text = Prompt
         Using g As Graphics = CreateGraphics()
-            lblMsg.Width = g.MeasureString(Promt, Font).Width
+            lblMsg.Width = g.MeasureString(Prompt, Font).Width
         End Using
         If MsgIcon Then
             ' 780 twips leaves room for the icon on the left, and 180 twips is the margin when
@@ -388,7 +388,7 @@ Friend Class frmMsgBox
         ' The form is never narrower than 3330 twips.
         If VB6.PixelsToTwipsX(Me.Width) < 3330 Then Me.Width = VB6.TwipsToPixelsX(3330)
         Using g As Graphics = CreateGraphics()
-            lblMsg.Height = g.MeasureString(Promt, Font).Height
+            lblMsg.Height = g.MeasureString(Prompt, Font).Height
         End Using
         ' A prompt wider than three quarters of the screen has its label width capped there, its
         ' lines wrapped and its height grown to fit them, and the form takes the full screen width.
