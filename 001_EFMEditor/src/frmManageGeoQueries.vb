@@ -191,7 +191,7 @@ Friend Class frmManageGeoQueries
                     Loop
                 End If
             End If
-            fgTags.Cell(fgTags.ActiveCell.Row, 2).Text = mRelationship.GeoQueryTags.FormTagsString
+            fgTags.Cell(fgTags.ActiveCell.Row, cGridColSelectedTags).Text = mRelationship.GeoQueryTags.FormTagsString
         End With
         cmdApply.Enabled = True
         cmdOK.Enabled = True
@@ -447,7 +447,7 @@ Friend Class frmManageGeoQueries
     ''' This returns the 1-based position of the first tag whose name matches, 0 when no tag
     ''' matches, and -1 for an empty dictionary.
     ''' </summary>
-    Private Function FindTag(ByVal Tag_Renamed As String, ByRef Tags As Specialized.OrderedDictionary) As Integer
+    Private Function FindTag(ByVal tagName As String, ByRef Tags As Specialized.OrderedDictionary) As Integer
 
         Dim X As Integer
 
@@ -457,12 +457,12 @@ Friend Class frmManageGeoQueries
         Else
             For X = 1 To Tags.Count
                 If TypeOf Tags.Item((X - 1)) Is EFMEngine.ProjectTag Then
-                    If Tags.Item((X - 1)).Name = Tag_Renamed Then
+                    If Tags.Item((X - 1)).Name = tagName Then
                         FindTag = X
                         Exit For
                     End If
                 Else
-                    If CStr(Tags.Item(X - 1)) = Tag_Renamed Then
+                    If CStr(Tags.Item(X - 1)) = tagName Then
                         FindTag = X
                         Exit For
                     End If

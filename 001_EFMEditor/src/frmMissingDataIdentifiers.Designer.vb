@@ -6,13 +6,13 @@
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.cmdOK = New System.Windows.Forms.Button
         Me.cmdApply = New System.Windows.Forms.Button
-        Me.fraProjectTags = New System.Windows.Forms.GroupBox
+        Me.fraMissingDataIdentifiers = New System.Windows.Forms.GroupBox
         Me.cmdAdd = New System.Windows.Forms.Button
         Me.cmdDelete = New System.Windows.Forms.Button
         Me.cmdRename = New System.Windows.Forms.Button
         Me.lblMissingData = New System.Windows.Forms.Label
         Me.lblMValue = New System.Windows.Forms.Label
-        Me.fraProjectTags.SuspendLayout()
+        Me.fraMissingDataIdentifiers.SuspendLayout()
         Me.SuspendLayout()
         '
         'cmdCancel
@@ -64,23 +64,23 @@
         Me.cmdApply.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.cmdApply.UseVisualStyleBackColor = False
         '
-        'fraProjectTags
+        'fraMissingDataIdentifiers
         '
-        Me.fraProjectTags.BackColor = System.Drawing.SystemColors.Control
-        Me.fraProjectTags.Controls.Add(Me.cmdAdd)
-        Me.fraProjectTags.Controls.Add(Me.cmdDelete)
-        Me.fraProjectTags.Controls.Add(Me.cmdRename)
-        Me.fraProjectTags.Controls.Add(Me.lblMissingData)
-        Me.fraProjectTags.Controls.Add(Me.lblMValue)
-        Me.fraProjectTags.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.fraProjectTags.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.fraProjectTags.Location = New System.Drawing.Point(5, 12)
-        Me.fraProjectTags.Name = "fraProjectTags"
-        Me.fraProjectTags.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.fraProjectTags.Size = New System.Drawing.Size(495, 150)
-        Me.fraProjectTags.TabIndex = 0
-        Me.fraProjectTags.TabStop = False
-        Me.fraProjectTags.Text = "Missing data identifiers"
+        Me.fraMissingDataIdentifiers.BackColor = System.Drawing.SystemColors.Control
+        Me.fraMissingDataIdentifiers.Controls.Add(Me.cmdAdd)
+        Me.fraMissingDataIdentifiers.Controls.Add(Me.cmdDelete)
+        Me.fraMissingDataIdentifiers.Controls.Add(Me.cmdRename)
+        Me.fraMissingDataIdentifiers.Controls.Add(Me.lblMissingData)
+        Me.fraMissingDataIdentifiers.Controls.Add(Me.lblMValue)
+        Me.fraMissingDataIdentifiers.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.fraMissingDataIdentifiers.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.fraMissingDataIdentifiers.Location = New System.Drawing.Point(5, 12)
+        Me.fraMissingDataIdentifiers.Name = "fraMissingDataIdentifiers"
+        Me.fraMissingDataIdentifiers.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.fraMissingDataIdentifiers.Size = New System.Drawing.Size(495, 150)
+        Me.fraMissingDataIdentifiers.TabIndex = 0
+        Me.fraMissingDataIdentifiers.TabStop = False
+        Me.fraMissingDataIdentifiers.Text = "Missing data identifiers"
         '
         'cmdAdd
         '
@@ -170,7 +170,7 @@
         Me.Controls.Add(Me.cmdCancel)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.cmdApply)
-        Me.Controls.Add(Me.fraProjectTags)
+        Me.Controls.Add(Me.fraMissingDataIdentifiers)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -183,7 +183,7 @@
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Manage Missing Data Identifiers"
-        Me.fraProjectTags.ResumeLayout(False)
+        Me.fraMissingDataIdentifiers.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
@@ -198,7 +198,7 @@
 	Public WithEvents cmdRename As System.Windows.Forms.Button
 	Public WithEvents lblMissingData As System.Windows.Forms.Label
 	Public WithEvents lblMValue As System.Windows.Forms.Label
-    Public WithEvents fraProjectTags As System.Windows.Forms.GroupBox
+    Public WithEvents fraMissingDataIdentifiers As System.Windows.Forms.GroupBox
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.

@@ -5,7 +5,7 @@ Friend Class frmMissingDataIdentifiers
     Private Shared m_vb6FormDefInstance As frmMissingDataIdentifiers
     Private Shared m_InitializingDefInstance As Boolean
 
-    Private visualControls() As String = New String() {"components", "ToolTipMain", "cmdCancel", "cmdOK", "cmdApply", "cmdAdd", "cmdDelete", "cmdRename", "lblMissingData", "lblMValue", "fraProjectTags"}
+    Private visualControls() As String = New String() {"components", "ToolTipMain", "cmdCancel", "cmdOK", "cmdApply", "cmdAdd", "cmdDelete", "cmdRename", "lblMissingData", "lblMValue", "fraMissingDataIdentifiers"}
 
     Private _mdictMDI As System.Collections.IDictionary = Nothing
 
@@ -357,7 +357,7 @@ Friend Class frmMissingDataIdentifiers
                     ' The old value is removed before the new one is added, so the count stays the
                     ' same and UpdateButtons is not needed here.
                     Me.mdictMDI.Remove(oldValue)
-                    Me.mdictMDI.Add(value, Val(value))
+                    Me.mdictMDI.Add(value, value)
                     Me.lblMissingData.Text = Me.FormValueString(mdictMDI)
                     Me.cmdApply.Enabled = True
                     Me.cmdOK.Enabled = True

@@ -70,7 +70,7 @@ Friend Class frmNewGridEditor
         Dim nodes As XmlNodeList
         Dim node As XmlElement
         Dim rowsHeight As Integer
-        Dim i_Renamed, rows_Renamed As Integer
+        Dim i, row As Integer
         'get nodelist of appropriate items from bound xml
         nodes = eltBoundData.GetElementsByTagName("item")
         If eltBoundData.Name = "HypoCurve" Then 'hiding herbaceous col, showing flow col, populating the flow col and ideal col from bound xml
@@ -100,17 +100,17 @@ Friend Class frmNewGridEditor
                 .Column(2).Width = 69
                 .Cell(0, 1).Alignment = FlexCell.AlignmentEnum.CenterBottom
                 .Cell(0, 2).Alignment = FlexCell.AlignmentEnum.CenterBottom
-                For i_Renamed = 1 To nodes.Count
-                    node = CType(nodes.Item(i_Renamed - 1), XmlElement)
+                For i = 1 To nodes.Count
+                    node = CType(nodes.Item(i - 1), XmlElement)
                     ' A flowfreq attribute is preferred over flow. Saving writes only flowfreq, so
                     ' items that held flow are rewritten as flowfreq.
                     If Not node.HasAttribute("flowfreq") Then
-                        .Cell(i_Renamed, 1).Text = node.GetAttribute("flow")
+                        .Cell(i, 1).Text = node.GetAttribute("flow")
                     Else
-                        .Cell(i_Renamed, 1).Text = node.GetAttribute("flowfreq")
+                        .Cell(i, 1).Text = node.GetAttribute("flowfreq")
                     End If
-                    .Cell(i_Renamed, 2).Text = node.GetAttribute("value")
-                Next i_Renamed
+                    .Cell(i, 2).Text = node.GetAttribute("value")
+                Next i
             End With
         ElseIf eltBoundData.Name = "ConfTrackDesc" Then
             Me.Text = "Index Description Labels"
@@ -126,10 +126,10 @@ Friend Class frmNewGridEditor
                 .Column(0).Width = 60
                 .Column(1).Width = 90
 
-                For i_Renamed = 1 To nodes.Count
-                    node = CType(nodes.Item(i_Renamed - 1), XmlElement)
-                    .Cell(i_Renamed, 0).Text = node.GetAttribute("index")
-                    .Cell(i_Renamed, 1).Text = node.GetAttribute("description")
+                For i = 1 To nodes.Count
+                    node = CType(nodes.Item(i - 1), XmlElement)
+                    .Cell(i, 0).Text = node.GetAttribute("index")
+                    .Cell(i, 1).Text = node.GetAttribute("description")
                 Next
 
                 .Cell(0, 0).Alignment = FlexCell.AlignmentEnum.CenterBottom
@@ -145,15 +145,15 @@ Friend Class frmNewGridEditor
 
                 'for font-sizing reasons, the itzheight property will not scale on the y direction
                 'must fake out itzwidth by setting it really, really small then back to be a good grid.
-                For rows_Renamed = 0 To .Rows - 1
-                    rowsHeight = rowsHeight + .Row(rows_Renamed).Height
+                For row = 0 To .Rows - 1
+                    rowsHeight = rowsHeight + .Row(row).Height
                 Next
                 .Height = 0
-                For rows_Renamed = 1 To .Rows - 1
-                    .Cell(rows_Renamed, 0).Alignment = FlexCell.AlignmentEnum.CenterBottom
+                For row = 1 To .Rows - 1
+                    .Cell(row, 0).Alignment = FlexCell.AlignmentEnum.CenterBottom
                 Next
                 ' 6 * 15 adds 90 twips, which is 6 pixels at 15 twips per pixel.
-                .Height = VB6.TwipsToPixelsY(rowsHeight + CInt(6 * 15))
+                .Height = VB6.TwipsToPixelsY(rowsHeight + 6 * 15)
                 'resize form appropriately
                 Me.Height = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(.Top) + VB6.PixelsToTwipsY(.Height) + mTitlebarTwips)
             End With
@@ -252,7 +252,7 @@ Friend Class frmNewGridEditor
     ''' and the form open.
     ''' </summary>
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
-        Dim i_Renamed, nodeCount As Integer
+        Dim i, nodeCount As Integer
         Dim msg As String = "There are missing data in the hypothesis curve table.  Unpaired values " _
                                      & "and blank rows (and any data that follow) will be cleared when that table is closed.  Proceed with Ok?"
         Dim result As DialogResult
@@ -261,27 +261,27 @@ Friend Class frmNewGridEditor
         With FlexGrid1
             ' A table filled to its last row keeps every row.
             nodeCount = .Rows - 1
-            For i_Renamed = 1 To .Rows - 1
-                If Len(.Cell(i_Renamed, col).Text) > 0 Then ' if there is data in the pair's first column
-                    If Len(.Cell(i_Renamed, col + 1).Text) = 0 Then ' the first cell is not blank but the second is blank
+            For i = 1 To .Rows - 1
+                If Len(.Cell(i, col).Text) > 0 Then ' if there is data in the pair's first column
+                    If Len(.Cell(i, col + 1).Text) = 0 Then ' the first cell is not blank but the second is blank
                         'popup message and delete all below this row
                         result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                         If result = DialogResult.Cancel Then
                             Exit Sub
                         Else 'result is ok
-                            nodeCount = i_Renamed - 1
+                            nodeCount = i - 1
                             'exit for because the next logic will take care of all of the empty rows below here
                             Exit For
                         End If
                     End If
-                ElseIf Len(.Cell(i_Renamed, col + 1).Text) > 0 Then
-                    If Len(.Cell(i_Renamed, col).Text) = 0 Then ' the first cell is blank but the second is not blank
+                ElseIf Len(.Cell(i, col + 1).Text) > 0 Then
+                    If Len(.Cell(i, col).Text) = 0 Then ' the first cell is blank but the second is not blank
                         'popup message and delete all below this row
                         result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                         If result = DialogResult.Cancel Then
                             Exit Sub
                         Else 'result is ok
-                            nodeCount = i_Renamed - 1
+                            nodeCount = i - 1
                             'exit for because the next logic will take care of all of the empty rows below here
                             Exit For
                         End If
@@ -289,7 +289,7 @@ Friend Class frmNewGridEditor
                 Else 'Both cells of the pair in this row are blank -> look for more data only below this row
                     ' A blank row warns only when some later row still holds data. Trailing blank
                     ' rows end the table silently.
-                    For j As Integer = i_Renamed + 1 To .Rows - 1
+                    For j As Integer = i + 1 To .Rows - 1
                         If Len(.Cell(j, col).Text) > 0 Or Len(.Cell(j, col + 1).Text) > 0 Then
                             result = MessageBox.Show(msg, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
                             If result = DialogResult.Cancel Then
@@ -299,10 +299,10 @@ Friend Class frmNewGridEditor
                             End If
                         End If
                     Next
-                    nodeCount = i_Renamed - 1
+                    nodeCount = i - 1
                     Exit For
                 End If
-            Next i_Renamed
+            Next i
         End With
         With eltBoundData
             ' Every child node is removed, not only item elements, before the kept rows are
@@ -312,14 +312,14 @@ Friend Class frmNewGridEditor
             Loop
             Dim doc As XmlDocument = .OwnerDocument
             Dim curve As XmlElement
-            For i_Renamed = 1 To nodeCount
+            For i = 1 To nodeCount
                 curve = CType(.AppendChild(doc.CreateElement("item")), XmlElement)
                 If eltBoundData.Name = "HypoCurve" Then
                     Dim newFlow, newValue As Double
                     ' A kept row whose text fails to parse as a number in the current culture is
                     ' removed again. The written item count can therefore be below nodeCount.
-                    If Double.TryParse(FlexGrid1.Cell(i_Renamed, 1).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newFlow) And _
-                        Double.TryParse(FlexGrid1.Cell(i_Renamed, 2).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newValue) Then
+                    If Double.TryParse(FlexGrid1.Cell(i, 1).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newFlow) And _
+                        Double.TryParse(FlexGrid1.Cell(i, 2).Text, NumberStyles.Number, CultureInfo.CurrentCulture.NumberFormat, newValue) Then
                         ' if all is good, record flowfreq and set associated value
                         curve.SetAttribute("flowfreq", newFlow.ToString(CultureInfo.InvariantCulture))
                         curve.SetAttribute("value", newValue.ToString(CultureInfo.InvariantCulture))
@@ -328,10 +328,10 @@ Friend Class frmNewGridEditor
                     End If
                 ElseIf eltBoundData.Name = "ConfTrackDesc" Then
                     ' The index comes from the fixed column, so it is A to E by row.
-                    curve.SetAttribute("index", FlexGrid1.Cell(i_Renamed, 0).Text)
-                    curve.SetAttribute("description", FlexGrid1.Cell(i_Renamed, 1).Text)
+                    curve.SetAttribute("index", FlexGrid1.Cell(i, 0).Text)
+                    curve.SetAttribute("description", FlexGrid1.Cell(i, 1).Text)
                 End If
-            Next i_Renamed
+            Next i
         End With
         Me.Close()
     End Sub
