@@ -30,7 +30,7 @@ Partial Public Class EFM
     Private mProjectName As String = ""
     Private mHwndEFMeditor As Integer = -1
 
-    Private mBlnShowDisplay2 As Boolean
+    Private mblnDisplayOutput As Boolean
     Private mOutputDssFile As String = ""
 
     Public Property SourcePathname() As String Implements EFMEditor.IEFM.SourcePathname
@@ -166,7 +166,7 @@ Partial Public Class EFM
     Public Sub Compute_WATPlan_Historical(ByRef EFMProjectFolder As String, ByRef EFMProjectFile As String, Optional ByRef blnDisplayOutput As Boolean = False, Optional ByRef blnHideCompute As Boolean = False) Implements EFMEditor.IEFM.Compute_WATPlan_Historical
 
         openProject(EFMProjectFolder & System.IO.Path.DirectorySeparatorChar & EFMProjectFile)
-        mBlnShowDisplay2 = blnDisplayOutput
+        mblnDisplayOutput = blnDisplayOutput
 
         Compute(blnHideCompute)
 
@@ -176,7 +176,7 @@ Partial Public Class EFM
         openProject(EFMProjectFolder & System.IO.Path.DirectorySeparatorChar & EFMProjectFile)
         ' This deletes at position 1 until a single record remains. With zero or one record it
         ' does nothing.
-        RemoveAllQZDate()
+        RemoveAllQZData()
         ' Output is copied only when the input file is named and differs from the output file. The
         ' new location is always created as the reference and active.
         Me.CreateQZFromInput(1, StartDateTime, CDate(EndDateTime), strFlowRegimeName, InputDSS_Txt_File, OutputDSSFile, DssPathNameFlow, DssPathNameStageRating, (Not (InputDSS_Txt_File = OutputDSSFile Or InputDSS_Txt_File = "")), True, True)
@@ -189,7 +189,7 @@ Partial Public Class EFM
             mOutputDssFile = OutputDSSFile
         End If
 
-        mBlnShowDisplay2 = True
+        mblnDisplayOutput = True
         Compute(blnHideCompute)
 
     End Sub
@@ -204,7 +204,7 @@ Partial Public Class EFM
         Dim i As Integer
 
         openProject(EFMProjectFolder & System.IO.Path.DirectorySeparatorChar & EFMProjectFile)
-        RemoveAllQZDate()
+        RemoveAllQZData()
         For i = 0 To ArrRegimeInfo.GetUpperBound(0)
             ' Naming a record one past the count adds it.
             If i + 1 > mModelData.TimeSeriesRecordFileCount Then mModelData.TimeSeriesIdentifier(i + 1) = ArrRegimeInfo(i, 0)
@@ -212,7 +212,7 @@ Partial Public Class EFM
         Next
         mOutputDssFile = ArrRegimeInfo(0, 2)
 
-        mBlnShowDisplay2 = True
+        mblnDisplayOutput = True
         Compute(blnHideCompute)
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class EFM
         Dim pnFlow As clsDom2Dss.typPathname = New clsDom2Dss.typPathname
         Dim pnStageRating As clsDom2Dss.typPathname = New clsDom2Dss.typPathname
 
-        elemFileLocation = Me.CreateElementFileLocation(CStr(lngIndex), strFlowRegimeName, InputDSS_Txt_File, isRef, isActive)
+        elemFileLocation = Me.CreateElementFileLocation(lngIndex, strFlowRegimeName, InputDSS_Txt_File, isRef, isActive)
         ' Only DSS inputs get pathnames and resampled data. Any other input file only receives the
         ' location element and its dates.
         If (InputDSS_Txt_File.Substring(Math.Max(InputDSS_Txt_File.Length - 4, 0)).ToLower = ".dss") Then
@@ -283,28 +283,28 @@ Partial Public Class EFM
     Private Function StoreWATToRTS(ByRef InputDSSFile As String, ByRef OutputDSSFile As String, ByRef pn As clsDom2Dss.typPathname, ByRef StartDateTime As Date, ByRef EndDateTime As Date, ByRef blnStoreOutput As Boolean)
 
         'Takes the WAT output and aligns dates using day interval.
-        Dim strStartDT As Date
-        Dim strEndDT As Date
+        Dim datStartDT As Date
+        Dim datEndDT As Date
 
         Dim strUnits As String
         Dim strType As String
 
         Dim sngValues() As Single
 
-        strStartDT = StartDateTime
-        strEndDT = EndDateTime
-        Me.AlignDates(strStartDT, strEndDT)
+        datStartDT = StartDateTime
+        datEndDT = EndDateTime
+        Me.AlignDates(datStartDT, datEndDT)
 
-        Me.TransFormSeries1Day(InputDSSFile, pn, strStartDT, strEndDT, sngValues, strUnits, strType)
+        Me.TransFormSeries1Day(InputDSSFile, pn, datStartDT, datEndDT, sngValues, strUnits, strType)
 
         ' The daily series is written back into the input file under its daily pathname, replacing
         ' the record there. Its data type is always stored as "PER-AVG".
-        Me.RTSStore(InputDSSFile, pn, strStartDT, sngValues, strUnits, "PER-AVG")
+        Me.RTSStore(InputDSSFile, pn, datStartDT, sngValues, strUnits, "PER-AVG")
 
         ' The same daily series is copied to the output file only when requested and when it is a
         ' different file.
         If ((blnStoreOutput = True) And (InputDSSFile <> OutputDSSFile)) Then
-            Me.RTSStore(OutputDSSFile, pn, strStartDT, sngValues, strUnits, "PER-AVG")
+            Me.RTSStore(OutputDSSFile, pn, datStartDT, sngValues, strUnits, "PER-AVG")
         End If
 
     End Function
@@ -335,7 +335,7 @@ Partial Public Class EFM
         pn.e = "1DAY"
     End Sub
 
-    Private Sub RemoveAllQZDate()
+    Private Sub RemoveAllQZData()
         With Me.mModelData
             Do While .TimeSeriesRecordFileCount > 1
                 .TimeSeriesDelete(1)
@@ -462,7 +462,7 @@ Partial Public Class EFM
 
         ' GetWindow returns 0 when the stored handle is no longer a window, including the initial
         ' -1. Only then is a new editor opened.
-        If UpgradeSupport.SafeNative.user32.GetWindow(mHwndEFMeditor, 0) = 0 Then
+        If UpgradeSupport.SafeNative.user32.GetWindow(mHwndEFMeditor, GW_HWNDFIRST) = 0 Then
 
             With frmMain
                 RaiseEvent StatusMessage("Starting EFMEditor", False)
@@ -480,7 +480,7 @@ Partial Public Class EFM
                 ' editAlternative.
                 If (intTab = 2) Then
                     'Show Output Reports
-                    If (mBlnShowDisplay2 = True) Then
+                    If (mblnDisplayOutput = True) Then
                         'If one-button compute then don't show computes window & hide all but reports
                         frmMain.IsWATOutput = True
                         frmMain.HideMenus()
@@ -496,8 +496,7 @@ Partial Public Class EFM
                         .brwReports.Navigate(New System.Uri(mobjfrmCanceller.LastOutputXMLFilename))
                     End If
                 End If
-                ' Command 5 is SW_SHOW.
-                Call UpgradeSupport.SafeNative.user32.ShowWindow(.Handle.ToInt32, 5)
+                Call UpgradeSupport.SafeNative.user32.ShowWindow(.Handle.ToInt32, SW_SHOW)
                 RaiseEvent StatusMessage("EFMEditor Started", False)
             End With
         Else
@@ -514,10 +513,9 @@ Partial Public Class EFM
     End Sub
 
     Public Sub closeApplication() Implements EFMEditor.IEFM.closeApplication
-        If mHwndEFMeditor <> -1 AndAlso UpgradeSupport.SafeNative.user32.GetWindow(mHwndEFMeditor, 0) <> 0 Then
-            ' Message 16 is WM_CLOSE. The handle is reset so the next displayEFM opens a fresh
-            ' editor.
-            Call UpgradeSupport.SafeNative.user32.SendMessage(mHwndEFMeditor, 16, 0, 0)
+        If mHwndEFMeditor <> -1 AndAlso UpgradeSupport.SafeNative.user32.GetWindow(mHwndEFMeditor, GW_HWNDFIRST) <> 0 Then
+            ' The handle is reset so the next displayEFM opens a fresh editor.
+            Call UpgradeSupport.SafeNative.user32.SendMessage(mHwndEFMeditor, WM_CLOSE, 0, 0)
             RaiseEvent StatusMessage("Closing EFMEditor", False)
             mHwndEFMeditor = -1
         End If
@@ -611,14 +609,14 @@ Partial Public Class EFM
         End With
     End Sub
 
-    Private Sub SetFileLocationDates(ByRef elemFileLocation As XmlElement, ByRef strStartDate As Date, ByRef strEndDate As Date)
+    Private Sub SetFileLocationDates(ByRef elemFileLocation As XmlElement, ByRef datStartDate As Date, ByRef datEndDate As Date)
         Dim elemDSSinfo As XmlElement
 
         elemDSSinfo = elemFileLocation.SelectSingleNode("DSSinfo")
 
         With elemDSSinfo
-            .SetAttribute("starting", Helpers.Utils.DateTimeHelper.ToString(strStartDate))
-            .SetAttribute("ending", Helpers.Utils.DateTimeHelper.ToString(strEndDate))
+            .SetAttribute("starting", Helpers.Utils.DateTimeHelper.ToString(datStartDate))
+            .SetAttribute("ending", Helpers.Utils.DateTimeHelper.ToString(datEndDate))
         End With
     End Sub
 
@@ -698,7 +696,7 @@ Partial Public Class EFM
         RaiseEvent ComputeComplete()
         ' Compute_WATPlan always sets this flag and Compute_WATPlan_Historical sets it from its
         ' argument. A direct call to Compute keeps whatever value the last of those calls left.
-        If mBlnShowDisplay2 = True Then
+        If mblnDisplayOutput = True Then
             displayEFM(2)
         End If
     End Sub
