@@ -375,8 +375,6 @@ Partial Public Class EFM
         Dim objDssFile As HecDssFile
         Dim lngWFID As Integer
 
-        Dim objTS As New TransformTS
-
         objDssFile = New HecDssFile
         Using objDssFile
             With objDssFile

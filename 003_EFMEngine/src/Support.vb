@@ -89,7 +89,3 @@ Public Class TimeLineArray
         End Get
     End Property
 End Class
-
-''' <summary>Time series transformation; EFM.RTSStore creates one and uses nothing of it.</summary>
-Public Class TransformTS
-End Class
