@@ -20,13 +20,6 @@ Namespace Helpers.Utils
             Return CStr(value)
         End Function
 
-        ''' <summary>The number that text reads as, 0 when it reads as none (no error).</summary>
-        Public Shared Function ToDoubleSafe(ByVal text As String) As Double
-            Dim result As Double
-            Double.TryParse(text, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, result)
-            Return result
-        End Function
-
         ' Translates a VB6 date pattern into a .NET custom date pattern: d, m and y in either case are
         ' day, month and year, / and : the separators; any other character stays literal.
         Private Shared Function ToDateFormat(ByVal pattern As String) As String
